@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuNewPayment As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewRate As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManagePayments As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManageRates As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPayments As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRates As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManageUsers As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOpenMPL As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuDisconnectPortfolio As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuImport As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCreateMetro2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuReportLoanDetail As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuReportLoanStatus As System.Windows.Forms.MenuItem
+    Friend WithEvents tmrAutoBackup As System.Windows.Forms.Timer
+    Friend WithEvents mnuOtherCharges As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuThirdPartyFee As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOneTimeFee As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManageFees As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManageTemplates As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPortfolio As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuLoans As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOtherRecords As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuReports As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSeparator3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSeparator4 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuThirdPartyNew As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManageThirdParties As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPayoffCalculator As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRecaclulateLoan As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuImportMLP1 As System.Windows.Forms.MenuItem
+    Friend WithEvents tbbShowClosed As System.Windows.Forms.ToolBarButton
+    Friend WithEvents mnuPrinting As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuIncomeAnalysis As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCashFlow As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuStatistics As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPaymentDetailNotes As System.Windows.Forms.MenuItem
+    Friend WithEvents tbbSeparator5 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents mnuEditLoan As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCloseLoan As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPaymentCalculator As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuDeleteLoan As System.Windows.Forms.MenuItem
+    Friend WithEvents pnlBackup As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents mnuNetUse As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRegularPayment As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuChangeRegularPayment As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuManageRegularPayments As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAmortizationSchedule As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSeparator1 As System.Windows.Forms.MenuItem
+End Class
