@@ -3,7 +3,6 @@ Imports Moneylender_Professional.MLP2
 
 Partial Public Module Reporting
 
-    Const MarginTop = 50.0!
 
 
 #Region "Headers and Cursors"

@@ -242,7 +242,6 @@ Partial Public Module Reporting
         End If
     End Sub
 
-    Dim LendersBorrowers()() As MLP2.Borrower
 
     ''' <summary>
     ''' The inner array starts empty (upper bound -1), so the first call writes index 0. Each add

@@ -7,7 +7,6 @@ Partial Public Module Reporting
 
 #Region "Page margins"
     'Page margins
-    Private Const MarginTop As Single = 50 + 0
 #End Region
 
 #Region "Printing specific"

@@ -1,7 +1,6 @@
 Imports Moneylender_Professional.MLP2
 
 Partial Public Module Reporting
-    Private Const MarginTop As Single = 50.0F
 
     ''' <summary>
     ''' Draws one page per call and returns True while more pages remain. State between calls lives

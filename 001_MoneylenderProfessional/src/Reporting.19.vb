@@ -3,7 +3,6 @@ Imports System.Drawing.Drawing2D
 
 Partial Public Module Reporting
 
-    Private Const MarginTop As Single = 50.0F
 
 #Region "Complex Accruals Report"
 

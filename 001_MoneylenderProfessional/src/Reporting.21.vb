@@ -3,23 +3,6 @@ Imports MLP2 = Moneylender_Professional.MLP2
 Partial Public Module Reporting
 
 #Region "Equity Snapshot"
-    Private Structure LoanInvestmentInformation
-        Dim AccountNumber As String
-        Dim BorrowerName As String
-        Dim InvestmentAmount As Decimal
-        Dim InvestmentReceived As Decimal
-        Dim InvestmentOutstanding As Decimal
-        Dim ProfitReceived As Decimal
-        Dim ProfitRemaining As Decimal
-        Dim Balance As Decimal
-        Dim Closed As MLP2.LoanClosedStatuses
-        Dim DayCount As Integer
-        Dim CanAmortize As Boolean
-        Dim IsClosed As Boolean
-        Dim DiscountAmount As Decimal
-        Dim DiscountReceived As Decimal
-        Dim DiscountOutstanding As Decimal
-    End Structure
     ''' <summary>
     ''' Prints one loan row, or writes one CSV line when ExportFile is given. The print branch
     ''' relies on the header having already set pTick.

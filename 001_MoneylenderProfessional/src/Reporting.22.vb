@@ -1,7 +1,6 @@
 Imports System.Math
 
 Partial Public Module Reporting
-    Private Const MarginTop = 50.0F
 
     ''' <summary>
     ''' Draws one loan row at nvCursor and moves the cursor below it when ExportFile is Nothing;

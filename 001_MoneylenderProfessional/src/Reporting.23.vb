@@ -1,10 +1,5 @@
 Partial Public Module Reporting
 
-    ''' <summary>
-    ''' Also used as the left edge x of every table, so tables run from 50 to the fixed right edge
-    ''' at 800.
-    ''' </summary>
-    Private Const MarginTop As Single = 50.0F
 
     ''' <summary>
     ''' Measures the wrapped height of s at width w, draws it in that box and returns the height, so

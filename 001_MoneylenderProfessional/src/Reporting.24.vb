@@ -1,3 +1,4 @@
+Imports Moneylender_Professional.MLP2
 Partial Public Module Reporting
     Partial Public Class ArrearsTotal
 

@@ -2,7 +2,6 @@ Partial Public Module Reporting
 
     Partial Public Class ControlReportBundle
 
-        Public Fees()() As ControlRecord
 
         ''' <summary>
         ''' Builds the report rows in display order. Each section adds its records and then a

@@ -3,7 +3,6 @@ Imports Moneylender_Professional.MLP2
 
 Partial Public Module Reporting
 
-    Private Const MarginTop As Single = 50.0F
 
     ''' <summary>
     ''' Returns True when the page filled before the last payment, so the caller must print another

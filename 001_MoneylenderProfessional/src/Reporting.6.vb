@@ -5,7 +5,6 @@ Imports System.Drawing.Printing
 
 Partial Public Module Reporting
 #Region "Member Constants"
-    Const MarginTop As Single = 50.0F 'Margin at the top of the printed page (points)
 #End Region
 
 #Region "Member Variables/Objects"

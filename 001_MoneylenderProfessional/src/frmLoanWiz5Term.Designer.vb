@@ -90,7 +90,7 @@ Partial Class frmLoanWiz5Term
         '
         'frmLoanWiz5Term
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.cmbFrequency)
@@ -99,8 +99,8 @@ Partial Class frmLoanWiz5Term
         Me.Controls.Add(Me.lblPrincipal)
         Me.Controls.Add(Me.nmPaymentCount)
         Me.Controls.Add(Me.lblQuestion1)
-        Me.EnableFinish = Moneylender_Professional.frmLoanWizTemplate.ButtonEnableStates.Hidden
-        Me.EnableNext = Moneylender_Professional.frmLoanWizTemplate.ButtonEnableStates.Disabled
+        Me.EnableFinish = ButtonEnableStates.Hidden
+        Me.EnableNext = ButtonEnableStates.Disabled
         Me.Name = "frmLoanWiz5Term"
         Me.Title = "Payment Schedule"
         Me.Controls.SetChildIndex(Me.lblQuestion1, 0)

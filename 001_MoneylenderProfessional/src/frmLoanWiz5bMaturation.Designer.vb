@@ -55,13 +55,13 @@ Partial Class frmLoanWiz5bMaturation
         '
         'frmLoanWiz5bMaturation
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.lblMsg)
         Me.Controls.Add(Me.lblPrincipal)
         Me.Controls.Add(Me.dtMature)
-        Me.EnableFinish = Moneylender_Professional.frmLoanWizTemplate.ButtonEnableStates.Hidden
+        Me.EnableFinish = ButtonEnableStates.Hidden
         Me.Name = "frmLoanWiz5bMaturation"
         Me.Title = "Loan Maturation"
         Me.Controls.SetChildIndex(Me.dtMature, 0)

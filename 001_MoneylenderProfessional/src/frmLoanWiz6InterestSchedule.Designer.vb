@@ -117,7 +117,7 @@ Partial Class frmLoanWiz6InterestSchedule
         '
         'frmLoanWiz6InterestSchedule
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.chkSkip31)

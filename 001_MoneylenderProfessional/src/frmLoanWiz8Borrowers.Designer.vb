@@ -251,7 +251,7 @@ Partial Class frmLoanWiz8Borrowers
         '
         'frmLoanWiz8Borrowers
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.btnNone4)

@@ -69,7 +69,7 @@ Partial Class frmLoanWiz9Lender
         '
         'frmLoanWiz9Lender
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.Label2)

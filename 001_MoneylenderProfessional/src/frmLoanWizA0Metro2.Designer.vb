@@ -174,7 +174,7 @@ Partial Class frmLoanWizA0Metro2
         '
         'frmLoanWizA0Metro2
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.txtCycle)

@@ -255,7 +255,7 @@ Partial Class frmLoanWizA2PrepaymentPenalty
         '
         'frmLoanWizA2PrepaymentPenalty
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.GroupBox2)

@@ -148,7 +148,7 @@ Partial Public Class frmMain
 		Me.mnuQuickstart = New System.Windows.Forms.MenuItem
 		Me.mnuHelpCheckForUpdates = New System.Windows.Forms.MenuItem
 		Me.mnuAbout = New System.Windows.Forms.MenuItem
-		Me.mnuDranoVio = New System.Windows.Forms.MenuItem
+		Me.mnuTrailsWeb = New System.Windows.Forms.MenuItem
 		Me.cmView = New System.Windows.Forms.ContextMenu
 		Me.mnuC_NewPayment = New System.Windows.Forms.MenuItem
 		Me.mnuC_ManagePayments = New System.Windows.Forms.MenuItem
@@ -957,7 +957,7 @@ Partial Public Class frmMain
 		'mnuHelp
 		'
 		Me.mnuHelp.Index = 7
-		Me.mnuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuUserGuide, Me.mnuQuickstart, Me.mnuHelpCheckForUpdates, Me.mnuAbout, Me.mnuDranoVio})
+		Me.mnuHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuUserGuide, Me.mnuQuickstart, Me.mnuHelpCheckForUpdates, Me.mnuAbout, Me.mnuTrailsWeb})
 		Me.mnuHelp.Text = "&Help"
 		'
 		'mnuUserGuide
@@ -983,10 +983,10 @@ Partial Public Class frmMain
 		Me.mnuAbout.Index = 3
 		Me.mnuAbout.Text = "About Moneylender..."
 		'
-		'mnuDranoVio
+		'mnuTrailsWeb
 		'
-		Me.mnuDranoVio.Index = 4
-		Me.mnuDranoVio.Text = "DranoVio.example"
+		Me.mnuTrailsWeb.Index = 4
+		Me.mnuTrailsWeb.Text = "DranoVio.example"
 		'
 		'cmView
 		'

@@ -530,7 +530,7 @@ Partial Public Class frmMain
         aboutform.ShowDialog()
     End Sub
 
-    Private Sub mnuDranoVio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDranoVio.Click
+    Private Sub mnuTrailsWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTrailsWeb.Click
         Process.Start("http://www.softwarevendor.example")
     End Sub
 

@@ -151,7 +151,7 @@ Partial Class frmThirdPartyWiz2MailAddr
         '
         'frmThirdPartyWiz2MailAddr
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.Label2)

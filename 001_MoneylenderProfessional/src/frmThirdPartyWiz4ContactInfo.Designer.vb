@@ -144,7 +144,7 @@ Partial Class frmThirdPartyWiz4ContactInfo
         '
         'frmThirdPartyWiz4ContactInfo
         '
-        Me.AcceptButton = Me.WizardButtons.NextButton
+        Me.AcceptButton = WizardButtons.NextButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.Label1)

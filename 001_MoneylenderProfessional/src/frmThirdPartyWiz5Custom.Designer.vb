@@ -111,7 +111,7 @@ Partial Class frmThirdPartyWiz5Custom
         '
         'frmThirdPartyWiz5Custom
         '
-        Me.AcceptButton = Me.WizardButtons.FinishButton
+        Me.AcceptButton = WizardButtons.FinishButton
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 15)
         Me.ClientSize = New System.Drawing.Size(442, 316)
         Me.Controls.Add(Me.lblCustom4)
@@ -122,7 +122,7 @@ Partial Class frmThirdPartyWiz5Custom
         Me.Controls.Add(Me.txtCustom1)
         Me.Controls.Add(Me.lblCustom2)
         Me.Controls.Add(Me.txtCustom2)
-        Me.EnableNext = Moneylender_Professional.frmThirdPartyWizTemplate.ButtonEnableStates.Hidden
+        Me.EnableNext = ButtonEnableStates.Hidden
         Me.Name = "frmThirdPartyWiz5Custom"
         Me.Text = "Third Party"
         Me.Title = "Custom Information"
