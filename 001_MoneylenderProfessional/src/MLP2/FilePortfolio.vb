@@ -309,7 +309,7 @@ Namespace MLP2
                     With AllRecords(i)
                         bMatch = False
                         For j As Integer = 0 To UBound(Fields)
-                            If InStr(.Fields(Fields(j)), objMatch, CompareMethod.Text) > 0 Then bMatch = True
+                            If InStr(.Item(Fields(j)), objMatch, CompareMethod.Text) > 0 Then bMatch = True
                         Next
                         If bMatch Then
                             ReDim Preserve AcceptedRecords(UBound(AcceptedRecords) + 1)
@@ -1027,8 +1027,8 @@ Namespace MLP2
 
                 'find the user we're looking for (case insensitive).
                 For i = 0 To UserCollection.GetUpperBound(0)
-                    If UCase(UserCollection(i).Fields("LoginID")) = UserName And
-                    UserCollection(i).Fields("Password") = Password Then
+                    If UCase(UserCollection(i).Item("LoginID")) = UserName And
+                    UserCollection(i).Item("Password") = Password Then
                         CurrentUser = UserCollection(i)
                         Exit For
                     End If

@@ -104,7 +104,7 @@ Public MustInherit Class LoanObject
 		End SyncLock
 	End Sub
 
-	Default Public Property Value(Field As Integer)
+	Default Public Property Item(Field As Integer)
 		<System.Diagnostics.DebuggerStepThrough()> Get
 			Return colFields(Field).Value
 		End Get
@@ -113,7 +113,7 @@ Public MustInherit Class LoanObject
 		End Set
 	End Property
 
-	Default Public Property Value(Field As String)
+	Default Public Property Item(Field As String)
 		<System.Diagnostics.DebuggerStepThrough()> Get
 			Return colFields(Field).Value
 		End Get
