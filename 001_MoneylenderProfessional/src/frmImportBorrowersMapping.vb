@@ -1,4 +1,4 @@
-Imports Excel
+Imports ExcelDataReader
 
 Public Class frmImportBorrowersMapping
 

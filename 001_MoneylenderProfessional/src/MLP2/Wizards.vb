@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Excel = ExcelDataReader
 
 Namespace MLP2
 Public Module Wizards
