@@ -129,7 +129,7 @@ Partial Public Module Reporting
             ' This pass builds each lender's summary row and the portfolio's monthly figures. The
             ' portfolio's monthly figures must be complete before the loop below sums them.
             For xx = 0 To UBound(Lnd)
-                For ms = 0 To lngM
+                For ms As Integer = 0 To lngM
                     lcf(xx).cft(lngM + 1).Fees += lcf(xx).cft(ms).Fees
                     lcf(xx).cft(lngM + 1).PaidOut += lcf(xx).cft(ms).PaidOut
                     lcf(xx).cft(lngM + 1).Received += lcf(xx).cft(ms).Received

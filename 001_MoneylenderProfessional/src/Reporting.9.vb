@@ -193,7 +193,7 @@ Partial Public Module Reporting
                             End If
                             ' The start is exclusive here, while the opening principal above
                             ' counts on FirstDate itself.
-                            If (subs(k).Value(svBalanceField) > FirstDate) AndAlso (subs(k).Value(svBalanceField) <= LastDate) Then
+                            If (subs(k).Item(svBalanceField) > FirstDate) AndAlso (subs(k).Item(svBalanceField) <= LastDate) Then
                                 Select Case CType(subs(k)("PrincipalOnly"), PaymentTypes)
                                     Case PaymentTypes.Principal_Payment, PaymentTypes.Regular_Payment, PaymentTypes.Interest_Strict
                                         ' Fees collects both FeesRepaid and ThirdParty.
@@ -210,7 +210,7 @@ Partial Public Module Reporting
                             End If
                             ' Entries are taken in the order returned, so Balance ends as the last
                             ' entry dated on or before LastDate.
-                            If (subs(k).Value(svBalanceField) <= LastDate) Then
+                            If (subs(k).Item(svBalanceField) <= LastDate) Then
                                 Reporting.lds(i).lt(j).Balance = subs(k)("Balance")
                             End If
 

@@ -138,7 +138,7 @@ Partial Public Module Reporting
     ''' Only dtFinish Nothing shows "through" dtStart. Given exportFile, the header goes to CSV
     ''' and g is not used.
     ''' </summary>
-    Private Sub ReportHeader(ByVal g As Graphics, ByVal svTitle As String, ByVal dtStart As Object, ByVal dtFinish As String, Optional ByVal exportFile As StreamWriter = Nothing)
+    Private Sub ReportHeader(ByVal g As Graphics, ByVal svTitle As String, Optional ByVal dtStart As Object = Nothing, Optional ByVal dtFinish As String = Nothing, Optional ByVal exportFile As StreamWriter = Nothing)
         If IsNothing(exportFile) Then
             If nvCurrentPage = 1 Then
                 nvCursor += DrawString(svTitle, g, fLarge, Brushes.Black, MarginTop, nvCursor, nvPageSize.Width - 100, ftCenter)

@@ -75,7 +75,7 @@ Public Class TemplateDefinitionFile
         End Get
     End Property
 
-    Public Property DataObject(ObjectID As Long, ObjectType As MLP2.MLP2ObjectTypes) As MLP2.LoanObject
+    Default Public Property DataObject(ObjectID As Long, ObjectType As MLP2.MLP2ObjectTypes) As MLP2.LoanObject
         Get
             ' Reads, writes and the opening scan all lock on the instance, so they never
             ' interleave on one file object.
@@ -126,7 +126,7 @@ Public Class TemplateDefinitionFile
                     ' Sub-index j takes field j + 1. With a sub-index count of 0, as for
                     ' Template, asub is empty and no fields are copied.
                     For j As Integer = 0 To UBound(asub)
-                        asub(j) = value.Field(j + 1)
+                        asub(j) = value.Item(j + 1)
                     Next
 
 
@@ -157,7 +157,7 @@ Public Class TemplateDefinitionFile
                 ' loc. Sub-indexes are refreshed after every write so later lookups by field
                 ' see the new values.
                 For l = 1 To Indexes(nvIndex).SubIndexCount
-                    Indexes(nvIndex).SubIndex(l, value.ObjectID) = value.Field(l)
+                    Indexes(nvIndex).SubIndex(l, value.ObjectID) = value.Item(CInt(l))
                 Next
 
                 'Tweak NextObject

@@ -152,21 +152,21 @@ Public Class frmAdditionalFeeCreate
 
         For counter As Integer = 0 To tempCount
             splits(counter) = New MLP2.AdditionalFee(0, 0)
-            splits(counter).Field("LoanID") = ln.ObjectID
-            splits(counter).Field("ThirdPartyID") = tp.ObjectID
-            splits(counter).Field("AccountNumber") = txtAccount.Text
-            splits(counter).Field("Amount") = tempSplits(counter)
+            splits(counter).Item("LoanID") = ln.ObjectID
+            splits(counter).Item("ThirdPartyID") = tp.ObjectID
+            splits(counter).Item("AccountNumber") = txtAccount.Text
+            splits(counter).Item("Amount") = tempSplits(counter)
             ' Takes consecutive due dates from the selected one onward. This needs SelectedIndex +
             ' tempCount to stay below Items.Count, which the date and count handlers keep.
-            splits(counter).Field("DateCharged") = CDate(cmbDate.Items(cmbDate.SelectedIndex + counter))
-            splits(counter).Field("Custom1") = txtCustom1.Text
-            splits(counter).Field("Custom2") = txtCustom2.Text
-            splits(counter).Field("Custom3") = txtCustom3.Text
-            splits(counter).Field("Custom4") = txtCustom4.Text
+            splits(counter).Item("DateCharged") = CDate(cmbDate.Items(cmbDate.SelectedIndex + counter))
+            splits(counter).Item("Custom1") = txtCustom1.Text
+            splits(counter).Item("Custom2") = txtCustom2.Text
+            splits(counter).Item("Custom3") = txtCustom3.Text
+            splits(counter).Item("Custom4") = txtCustom4.Text
 
             ' Only split fees get a description, such as "($60.00 - 2/6)", built from the full
             ' total.
-            If tempCount > 0 Then splits(counter).Field("SplitDescription") = "(" & MLP2.Config.CurrencyChar & FormatNumber(nmAmount.Value, MLP2.Config.CurrencyPrecision) & " - " & counter + 1 & "/" & tempCount + 1 & ")"
+            If tempCount > 0 Then splits(counter).Item("SplitDescription") = "(" & MLP2.Config.CurrencyChar & FormatNumber(nmAmount.Value, MLP2.Config.CurrencyPrecision) & " - " & counter + 1 & "/" & tempCount + 1 & ")"
 
             pfl.LoanObject(splits(counter).ObjectID, splits(counter).ObjectType, True) = splits(counter)
         Next

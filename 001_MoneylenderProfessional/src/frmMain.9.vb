@@ -452,7 +452,7 @@ Partial Public Class frmMain
         ProgressUpdate("Refresh Complete - " & FormatNumber(OPChecker, 0) & " open loans / " & FormatNumber(UB + 1, 0) & " loans on file", 0)
     End Sub
 
-    Private Sub RefreshHelper2(ByVal bSkip As Boolean)
+    Private Sub RefreshHelper2(Optional ByVal bSkip As Boolean = False)
         lvLoans.BeginUpdate()
         lvLoans.ListViewItemSorter = Nothing
         lvLoans.Sorting = SortOrder.None

@@ -227,7 +227,7 @@ Public Module LoanCalculator
 
         ' If the first due date is not exactly one interest period after FirstInterest, the first
         ' period accrues daily.
-        If DateAdd(iSchedule(0), iSchedule(1), pkg.dtFirst).Date <> pkg.dtLast.Date Then
+        If DateAdd(CType(iSchedule(0), DateInterval), iSchedule(1), pkg.dtFirst).Date <> pkg.dtLast.Date Then
 
             ComputeInterest(pkg, True)
 

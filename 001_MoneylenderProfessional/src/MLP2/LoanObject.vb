@@ -20,9 +20,9 @@ Public MustInherit Class LoanObject
 		Dim lfAdd As LoanField
 		Select Case Type
 			Case MLP2BaseDataTypes.TextDataType
-				lfAdd = New LoanField(Me, Name, Type, nvByteLength, Size)
+				lfAdd = New LoanField(Me, Name, Type, nvByteLength, CInt(Size))
 			Case MLP2BaseDataTypes.ImageType, MLP2BaseDataTypes.GrayscaleImageType
-				lfAdd = New LoanField(Me, Name, Type, nvByteLength, Size)
+				lfAdd = New LoanField(Me, Name, Type, nvByteLength, CType(Size, Size))
 			Case Else
 				lfAdd = New LoanField(Me, Name, Type, nvByteLength)
 		End Select

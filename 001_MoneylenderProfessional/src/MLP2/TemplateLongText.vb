@@ -42,7 +42,7 @@ Public Class TemplateLongText
 
         nvText = Me("Text")
         ' Font size also scales with zoom, so text keeps its size relative to the box.
-        nvFont = New Font(Me("FontFamily"), CType((Me("FontSize") * CurrentZoom) / 100, Global.System.Single), nvFontStyle, GraphicsUnit.Point)
+        nvFont = New Font(CStr(Me("FontFamily")), CType((Me("FontSize") * CurrentZoom) / 100, Global.System.Single), nvFontStyle, GraphicsUnit.Point)
         nvStringFormat = New System.Drawing.StringFormat()
         ' TextAlign holds a StringAlignment value as an integer. Only horizontal alignment is set.
         nvStringFormat.Alignment = CType(Me("TextAlign"), Drawing.StringAlignment)
