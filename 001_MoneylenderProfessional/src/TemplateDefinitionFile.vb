@@ -82,7 +82,7 @@ Public Class TemplateDefinitionFile
             SyncLock Me
                 Dim lLoc As Long
 
-                lLoc = Indexes(ObjToIndex(ObjectType)).Item(ObjectID)
+                lLoc = Indexes(ObjToIndex(ObjectType))(ObjectID)
                 ' The index gives a negative location for an ID it does not hold.
                 If lLoc < 0 Then
                     'The Data object does not exist
@@ -137,7 +137,7 @@ Public Class TemplateDefinitionFile
 
                 ' Any other ObjectID must already be in the index. The object is then
                 ' overwritten at its existing location.
-                l = Indexes(nvIndex).Item(value.ObjectID)
+                l = Indexes(nvIndex)(value.ObjectID)
 
 
                 'Assume the data object and write

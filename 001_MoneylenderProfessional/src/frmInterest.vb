@@ -69,7 +69,7 @@ Public Class frmInterest
             nf.Payment = nvPmt
             nf.RegularPayments = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, .ObjectID)
             nf.Loan = ln
-            nf.MinDate = CDate(.cells("OpenDate"))
+            nf.MinDate = CDate(.Item("OpenDate"))
             nf.CurrencyCharacter = Config.CurrencyChar
             nf.CurrencyPrecision = Config.CurrencyPrecision
             nf.Custom1 = pfl.CustomField(MLP2ObjectTypes.Payment, 1)
@@ -77,7 +77,7 @@ Public Class frmInterest
             If nf.ShowDialog = DialogResult.OK Then
                 ' The payment is stored only on OK, then the balance is recomputed.
                 pfl.LoanObject(0, MLP2ObjectTypes.Payment) = nvPmt
-                LoanCalculator.ComputeBalance(.self, pfl, True)
+                LoanCalculator.ComputeBalance(ln, pfl, True)
             End If
         End With
         pfl.Locked(ln.ObjectID, MLP2ObjectTypes.Loan) = False

@@ -1,5 +1,6 @@
 Imports Moneylender_Professional.MLP2
 Imports System.Threading
+Imports Help = System.Windows.Forms.Help
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -284,14 +284,14 @@ Public Class frmReport
         Select Case rType
             Case ReportTypes.LoanDetail, ReportTypes.PaymentDetailWithNotes, ReportTypes.PaymentDetailNoRates
                 ' Payments are ordered by the date applied.
-                rObj2 = pfl.get_LoanObject(CLng(rObj("Borrower1")), MLP2ObjectTypes.Borrower, True)
+                rObj2 = pfl.LoanObject(CLng(rObj("Borrower1")), MLP2ObjectTypes.Borrower, True)
                 rArr = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, _
-                 Payment.fi.ParentID, rObj.ObjectID, Payment.sf.DateApplied)
+                 1, rObj.ObjectID, "DateApplied")
             Case ReportTypes.LoanStatusHistory
-                rObj2 = pfl.get_LoanObject(CLng(rObj("Borrower1")), MLP2ObjectTypes.Borrower, True)
+                rObj2 = pfl.LoanObject(CLng(rObj("Borrower1")), MLP2ObjectTypes.Borrower, True)
                 ' For status history, payments are ordered by the date received.
                 rArr = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, _
-                 Payment.fi.ParentID, rObj.ObjectID, Payment.sf.DateReceived)
+                 1, rObj.ObjectID, "DateReceived")
             Case ReportTypes.LoanTotalAccounting
                 rps = LoanCalculator.ComputeBalance(New ComputePackage(pfl, CType(rObj, Loan)), False).arRpt
                 ' The balance computation returns the whole history, so it is cut to the chosen
@@ -414,7 +414,7 @@ Public Class frmReport
                 ' Payments are sorted here for each page rather than taken from rArr.
                 e.HasMorePages = Reporting.DrawPrincipalBalanceLedger(e.Graphics, _
                  txtTitle.Text, CType(rObj, Loan), pfl.SortSubindexRecords( _
-                    MLP2ObjectTypes.Payment, Payment.fi.ParentID, rObj.ObjectID))
+                    MLP2ObjectTypes.Payment, 1, rObj.ObjectID))
             Case ReportTypes.SummaryOfLoansAvailableCredit
                 e.HasMorePages = Reporting.DrawSOLAvailableCredit(e.Graphics, txtTitle.Text, _
                  pfl, chkClosedLoans.Checked, rbSortAccount.Checked)
@@ -697,7 +697,7 @@ Public Class frmReport
                     Reporting.DrawBorrowerList(Nothing, txtTitle.Text, pfl, chkClosedLoans.Checked, rbSortAccount.Checked, sw)
                 Case ReportTypes.PrincipalLedger
                     Reporting.DrawPrincipalBalanceLedger(Nothing, txtTitle.Text, CType(rObj, Loan), pfl.SortSubindexRecords( _
-                                    MLP2ObjectTypes.Payment, Payment.fi.ParentID, rObj.ObjectID), sw)
+                                    MLP2ObjectTypes.Payment, 1, rObj.ObjectID), sw)
                 Case ReportTypes.Receipts
                     Reporting.DrawReceipts(Nothing, txtTitle.Text, pfl.SortRecords(MLP2ObjectTypes.Payment), pfl, dtFirst.Value, dtLast.Value, sw)
                 Case ReportTypes.PortfolioSnapshot

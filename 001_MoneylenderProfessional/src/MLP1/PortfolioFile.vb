@@ -56,7 +56,7 @@ Friend Module PortfolioFile
             End If
             On Error GoTo 0
             If CDbl(bytVersion) < 1.001 Then
-                fv = TW_MLPFileVersions.WelriniaBeta
+                fv = TW_MLPFileVersions.WashburnBeta
             ElseIf CDbl(bytVersion) = 1.001 Then
                 fv = TW_MLPFileVersions.Version1Release
             Else

@@ -102,7 +102,7 @@ Friend Class Loan
     ' after TermYears, which is the order the Version1Release branch expects. The other branches
     ' read no Closed flag.
     Select Case PortfolioFile.VersionData
-      Case TW_MLPFileVersions.WelriniaBeta
+      Case TW_MLPFileVersions.WashburnBeta
         AccountID = br.ReadString
         ' Dates are stored as text produced by CStr and parsed back with CDate. Both conversions
         ' follow the current culture setting.

@@ -181,7 +181,7 @@ Friend Class SyncCollection
                 Dim soRef As SubObject = col.Item(1), ioRef As Integer = 1
                 Dim i As Integer
                 For i = 2 To col.Count
-                    If soRef.Compare(CType(col.Item(i), SubObject)) = TWComparisonResult.SecondBeforeFirst Then
+                    If soRef.Compare(CType(col.Item(i), SubObject)) = TWComparisonResult.Less Then
                         soRef = col.Item(i)
                         ioRef = i
                     End If
@@ -218,13 +218,11 @@ Friend Class SyncCollection
     ''' Returns the Collection's enumerator
     ''' </summary>
     ''' <returns>An enumerator object</returns>
-    Friend ReadOnly Property GetEnumerator() As IEnumerator
-        Get
+    Friend Function GetEnumerator() As IEnumerator
             Dim iReturn As IEnumerator
             iReturn = col.GetEnumerator
             Return iReturn
-        End Get
-    End Property
+    End Function
 
 End Class
 End Namespace

@@ -60,7 +60,7 @@ Public Class NetworkPortfolio
             For a As Integer = 0 To lCnt
                 pb.Text = "Receiving Data (" & a + 1 & " of " & lCnt + 1 & ")"
                 pb.Value = a + 1
-                ret(a) = Portfolio.CreateObjectInstance(otType)
+                ret(a) = CreateObjectInstance(otType)
                 ret(a).ReadAll(br, True)
             Next
             pb.Hide()
@@ -92,7 +92,7 @@ Public Class NetworkPortfolio
             If bSuccess Then
                 Dim lID As Long = Me.br.ReadInt64
                 If lID >= 0 Then
-                    Dim loRet As LoanObject = Portfolio.CreateObjectInstance(ObjectType)
+                    Dim loRet As LoanObject = CreateObjectInstance(ObjectType)
                     loRet.ReadAll(Me.br, Not Config.NetworkOptimizeOverride)
                     Return loRet
                 Else
@@ -218,7 +218,7 @@ Bail:
             For a As Integer = 0 To lCnt
                 pb.Text = "Receiving Data (" & a + 1 & " of " & lCnt + 1 & ")"
                 pb.Value = a + 1
-                ret(a) = Portfolio.CreateObjectInstance(otType)
+                ret(a) = CreateObjectInstance(otType)
                 ret(a).ReadAll(Me.br, Not Config.NetworkOptimizeOverride)
             Next
             pb.Hide()
@@ -244,10 +244,10 @@ Bail:
         If bSuccess Then
             Dim ret As LoanObject() = New LoanObject(Me.br.ReadInt32) {}
             For a As Integer = 0 To UBound(ret)
-                ret(a) = Portfolio.CreateObjectInstance(otType)
+                ret(a) = CreateObjectInstance(otType)
                 ret(a).ReadAll(Me.br, Not Config.NetworkOptimizeOverride)
             Next
-            If Config.IsDemo And otType = Portfolio.MLP2ObjectTypes.Payment And UBound(ret) > 2 Then
+            If Config.IsDemo And otType = MLP2ObjectTypes.Payment And UBound(ret) > 2 Then
                 ReDim Preserve ret(2)
             End If
             Return ret
@@ -262,7 +262,7 @@ Bail:
             Me.OpenSocket(NetworkRequestType.Recalc)
             Me.bw.Write(LoanID)
             If Me.br.ReadBoolean Then
-                CalculateLoan = Portfolio.CreateObjectInstance(Portfolio.MLP2ObjectTypes.Loan)
+                CalculateLoan = CreateObjectInstance(MLP2ObjectTypes.Loan)
                 CalculateLoan.ReadAll(Me.br, False)
             Else
                 Me.NetErr()
@@ -401,7 +401,7 @@ Bail:
             Dim lCnt As Integer = Me.br.ReadInt32
             Dim Ret As LoanObject() = New LoanObject(lCnt) {}
             For a As Integer = 0 To lCnt
-                Ret(a) = Portfolio.CreateObjectInstance(lType)
+                Ret(a) = CreateObjectInstance(lType)
                 Ret(a).ReadAll(Me.br, Not Config.NetworkOptimizeOverride)
             Next
             Return Ret

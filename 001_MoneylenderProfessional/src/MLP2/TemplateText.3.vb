@@ -12,7 +12,7 @@ Partial Public Module TemplateText
         ' Every later read of Balance, AmountDue, AmountPastDue, TotalDue and the fee totals
         ' depends on this running first. Moving it below any of those reads would put stale
         ' figures into the letter.
-        LoanCalculator.ComputeBalance(pkg)     'make sure balance is computed to the current day
+        LoanCalculator.ComputeBalance(pkg, False)     'make sure balance is computed to the current day
 
         'Loan Parameters
         TagValue("LoanAccountNumber") = ln("AccountNumber")
@@ -47,8 +47,7 @@ Partial Public Module TemplateText
         Dim regpmt As Double, duepayment As Double, diff As Double
         ' The regular payment is worked out as of the next payment date. The late fee, due
         ' principal, regular payment and amount-due tags below all use this one value.
-        regpmt = LoanCalculator.GetRegularPayment(ln("NextPayment"), ln("RegularPayment"), _
-            rates, , ln.LoanType, ln("CompoundFrequency"), ln("PaymentFrequency"), ln("CompoundWithPayment"))
+        regpmt = LoanCalculator.GetRegularPayment(ln("NextPayment"), ln("RegularPayment"), pkg.RegularPayments)
         ' A percent late fee is a share of the regular payment, not of the balance. For example,
         ' regpmt 500 and LateFee 5 give 25.00.
         If ln("LateFeeIsPercent") Then
@@ -67,8 +66,7 @@ Partial Public Module TemplateText
         TagValue("LoanDuePrincipal") = Config.CurrencyChar & FormatNumber(regpmt - diff, Config.CurrencyPrecision)
         ' In the Interest_Is_Amount_Due mode the stored RegularPayment is shown as it stands.
         ' Otherwise the computed regpmt is shown.
-        If LoanCalculator.GetLoanMode(ln("NextPayment"), ln("ForceIntOnly"), rates, _
-            ln.LoanType, ln("CompoundFrequency"), ln("PaymentFrequency"), regpmt, ln("CompoundWithPayment")) = LoanModes.Interest_Is_Amount_Due Then
+        If LoanCalculator.GetLoanMode(ln("NextPayment"), ln("ForceIntOnly"), pkg.RegularPayments) = LoanModes.Interest_Is_Amount_Due Then
             TagValue("LoanRegularPayment") = Config.CurrencyChar & FormatNumber(ln("RegularPayment"), Config.CurrencyPrecision)
         Else
             TagValue("LoanRegularPayment") = Config.CurrencyChar & FormatNumber(regpmt, Config.CurrencyPrecision)
@@ -118,8 +116,7 @@ Partial Public Module TemplateText
             TagValue("LoanNextPaymentNumber") = ln("NextPaymentNumber")
             ' The final payment date is derived from the payment count, the first payment date and
             ' the payment frequency. It is not read from a stored field.
-            TagValue("LoanFinalPaymentDate") = FormatDateTime(LoanCalculator.DueDate(ln("PaymentCount"), _
-                ln("FirstPayment"), ln("PaymentFrequency")), DateFormat.ShortDate)
+            TagValue("LoanFinalPaymentDate") = FormatDateTime(LoanCalculator.DueDate(ln("PaymentCount"), ln), DateFormat.ShortDate)
         End If
         TagValue("LoanMostRecentPaymentDate") = FormatDateTime(ln("MostRecentPayment"), DateFormat.ShortDate)
         TagValue("LoanMaturationDate") = FormatDateTime(ln("MaturationDate"), DateFormat.ShortDate)

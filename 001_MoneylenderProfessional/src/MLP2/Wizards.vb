@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms.Application
 
 Namespace MLP2
 Public Module Wizards

@@ -36,7 +36,7 @@ Namespace VersionAlpha1
                 ' The inner Trim strips padding from SplitDescription. The outer one drops the
                 ' trailing space when that description is empty, giving "<short date> - $25.00"
                 ' with no space at the end.
-                ret = Trim(FormatDateTime(Me("DateCharged"), DateFormat.ShortDate) & " - " & Config.CurrencyChar & FormatNumber(Me("Amount"), Config.CurrencyPrecision) & " " & Trim(Me("SplitDescription")))
+                ret = Trim(FormatDateTime(Me("DateCharged"), DateFormat.ShortDate) & " - " & MLP2.Config.CurrencyChar & FormatNumber(Me("Amount"), MLP2.Config.CurrencyPrecision) & " " & Trim(Me("SplitDescription")))
 
                 Return ret
             End Get

@@ -14,8 +14,8 @@ Namespace VersionAlpha1
             InitializeFields()
 
             'Initialize default value for M2 stuff
-            Me.Item("M2ConsumerTransactionType") = "1"
-            Me.Item("IsSSN") = True
+            Me.Value("M2ConsumerTransactionType") = "1"
+            Me.Value("IsSSN") = True
         End Sub
 
         Public Overrides Sub InitializeFields()

@@ -185,7 +185,7 @@ Public Class LoanField
                 ' Write always puts the month in bytes 0-1 and the day in bytes 2-3. When USDates
                 ' is off, the two pairs are swapped so the text is built day first. Seconds come
                 ' back as 00.
-                If Config.USDates Then
+                If MLP2.Config.USDates Then
                     objValue = CDate("#" & Chr(objValue(0)) & Chr(objValue(1)) & "/" & _
                                           Chr(objValue(2)) & Chr(objValue(3)) & "/" & _
                                           Chr(objValue(4)) & Chr(objValue(5)) & Chr(objValue(6)) & Chr(objValue(7)) & " " & _

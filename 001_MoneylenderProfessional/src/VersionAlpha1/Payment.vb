@@ -39,7 +39,7 @@ Namespace VersionAlpha1
                 ' Example: with CurrencyChar "$", CurrencyPrecision 2 and an Amount of 1234.5,
                 ' this gives "<short date> - $1,234.50". The date form and digit grouping follow
                 ' regional settings.
-                ret = FormatDateTime(Me("DateApplied"), DateFormat.ShortDate) & " - " & Config.CurrencyChar & FormatNumber(Me("Amount"), Config.CurrencyPrecision)
+                ret = FormatDateTime(Me("DateApplied"), DateFormat.ShortDate) & " - " & MLP2.Config.CurrencyChar & FormatNumber(Me("Amount"), MLP2.Config.CurrencyPrecision)
 
                 Return ret
             End Get

@@ -27,7 +27,7 @@ Namespace VersionAlpha1
 
                 ' The rate is shown as stored with only "%" appended. For example, 6.5 with a
                 ' RatePrecision of 3 gives "6.500%".
-                ret = FormatDateTime(Me("EffectiveDate"), DateFormat.ShortDate) & " - " & FormatNumber(Me("Rate"), Config.RatePrecision) & "%"
+                ret = FormatDateTime(Me("EffectiveDate"), DateFormat.ShortDate) & " - " & FormatNumber(Me("Rate"), MLP2.Config.RatePrecision) & "%"
 
                 Return ret
             End Get
