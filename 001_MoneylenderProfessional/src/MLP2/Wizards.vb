@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Excel = ExcelDataReader
+Imports System.Windows.Forms.Application
 
 Namespace MLP2
 Public Module Wizards
