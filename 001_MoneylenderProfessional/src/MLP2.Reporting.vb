@@ -92,7 +92,7 @@ Partial Public Module Reporting
                     Dim l As Loan = obl.Current
 
                     Dim Pyt() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, l.ObjectID)
-                    Dim LFees() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Fee, 2, l.ObjectID)
+                    Dim LFees() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.AdditionalFee, 2, l.ObjectID)
 
                     For xx = 0 To lngM
                         Dim d1, d2 As Date

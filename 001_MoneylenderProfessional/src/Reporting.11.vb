@@ -14,7 +14,7 @@ Partial Public Module Reporting
         Initialize("Verdana")
         If nvCurrentPage = 0 Then
             'Sort each portfolio
-            Dim lns() As LoanObject = pfl.SortRecords(MLP2ObjectTypes.Portfolio)
+            Dim lns() As LoanObject = pfl.SortRecords(MLP2ObjectTypes.Lender)
 
             z = UBound(lns) + 1
             ' One slot per lender plus a last slot for the portfolio total, which holds a single
@@ -61,7 +61,7 @@ Partial Public Module Reporting
                         ' in the last column.
                         lds(i).lt(Ln).Balance = lnTemp("Balance")
                         lds(i).lt(Ln).TotalPaid = lnTemp("AmountDue")
-                        Dim lnsInst() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.LoanInstructions, 1, lnTemp.ObjectID)
+                        Dim lnsInst() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.RegularPayment, 1, lnTemp.ObjectID)
                         Dim nActivePayment As Double = lnTemp("RegularPayment")
                         For q As Integer = 0 To UBound(lnsInst)
                             ' Each instruction effective on or before today replaces the payment,
@@ -237,7 +237,7 @@ Partial Public Module Reporting
                 nvCollection = i
                 Return True
             End If
-            CollectionsRecord(g, fMedium, fBMedium, Brushes.Black, lnsCollections(i), bwrsCollections(i), pfl.SortSubindexRecords(MLP2ObjectTypes.LoanInstructions, 1, lnsCollections(i).ObjectID))
+            CollectionsRecord(g, fMedium, fBMedium, Brushes.Black, lnsCollections(i), bwrsCollections(i), pfl.SortSubindexRecords(MLP2ObjectTypes.RegularPayment, 1, lnsCollections(i).ObjectID))
         Next
     End Function
     Private Sub CollectionsHeader(ByVal g As Graphics, ByVal f As Font, ByVal fb As Font, ByVal b As Brush)

@@ -167,7 +167,7 @@ Partial Public Module Reporting
             For m = 0 To UBound(lenders)
                 li(m) = New LenderInterest
                 li(m).LenderName = lenders(m).ToString
-                Dim loans() As ML.LoanObject = pfl.SortSubindexRecords(ML.MLP2ObjectTypes.Loan, ML.LoanIndices.Lender, lenders(m).ObjectID)
+                Dim loans() As ML.LoanObject = pfl.SortSubindexRecords(ML.MLP2ObjectTypes.Loan, 1, lenders(m).ObjectID)
                 Dim intz As Integer = loans.Length
                 ReDim li(m).intRecs(intz)
                 li(m).intRecs(intz) = New InterestAnalysisRecord

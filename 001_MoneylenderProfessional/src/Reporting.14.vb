@@ -73,7 +73,7 @@ Partial Public Module Reporting
 		' reuse lpd and the x/y resume point.
 		If nvCurrentPage = 0 Then
 
-			Dim lo() As LoanObject = pfl.SortRecords(MLP2ObjectTypes.ltLender)
+			Dim lo() As LoanObject = pfl.SortRecords(MLP2ObjectTypes.Lender)
 			z = lo.Length - 1
 
 			ReDim lpd(z)
@@ -81,7 +81,7 @@ Partial Public Module Reporting
 				lpd(Lndr) = New LenderPaymentDue
 				lpd(Lndr).LenderName = lo(Lndr).ToString
 
-				Dim bwrs() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.ltLoan, 1, lo(Lndr).ObjectID)
+				Dim bwrs() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Loan, 1, lo(Lndr).ObjectID)
 				Dim bwrCount As Integer = bwrs.Length
 
 				lpd(Lndr).Payments = New System.Collections.ArrayList

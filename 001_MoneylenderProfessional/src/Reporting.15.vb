@@ -91,7 +91,7 @@ Partial Public Module Reporting
         ' The lender table is built only on the first page; later pages reuse lds and resume from
         ' x and y.
         If nvCurrentPage = 0 Then
-            Dim ldr() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Lenders)
+            Dim ldr() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Lender)
             z = UBound(ldr) + 1
             ' One slot more than there are lenders; the last slot holds the portfolio total as a
             ' single row lt(0).
@@ -105,7 +105,7 @@ Partial Public Module Reporting
             For vz = 0 To UBound(ldr)
                 lds(vz) = New LenderData
                 lds(vz).LenderName = ldr(vz).ToString
-                Dim vl() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Loans, 1, ldr(vz).ObjectID)
+                Dim vl() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Loan, 1, ldr(vz).ObjectID)
                 ' Start with an empty array so UBound is -1 and the first open loan goes to index
                 ' 0.
                 ReDim lds(vz).lt(-1)
@@ -116,7 +116,7 @@ Partial Public Module Reporting
                         ReDim Preserve lds(vz).lt(vx)
                         lds(vz).lt(vx) = New LenderTotal
                         Dim vs() As MLP2.LoanObject =
-                                pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Fees,
+                                pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.AdditionalFee,
                                                         1, vr.ObjectID)
                         lds(vz).lt(vx).MonthString = vr("AccountNumber")
                         Dim d As MLP2.Borrower

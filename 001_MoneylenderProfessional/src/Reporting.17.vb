@@ -35,7 +35,7 @@ Partial Public Module Reporting
         ' further pages reuse lds, z, x and y from these module fields, so those must not be
         ' changed between pages.
         If nvCurrentPage = 0 Then
-            Dim LoanLenders() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.moLender)
+            Dim LoanLenders() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Lender)
             ' z is the lender count and also the index of the "Portfolio Total" entry, which sits
             ' after all the lenders.
             z = UBound(LoanLenders) + 1
@@ -69,11 +69,11 @@ Partial Public Module Reporting
                 lds(i).lt(ctMonths + 1).MonthString = "Lender Total"
             Next
 
-            Dim TotLoans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.moLoan)
+            Dim TotLoans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Loan)
             For iTotLoans As Integer = 0 To UBound(TotLoans)
                 'collect loan lenders and payments
-                Dim LoanLenders1() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.moLoanShare, 1, TotLoans(iTotLoans).ObjectID)
-                Dim Payments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.moPayment, 1, TotLoans(iTotLoans).ObjectID)
+                Dim LoanLenders1() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation2, 1, TotLoans(iTotLoans).ObjectID)
+                Dim Payments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, TotLoans(iTotLoans).ObjectID)
                 For ict As Integer = 0 To ctMonths
                     Dim lenderDtStart As Date = DateAdd(DateInterval.Month, ict, dtStart).Date
                     Dim lenderDtFinish As Date = DateAdd(DateInterval.Month, ict + 1, dtStart).Date
@@ -207,7 +207,7 @@ Partial Public Module Reporting
         ' As in the income analysis, figures are built only for the first page and later pages
         ' reuse lcf, z, x and y.
         If nvCurrentPage = 0 Then
-            Dim LoanLenders() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.moLender)
+            Dim LoanLenders() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Lender)
             z = UBound(LoanLenders) + 1
             ReDim lcf(z)
             Dim plenderIds(z) As Long
@@ -236,11 +236,11 @@ Partial Public Module Reporting
                 lcf(i).cft(ctMonths + 1).MonthString = "Lender Total"
             Next
 
-            Dim TotLoans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.moLoan)
+            Dim TotLoans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Loan)
             For iTotLoans As Integer = 0 To UBound(TotLoans)
                 'collect loan lenders and payments
-                Dim LoanLenders1() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.moLoanShare, 1, TotLoans(iTotLoans).ObjectID)
-                Dim Payments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.moPayment, 1, TotLoans(iTotLoans).ObjectID)
+                Dim LoanLenders1() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation2, 1, TotLoans(iTotLoans).ObjectID)
+                Dim Payments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, TotLoans(iTotLoans).ObjectID)
 
                 For ict As Integer = 0 To ctMonths
                     Dim lenderDtStart As Date = DateAdd(DateInterval.Month, ict, dtStart).Date

@@ -68,7 +68,7 @@ Partial Public Module Reporting
             '-- cycle through our loans
             For i = 0 To UBound(lo)
                 '-- get our list of lenders and payments
-                aLend = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderShare, 1, CLng(lo(i).ObjectID))
+                aLend = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation2, 1, CLng(lo(i).ObjectID))
                 ao = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, lo(i).ObjectID)
                 '-- get our borrower name
                 oBorrower = pfl.LoanObject(CLng(lo(i)("Borrower1")), MLP2.MLP2ObjectTypes.Borrower, True)

@@ -61,7 +61,7 @@ Partial Public Module Reporting
                 If lns1(i).Item("Closed") = MLP2.LoanClosedStatuses.Open Then
                     Dim pk As New MLP2.ComputePackage(pfl, lns1(i))
 
-                    Dim lt() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderTransaction, 1, lns1(i).ObjectID)
+                    Dim lt() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation2, 1, lns1(i).ObjectID)
 
                     Dim brw As MLP2.Borrower = pfl.LoanObject(lns1(i).Item("Borrower1"), MLP2.MLP2ObjectTypes.Borrower, True)
                     Dim nbn As String,

@@ -107,7 +107,7 @@ Partial Public Module Reporting
         ' Page and record counters are module-level and persist between calls. Only the first page
         ' loads and filters the loans; later pages resume at nvCurrentRecord.
         If nvCurrentPage < 1 Then
-            lns = pfl.SortRecords(MLP2.MLP2ObjectTypes.koLoan)
+            lns = pfl.SortRecords(MLP2.MLP2ObjectTypes.Loan)
 
             ' Declaring the bound as -1 gives an empty array with UBound -1. With no open loans
             ' the record loop never runs.

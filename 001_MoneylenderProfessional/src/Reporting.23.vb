@@ -27,7 +27,7 @@ Partial Public Module Reporting
     Public Function PaymentCounts(pmt As MLP2.Payment) As Boolean
         Dim pt As MLP2.PaymentTypes = CType(CByte(pmt("PrincipalOnly")), MLP2.PaymentTypes)
         Select Case pt
-            Case MLP2.PaymentTypes.FeeCharge, MLP2.PaymentTypes.LateFeeCharge, MLP2.PaymentTypes.Disbursement
+            Case MLP2.PaymentTypes.Amount_Due_Adjustment, MLP2.PaymentTypes.Interest_Adjustment, MLP2.PaymentTypes.Principal_Disbursal_Or_Adjustment
                 Return False
             Case Else
                 Return True

@@ -243,7 +243,7 @@ Public Class ComprehensiveRecordSet
         'Get the loan's rates, payments, regular payments and lenders
         Rates = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Rate, 1, ln.ObjectID)
         Payments = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, ln.ObjectID)
-        RegPmts = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LoanSchedule, 1, ln.ObjectID)
+        RegPmts = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID)
         Dim RawLenders() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation, 1, ln.ObjectID)
 
         'Populate the complete lenders array

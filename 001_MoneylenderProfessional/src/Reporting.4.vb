@@ -331,7 +331,7 @@ Partial Public Module Reporting
 
             ' The sort by ThirdPartyID then DateCharged lets the loop close a subtotal whenever
             ' the ID rises.
-            Dim pls() As LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.SplitPayment, 2, ln.ObjectID, "ThirdPartyID|DateCharged")
+            Dim pls() As LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.AdditionalFee, 2, ln.ObjectID, "ThirdPartyID|DateCharged")
             Dim nvTP As Long = -1
             Dim svTPName As String = ""
             Dim nvSubTotal As Double

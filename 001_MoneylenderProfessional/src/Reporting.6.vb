@@ -148,7 +148,7 @@ lblDrawPrincipalBalanceLedger:
         ' 0 to 2. Each lt array has one extra slot, nvMonths + 1, for the total.
         Dim nvMonths As Integer = DateDiff(DateInterval.Month, dtStart, dtFinish)
         If nvCurrentPage = 0 Then
-            Dim ll As MLP2.LoanObject() = pfl.SortRecords(MLP2.MLP2ObjectTypes.LenderData)
+            Dim ll As MLP2.LoanObject() = pfl.SortRecords(MLP2.MLP2ObjectTypes.Lender)
             'Create Income Analysis lenders array
             z = UBound(ll) + 1
             ' One slot per lender plus a last one for the portfolio total. z is that last index.

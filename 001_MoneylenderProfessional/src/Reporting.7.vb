@@ -63,7 +63,7 @@ Partial Public Module Reporting
                     End If
                     lds(a).lt(b).Balance = loa("Principal")
                     Dim dateFirstPayment As Date = loa("FirstPayment")
-                    Dim svSubIndex As MLP2.LoanObject() = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LoanPayment, 1, loa.ObjectID)
+                    Dim svSubIndex As MLP2.LoanObject() = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, loa.ObjectID)
 
                     For i = 0 To UBound(svSubIndex)
                         If svSubIndex(i)(svDateField).Date <= dtFinish.Date And PaymentCounts(CType(svSubIndex(i), MLP2.Payment)) And svSubIndex(i)("Amount") > 0 Then

@@ -183,7 +183,7 @@ Partial Public Module Reporting
                             End If
                         End If
 
-                        Dim subs() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Schedule, 1, ln.ObjectID)
+                        Dim subs() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, ln.ObjectID)
                         For k = 0 To UBound(subs)
                             If subs(k)("PrincipalOnly") = PaymentTypes.Principal_Disbursal_Or_Adjustment Then
                                 'Positive - Negative Principal Only AKA Debtor

@@ -96,8 +96,8 @@ Public Class frmAdditionalFee
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Dim t As New MLP2.ThirdParty(0, 0)
-        Dim result As MLP2.MLP2Results = MLP2.Wizards.ThirdPartyWizard(t, pfl)
-        If result = MLP2.MLP2Results.Success Then
+        Dim result As MLP2.WizardResponses = MLP2.Wizards.ThirdPartyWizard(t, pfl)
+        If result = MLP2.WizardResponses.Complete Then
             ThirdParty = t
             EnableForm()
         End If

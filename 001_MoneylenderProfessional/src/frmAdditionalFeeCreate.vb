@@ -71,7 +71,7 @@ Public Class frmAdditionalFeeCreate
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Dim t As New MLP2.ThirdParty(0, 0)
-        If MLP2.Wizards.ThirdPartyWizard(t, pfl) = MLP2.WizardResult.OK Then
+        If MLP2.Wizards.ThirdPartyWizard(t, pfl) = MLP2.WizardResponses.Complete Then
             Me.ThirdParty = t
         End If
         VerifyForm()

@@ -57,10 +57,10 @@ Public Class frmHistoricalTemplate
         TemplateText.ResetRecords()
 
         tmpl = CType(cmbTemplate.SelectedItem, Template)
-        ltSheets(0) = pfl.SortSubindexRecords(MLP2ObjectTypes.Setup, 1, tmpl.ObjectID)
-        ltSheets(1) = pfl.SortSubindexRecords(MLP2ObjectTypes.Header, 1, tmpl.ObjectID)
-        ltSheets(2) = pfl.SortSubindexRecords(MLP2ObjectTypes.Detail, 1, tmpl.ObjectID)
-        ltSheets(3) = pfl.SortSubindexRecords(MLP2ObjectTypes.Footer, 1, tmpl.ObjectID)
+        ltSheets(0) = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateTextBox, 1, tmpl.ObjectID)
+        ltSheets(1) = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateLongText, 1, tmpl.ObjectID)
+        ltSheets(2) = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateShape, 1, tmpl.ObjectID)
+        ltSheets(3) = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateImage, 1, tmpl.ObjectID)
 
         ' The upper bound is the sum of the four lengths minus one. Lengths 2, 3, 4 and 1 give
         ' 1+2+3+0+3 = 9, so ten slots. An empty list has UBound -1 and adds nothing.

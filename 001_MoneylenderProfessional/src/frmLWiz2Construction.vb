@@ -40,7 +40,7 @@ Public Class frmLWiz2Construction
     Private Sub btnBorrower1New_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrower1New.Click
         Dim br As New MLP2.Borrower(0, 0)
 
-        If MLP2.Wizards.BorrowerWizard(br, pfl) = MLP2.WizardResponses.OK Then
+        If MLP2.Wizards.BorrowerWizard(br, pfl) = MLP2.WizardResponses.Complete Then
             txtBorrower1.Text = br.ToString
             txtBorrower1.Tag = br
         End If

@@ -36,7 +36,7 @@ Public Class frmLWiz2Flexible
         Dim bo As Borrower
         ' This blank borrower is kept only if its wizard finishes.
         bo = New Borrower(0, 0)
-        If Wizards.BorrowerWizard(bo, Me.pfl) = WizardResponses.Finished Then
+        If Wizards.BorrowerWizard(bo, Me.pfl) = WizardResponses.Complete Then
             Me.txtBorrower1.Text = bo.ToString
             Me.txtBorrower1.Tag = bo
         End If

@@ -44,7 +44,7 @@ Public Class frmLWiz2Mortgage
 
         'open make new borrower wizard
         Dim b As New MLP2.Borrower(0, 0)
-        If MLP2.Wizards.BorrowerWizard(b, pfl) = MLP2.WizardResponses.Completed Then
+        If MLP2.Wizards.BorrowerWizard(b, pfl) = MLP2.WizardResponses.Complete Then
             txtBorrower1.Text = b.ToString
             txtBorrower1.Tag = b
         End If

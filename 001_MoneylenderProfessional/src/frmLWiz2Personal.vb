@@ -38,7 +38,7 @@ Public Class frmLWiz2Personal
     Private Sub btnBorrower1New_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBorrower1New.Click
         Dim newBwr As New Borrower(0, 0)
         Dim resp As WizardResponses = Wizards.BorrowerWizard(newBwr, pfl)
-        If resp = WizardResponses.Finished Then
+        If resp = WizardResponses.Complete Then
             txtBorrower1.Text = newBwr.ToString
             txtBorrower1.Tag = newBwr
         End If

@@ -76,19 +76,19 @@ Public Class frmLoanWizA2PrepaymentPenalty
 
     Private Sub cmbPartMethod_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPartMethod.SelectedIndexChanged
         Select Case cmbPartMethod.SelectedIndex()
-            Case MLP2.PrepaymentPenaltyTypes.Flat_Fee
+            Case MLP2.PrepaymentPenaltyTypes.Fixed_Cash_Amount
                 lblPartFore.Text = "Amount: " & MLP2.Config.CurrencyChar
                 nmPartVariable.DecimalPlaces = MLP2.Config.CurrencyPrecision
-            Case MLP2.PrepaymentPenaltyTypes.Per_diem_of_days_interest_accrued
+            Case MLP2.PrepaymentPenaltyTypes.Interest_for_X_Days
                 lblPartFore.Text = "Days of Interest:"
                 nmPartVariable.DecimalPlaces = 0
-            Case MLP2.PrepaymentPenaltyTypes.Interest_Cycles
+            Case MLP2.PrepaymentPenaltyTypes.Interest_for_X_Interest_Periods
                 lblPartFore.Text = "Interest Cycles:"
                 nmPartVariable.DecimalPlaces = 0
             Case MLP2.PrepaymentPenaltyTypes.Percent_of_Outstanding_Principal
                 lblPartFore.Text = "Percent:"
                 nmPartVariable.DecimalPlaces = 0
-            Case MLP2.PrepaymentPenaltyTypes.Percent_of_Original_Principal
+            Case MLP2.PrepaymentPenaltyTypes.Percent_of_Excess_Payments
                 lblPartFore.Text = "Percent:"
                 nmPartVariable.DecimalPlaces = 0
         End Select
@@ -98,19 +98,19 @@ Public Class frmLoanWizA2PrepaymentPenalty
         ' This is reset on every change so that leaving Rule of 78s enables the amount again.
         nmFullVariable.Enabled = chkFull.Checked()
         Select Case cmbFullMethod.SelectedIndex()
-            Case MLP2.PrepaymentPenaltyTypes.Flat_Fee
+            Case MLP2.PrepaymentPenaltyTypes.Fixed_Cash_Amount
                 lblFullFore.Text = "Amount: " & MLP2.Config.CurrencyChar
                 nmFullVariable.DecimalPlaces = MLP2.Config.CurrencyPrecision
-            Case MLP2.PrepaymentPenaltyTypes.Per_diem_of_days_interest_accrued
+            Case MLP2.PrepaymentPenaltyTypes.Interest_for_X_Days
                 lblFullFore.Text = "Days of Interest:"
                 nmFullVariable.DecimalPlaces = 0
-            Case MLP2.PrepaymentPenaltyTypes.Interest_Cycles
+            Case MLP2.PrepaymentPenaltyTypes.Interest_for_X_Interest_Periods
                 lblFullFore.Text = "Interest Cycles:"
                 nmFullVariable.DecimalPlaces = 0
             Case MLP2.PrepaymentPenaltyTypes.Percent_of_Outstanding_Principal
                 lblFullFore.Text = "Percent:"
                 nmFullVariable.DecimalPlaces = 0
-            Case MLP2.PrepaymentPenaltyTypes.Percent_of_Original_Principal
+            Case MLP2.PrepaymentPenaltyTypes.Percent_of_Excess_Payments
                 lblFullFore.Text = "Percent:"
                 nmFullVariable.DecimalPlaces = 0
             Case MLP2.PrepaymentPenaltyTypes.Rule_of_78s

@@ -202,7 +202,7 @@ Again:
         Dim brokenLoans(-1) As MLP2.LoanObject
         Dim loans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Loan)
         For i As Integer = 0 To loans.Length - 1
-            Dim loanlenders() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LoanLender, 1, loans(i).ObjectID)
+            Dim loanlenders() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation2, 1, loans(i).ObjectID)
             For j As Integer = 0 To loanlenders.Length - 1
                 ' A loan is broken when any of its lender links names a lender that the lookup
                 ' returns Nothing for.

@@ -435,7 +435,7 @@ Partial Public Class frmMain
                         Next
                         ProgressUpdate("Copying Extended Notes Records", CInt(0.4 * (i + 1) / (ub + 1)))
                         'Extended notes
-                        o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.ExtendedNote, 1, od)
+                        o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.ExtendedLoanNotes, 1, od)
                         For k As Integer = 0 To UBound(o)
                             ' Extended notes, payments, quick notes, rates and regular payments
                             ' only need their LoanID relinked. They hold no other reference that

@@ -154,7 +154,7 @@ Partial Public Class frmMain
                     Me.pfl.LoanObject(ob(n).ObjectID, ob(n).ObjectType, True) = ob(n)
                 Next
                 ob = Nothing
-                ob = Me.pfl.SortRecords(MLP2.MLP2ObjectTypes.ReaminingPrincipalPlusLoan)
+                ob = Me.pfl.SortRecords(MLP2.MLP2ObjectTypes.RegularPayment)
                 For n As Integer = 0 To UBound(ob)
                     ProgressUpdate("Upgrading Portfolio - Converting RP Loan Modes", (100 / (UBound(ob) + 1)) * (n + 1))
                     ob(n)("ForceIntOnly") = MLP2.LoanModes.Normal

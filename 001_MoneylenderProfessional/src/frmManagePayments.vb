@@ -75,7 +75,7 @@ Public Class frmManagePayments
             Me.lvPayments.Items.Clear() 'clear existing entries
             ' Only payments whose LoanID equals this loan's ObjectID are returned; an empty result
             ' leaves the list blank.
-            Dim pmtHdls() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, PaymentObjectProperties.LoanID, ln.ObjectID)
+            Dim pmtHdls() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, ln.ObjectID)
             For i As Integer = 0 To pmtHdls.GetUpperBound(0)
                 Dim lvItem As New ListViewItem
                 lvItem.Text = pmtHdls(i).ToString 'set the text to be shown
@@ -144,7 +144,7 @@ Public Class frmManagePayments
         'user clicks OK.  If the user clicks Cancel, then changes are not allowed (Function returns 'False').
         Dim wasSaved As Boolean = False
         Dim frm As New frmPayments
-        frm.RegularPayments = pfl.sortSubindexRecords(MLP2ObjectTypes.Regular_Payment, regularPaymentObjectProperties.loanId, ln.ObjectID)
+        frm.RegularPayments = pfl.sortSubindexRecords(MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID)
         frm.Loan = Me.ln
         frm.Payment = pmt
         frm.MinDate = ln("OpenDate")

@@ -147,13 +147,13 @@ Public Class frmPayments
         If dtApplied.Value.Date >= dtMin.Date And nmPayment.Value >= 0 Then
             btnOK.Enabled = True
             btnOK.Text = "Save"
-        ElseIf dtApplied.Value.Date >= dtMin.Date And cmbType.SelectedIndex = PaymentTypes.Adjust_Principal Then
+        ElseIf dtApplied.Value.Date >= dtMin.Date And cmbType.SelectedIndex = PaymentTypes.Principal_Disbursal_Or_Adjustment Then
             btnOK.Enabled = True
             btnOK.Text = "Adj Principal"
-        ElseIf dtApplied.Value.Date >= dtMin.Date And cmbType.SelectedIndex = PaymentTypes.Adjust_Amount_Due Then
+        ElseIf dtApplied.Value.Date >= dtMin.Date And cmbType.SelectedIndex = PaymentTypes.Amount_Due_Adjustment Then
             btnOK.Enabled = True
             btnOK.Text = "Adj Amt Due"
-        ElseIf dtApplied.Value.Date >= dtMin.Date And cmbType.SelectedIndex = PaymentTypes.Adjust_Remaining_Interest Then
+        ElseIf dtApplied.Value.Date >= dtMin.Date And cmbType.SelectedIndex = PaymentTypes.Interest_Adjustment Then
             btnOK.Enabled = True
             btnOK.Text = "Adj Interest"
         Else

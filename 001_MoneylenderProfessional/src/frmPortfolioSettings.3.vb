@@ -15,7 +15,7 @@ Partial Public Class frmPortfolioSettings
             cmb1098MortgageInsurance.Items.Add(infoOpt)
             ' Clearing and refilling the list drops any selection, so Header has to be set again
             ' afterwards for the saved account to show as selected.
-            For Each por As MLP2.LoanObject In pfl.SortRecords(MLP2.MLP2ObjectTypes.EscrowAccount)
+            For Each por As MLP2.LoanObject In pfl.SortRecords(MLP2.MLP2ObjectTypes.ThirdParty)
                 Dim nv As NameValue = New NameValue
                 nv.Name = por.ToString
                 nv.Val = por.ObjectID

@@ -73,11 +73,11 @@ Public Class frmPrintTemplate
 
         Dim tmp As Template = cmbTemplates.SelectedItem
 
-        Dim ob(4)() As LoanObject  'Contacts, loan recipients, other recipients, co-makers
-        ob(0) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.RecipientDefinition), 1, tmp.ObjectID)
-        ob(1) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.RecipientLink), 1, tmp.ObjectID)
-        ob(2) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.CoMakerLink), 1, tmp.ObjectID)
-        ob(3) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.ContactDefinition), 1, tmp.ObjectID)
+        Dim ob(4)() As LoanObject  'Text boxes, long texts, shapes, images
+        ob(0) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.TemplateTextBox), 1, tmp.ObjectID)
+        ob(1) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.TemplateLongText), 1, tmp.ObjectID)
+        ob(2) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.TemplateShape), 1, tmp.ObjectID)
+        ob(3) = pfl.SortSubindexRecords(CByte(MLP2ObjectTypes.TemplateImage), 1, tmp.ObjectID)
 
         'Package the results into one single array.
         ReDim ob(4)(UBound(ob(0)) + UBound(ob(1)) + UBound(ob(2)) + UBound(ob(3)) + 3)
@@ -251,10 +251,10 @@ Public Class frmPrintTemplate
                 If ln("NextPayment") >= dtStart.Value And ln("NextPayment") <= dtEnd.Value And _
                         ln("Closed") = LoanClosedStatuses.Open Then MeetsCriteria = True
             Case 4 'All due or late loans
-                If ln.Status <> LoanStatuses.Not_Due And ln("Closed") = LoanClosedStatuses.Open Then MeetsCriteria = True
+                If ln.Status <> LoanStatuses.Current And ln("Closed") = LoanClosedStatuses.Open Then MeetsCriteria = True
             Case 5 'All late loans
-                ' Only Due and Not_Due are excluded, so every other status counts as late.
-                If ln.Status <> LoanStatuses.Due And ln.Status <> LoanStatuses.Not_Due And _
+                ' Only Due and Current are excluded, so every other status counts as late.
+                If ln.Status <> LoanStatuses.Due And ln.Status <> LoanStatuses.Current And _
                             ln("Closed") = LoanClosedStatuses.Open Then
                     MeetsCriteria = True
                 End If

@@ -144,10 +144,10 @@ Public Class frmQuickNotes
             Dim nt As QuickNote = qd.QN
             Dim tmp As Template = qd.Temp
 
-            Dim lname1() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.LineGraphic, 1, tmp.ObjectID)
-            Dim lname2() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TextBox, 1, tmp.ObjectID)
-            Dim lname3() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.EllipseGraphic, 1, tmp.ObjectID)
-            Dim lname4() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.ReplacementField, 1, tmp.ObjectID)
+            Dim lname1() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateShape, 1, tmp.ObjectID)
+            Dim lname2() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateTextBox, 1, tmp.ObjectID)
+            Dim lname3() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateImage, 1, tmp.ObjectID)
+            Dim lname4() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateLongText, 1, tmp.ObjectID)
 
             For i As Integer = 0 To UBound(lname2)
                 If lname2(i)("Name") = "<Field1>" Then
@@ -271,10 +271,10 @@ Public Class frmQuickNotes
         Config.NetworkOptimizeOverride = True
         'read all objects
         TemplateText.ResetRecords()
-        Dim lname1() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.LineGraphic, 1, tmp.ObjectID)
-        Dim lname2() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TextBox, 1, tmp.ObjectID)
-        Dim lname3() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.EllipseGraphic, 1, tmp.ObjectID)
-        Dim lname4() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.ReplacementField, 1, tmp.ObjectID)
+        Dim lname1() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateShape, 1, tmp.ObjectID)
+        Dim lname2() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateTextBox, 1, tmp.ObjectID)
+        Dim lname3() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateImage, 1, tmp.ObjectID)
+        Dim lname4() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.TemplateLongText, 1, tmp.ObjectID)
         f(0) = lname1
         f(1) = lname2
         f(2) = lname3

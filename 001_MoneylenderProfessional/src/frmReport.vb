@@ -727,7 +727,7 @@ Public Class frmReport
     ''' regular payment of 500 with subs of 550 and 600 both effective before EndDate gives 600.
     ''' </summary>
     Private Function GetRegularPayment(ByVal ln As Loan, ByVal pfl As Portfolio) As Double
-        Dim paySubs() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.PaymentSub, PaymentSub.fi.ParentID, ln.ObjectID)
+        Dim paySubs() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID)
 
         ' With no subs, the loan's own RegularPayment is used unchanged.
         If paySubs.Length < 1 Then

@@ -294,7 +294,7 @@ Public Class frmReport1098
         If pfl.phHeader.Form1098MortgageInsuranceID > 0 Then
 
             If bMIPresent Then
-                Dim afx() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.Fee, 2, loan.ObjectID)
+                Dim afx() As LoanObject = pfl.SortSubindexRecords(MLP2ObjectTypes.AdditionalFee, 2, loan.ObjectID)
                 Dim nvChargeTotal As Double = 0
                 Dim nvInsuranceTotal As Double = 0
                 For Each af As AdditionalFee In afx
@@ -367,7 +367,7 @@ Public Class frmReport1098
             ' then run zero times.
             While i <= UBound(pmts(ln))
                 Dim nvPrPt As PaymentTypes = pmts(ln)(i)("PrincipalOnly")
-                If nvPrPt = PaymentTypes.MortgageInsurance OrElse nvPrPt = PaymentTypes.Scheduled OrElse nvPrPt = PaymentTypes.Transfer OrElse nvPrPt = PaymentTypes.Generic Then
+                If nvPrPt = PaymentTypes.Interest_Strict OrElse nvPrPt = PaymentTypes.Regular_Payment OrElse nvPrPt = PaymentTypes.Principal_Payment OrElse nvPrPt = PaymentTypes.Interest_Only_Payment Then
                     i += 1
                 Else
                     For x As Integer = i + 1 To UBound(pmts(ln))
@@ -382,7 +382,7 @@ Public Class frmReport1098
             If IsNothing(lndr(ln)) Then lndr(ln) = New Lender(0, 0)
             If IsNothing(bwrs(ln)) Then bwrs(ln) = New Borrower(0, 0)
 
-            la(ln) = pfl.SortSubindexRecords(MLP2ObjectTypes.Association, 1, lns(ln).ObjectID)
+            la(ln) = pfl.SortSubindexRecords(MLP2ObjectTypes.LenderAssociation2, 1, lns(ln).ObjectID)
             ReDim lndrs(ln)(UBound(la(ln)))
             For x As Integer = 0 To UBound(la(ln))
                 lndrs(ln)(x) = pfl.LoanObject(la(ln)(x)("LenderID"), MLP2ObjectTypes.Lender, True)

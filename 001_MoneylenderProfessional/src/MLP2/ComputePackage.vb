@@ -47,8 +47,8 @@ Public Class ComputePackage
 		Payments = Portfolio.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, ln.ObjectID, "DateApplied")
 		LateFees = Portfolio.SortSubindexRecords(MLP2ObjectTypes.LateFee, 1, ln.ObjectID, "EffectiveDate")
 		AdditionalFees = Portfolio.SortSubindexRecords(MLP2ObjectTypes.AdditionalFee, 2, ln.ObjectID, "DateCharged")
-		RegularPayments = Portfolio.SortSubindexRecords(MLP2ObjectTypes.RegularPaymentAmount, 1, ln.ObjectID, "EffectiveDate")
-		LenderAssociations = Portfolio.SortSubindexRecords(MLP2ObjectTypes.Funding, 1, ln.ObjectID)
+		RegularPayments = Portfolio.SortSubindexRecords(MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID, "EffectiveDate")
+		LenderAssociations = Portfolio.SortSubindexRecords(MLP2ObjectTypes.LenderAssociation2, 1, ln.ObjectID)
 		nvBalance(0) = ln("Principal")
 		nvBalance(1) = 0
 		nvInterest(0) = 0

@@ -775,7 +775,7 @@ Namespace MLP2
                 tc.SendBufferSize = 8000
                 tc.NoDelay = True
 
-                If packet = MLP2NetworkStatusCodes.Connected Then
+                If packet = NetworkRequestType.ConfirmPresence Then
                     bw.Write("MLP2_DranoVio")
                 End If
 
@@ -786,7 +786,7 @@ Namespace MLP2
                 Dim id As Byte = tbr.ReadByte()
                 addr = System.Net.IPAddress.Parse(tbr.ReadString())
 
-                If id = MLP2NetworkStatusCodes.regUser Then 'if id = 0 then this tells us to register a new user
+                If id = NetworkRequestType.Login Then 'if id = 0 then this tells us to register a new user
 
                     svuser = tbr.ReadString()
                     svpass = tbr.ReadString()
@@ -1040,7 +1040,7 @@ Namespace MLP2
 
         Public Overrides Function CalculateLoan(LoanID As Long) As Loan
             SyncLock Me
-                Dim lnres As LoanCalculationOutput
+                Dim lnres As ComputePackage
                 Dim ln As Loan
 
                 'calculate the loan

@@ -55,7 +55,7 @@ Public Module LoanCalculator
 
         Select Case pkg.DelayMode
 
-            Case DelayModes.Period_Immediate
+            Case DelayModes.After_Last_Payment
 
                 dtCur = Config.MinDate(DateAdd(DateInterval.Day, -Config.StatementDelay, Today), pkg.ln("MaturationDate"))
 
@@ -99,7 +99,7 @@ Public Module LoanCalculator
 
         ' Dispatches on loan type. Each walk posts period by period, in date order, the interest,
         ' dues, fees and payments that later steps rely on.
-        If CType(pkg.ln("LoanType"), LoanTypes) = LoanTypes.UpFront Then
+        If CType(pkg.ln("LoanType"), LoanTypes) = LoanTypes.Interest_Up_Front Then
 
             ComputeUpFront(pkg)
 
@@ -133,7 +133,7 @@ Public Module LoanCalculator
 
             End If
 
-            If CType(pkg.ln("LoanType"), LoanTypes) = LoanTypes.Dynamic Then
+            If CType(pkg.ln("LoanType"), LoanTypes) = LoanTypes.Variable Then
 
                 pkg.ln("AmountPastDue") = 0
 
@@ -556,7 +556,7 @@ Public Module LoanCalculator
     ''' </summary>
     Private Sub ComputeFlexible(pkg As ComputePackage)
 
-        If pkg.DelayMode = DelayModes.Period_Immediate Then
+        If pkg.DelayMode = DelayModes.After_Last_Payment Then
 
             ' The statement target for flexible loans is one payment cycle past the usual base.
             dtCur = AddACycle(Config.MinDate(DateAdd(DateInterval.Day, -Config.StatementDelay, Today), pkg.ln("MaturationDate")), pkg.ln)

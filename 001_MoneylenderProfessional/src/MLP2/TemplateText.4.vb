@@ -243,9 +243,9 @@ Partial Public Module TemplateText
         ' The voucher type chooses which field holds the document, and so which print handlers
         ' run.
         Select Case CType(tmp("VoucherType"), VoucherTypes)
-            Case VoucherTypes.None
+            Case VoucherTypes.Individual_Payments
                 pdVoucher = doc
-            Case VoucherTypes.Output, VoucherTypes.Receipt
+            Case VoucherTypes.Individual_Loans, VoucherTypes.QuickNote_Letterhead
                 pd = doc
         End Select
         If IsNothing(colRecords) Then

@@ -46,9 +46,9 @@ Partial Public Module TemplateText
             ' CurrentTemplate must be assigned before Doc is read. A voucher type other than the
             ' three listed returns Nothing.
             Select Case CType(CurrentTemplate("VoucherType"), VoucherTypes)
-                Case VoucherTypes.Voucher
+                Case VoucherTypes.Individual_Payments
                     Return pdVoucher
-                Case VoucherTypes.Statement, VoucherTypes.BlankDocument
+                Case VoucherTypes.Individual_Loans, VoucherTypes.QuickNote_Letterhead
                     Return pd
             End Select
             Return Nothing

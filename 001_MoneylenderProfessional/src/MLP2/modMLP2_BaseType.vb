@@ -88,6 +88,7 @@ Namespace MLP2
 		Late_150_Days
 		Late_180_Days
 		Severely_Late
+		FuturePayment	'Status history only: a due date not yet reached
 	End Enum
 	Public Enum PaymentTypes As Byte
 		Regular_Payment
