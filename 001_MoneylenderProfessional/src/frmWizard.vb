@@ -61,13 +61,13 @@ Public Class frmWizard
         End Set
     End Property
 
+    ''' <summary>Read from the button's Tag: Visible reads False until the form is shown.</summary>
     Private Function GetState(ByVal btn As Button) As ButtonEnableStates
-        If Not btn.Visible Then Return ButtonEnableStates.Hidden
-        If btn.Enabled Then Return ButtonEnableStates.Enabled
-        Return ButtonEnableStates.Disabled
+        Return If(IsNothing(btn.Tag), ButtonEnableStates.Enabled, CType(btn.Tag, ButtonEnableStates))
     End Function
 
     Private Sub SetState(ByVal btn As Button, ByVal state As ButtonEnableStates)
+        btn.Tag = state
         btn.Visible = state <> ButtonEnableStates.Hidden
         btn.Enabled = state = ButtonEnableStates.Enabled
     End Sub
