@@ -36,7 +36,7 @@ Partial Public Class frmMain
         StartAutoBackup()
         ' AppRun passes the portfolio as argument 1, quoted.
         Dim svArgs() As String = Environment.GetCommandLineArgs
-        If svArgs.Length > 1 AndAlso svArgs(1) <> "" Then
+        If svArgs.Length > 1 AndAlso File.Exists(svArgs(1).Trim(""""c)) Then
             ChangePortfolio(False, svArgs(1).Trim(""""c))
         ElseIf Config.AutoOpen AndAlso Config.LastCompany <> "" Then
             ' "ip|port" is a network portfolio; anything else is a file.

@@ -165,7 +165,6 @@ Public Module Config
             SyncLock oLock
                 If svCheckedKeys <> LicenseKey & "|" & HardwareKey Then
                     svCheckedKeys = LicenseKey & "|" & HardwareKey
-                    ' TODO(lead): needs the BelreRo ProjectReference in MoneylenderProfessional.vbproj back.
                     bLicensed = New BelreRo.Activate().cak(LicenseKey, HardwareKey)
                 End If
                 Return Not bLicensed

@@ -187,10 +187,10 @@ Public Class Loan
             ' Each read builds a new payment, prefilled to pay AmountDue against the NextPayment
             ' due date as received today.
             NewPayment = New Payment(0, 0)
-            NewPayment("LoanID") = Me.nvObjectID
-            NewPayment("Amount") = Me("AmountDue")
-            NewPayment("DateReceived") = Today()
-            NewPayment("DateApplied") = Me("NextPayment")
+            NewPayment.Item("LoanID") = Me.nvObjectID
+            NewPayment.Item("Amount") = Me("AmountDue")
+            NewPayment.Item("DateReceived") = Today()
+            NewPayment.Item("DateApplied") = Me("NextPayment")
         End Get
     End Property
     Public ReadOnly Property NewLateFee() As LateFee
@@ -198,9 +198,9 @@ Public Class Loan
             ' Each read builds a new late fee dated at the NextPayment due date. LateFeeIsPercent
             ' is carried over, so Amount may be a percentage rather than a sum.
             NewLateFee = New LateFee(0, 0)
-            NewLateFee("LoanID") = Me.nvObjectID
-            NewLateFee("Amount") = Me("LateFee")
-            NewLateFee("EffectiveDate") = Me("NextPayment")
+            NewLateFee.Item("LoanID") = Me.nvObjectID
+            NewLateFee.Item("Amount") = Me("LateFee")
+            NewLateFee.Item("EffectiveDate") = Me("NextPayment")
             NewLateFee.IsPercent = Me("LateFeeIsPercent")
         End Get
     End Property
@@ -208,15 +208,15 @@ Public Class Loan
         Get
             NewRate = New Rate(0, 0)
 
-            NewRate("LoanID") = Me.nvObjectID
+            NewRate.Item("LoanID") = Me.nvObjectID
             ' A new rate never takes effect before FirstInterest. With FirstInterest on Jun 1 and
             ' today May 10, the rate starts Jun 1. Once interest has begun, it starts today.
             If Today >= CDate(Me("FirstInterest")) Then
-                NewRate("EffectiveDate") = Today()
+                NewRate.Item("EffectiveDate") = Today()
             Else
-                NewRate("EffectiveDate") = Me("FirstInterest")
+                NewRate.Item("EffectiveDate") = Me("FirstInterest")
             End If
-            NewRate("Rate") = Me("InitialRate")
+            NewRate.Item("Rate") = Me("InitialRate")
 
         End Get
     End Property

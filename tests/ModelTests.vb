@@ -1,0 +1,181 @@
+Imports System.IO
+Imports NUnit.Framework
+Imports Moneylender_Professional
+Imports Moneylender_Professional.MLP2
+
+''' <summary>
+''' The model the jobs rest on: loan fields, the enum names shown in lists, a portfolio file with
+''' its password, the loan calculator and the template file format.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class ModelTests
+
+    ''' <summary>A 1,200 loan at 12 % a year, 12 monthly payments, opened 1 Jan 2025.</summary>
+    Public Shared Function SmallLoan(ByVal svAccount As String) As Loan
+        Dim ln As New Loan(0)
+        ln("AccountNumber") = svAccount
+        ln("LoanType") = LoanTypes.Fixed_Term
+        ln("Principal") = 1200
+        ln("InitialRate") = 12
+        ln("InterestType") = InterestTypes.Annual_Rate
+        ln("PaymentCount") = 12
+        ln("PaymentFrequency") = PaymentSchedules.Monthly
+        ln("CompoundFrequency") = PaymentSchedules.Monthly
+        ln("OpenDate") = #1/1/2025#
+        ln("FirstInterest") = #1/1/2025#
+        ln("FirstPayment") = #2/1/2025#
+        ln("MaturationDate") = #1/1/2026#
+        ln("RegularPayment") = 106.62
+        Return ln
+    End Function
+
+    Public Shared Function NewPayment(ByVal ln As Loan, ByVal nvAmount As Double, ByVal dtApplied As Date) As Payment
+        Dim pmt As Payment = ln.NewPayment
+        pmt("Amount") = nvAmount
+        pmt("DateApplied") = dtApplied
+        pmt("DateReceived") = dtApplied
+        pmt("PrincipalOnly") = PaymentTypes.Regular_Payment
+        Return pmt
+    End Function
+
+    ''' <summary>A new portfolio file in a fresh folder, open.</summary>
+    Public Shared Function NewPortfolio() As FilePortfolio
+        Dim pf As New FilePortfolio
+        pf.FileName = Path.Combine(TestSupport.NewFolder(), "Test.mlp")
+        Assert.That(pf.Open(), Iz.True)
+        Return pf
+    End Function
+
+    ''' <summary>
+    ''' A new portfolio with one lender, joined to a main window as the program joins them: the
+    ''' calculator saves through LoanCalculator.MainWindow.
+    ''' </summary>
+    Public Shared Function NewPortfolioWithLender(ByRef lnd As Lender) As FilePortfolio
+        Dim pf As FilePortfolio = NewPortfolio()
+        lnd = New Lender(0, 0)
+        lnd("Company") = "Len"
+        pf.LoanObject(0, MLP2ObjectTypes.Lender, True) = lnd
+        LoanCalculator.MainWindow = New frmMain With {.pfl = pf}
+        Return pf
+    End Function
+
+    <Test>
+    Public Sub LoanFieldsAreReadByNameAndIndexAndCloned()
+        Dim ln As Loan = SmallLoan("A1")
+        Assert.That(ln("Principal"), Iz.EqualTo(1200))
+        ' Fields are numbered from 1 in the order Loan declares them; AccountNumber is the 7th.
+        Assert.That(ln.Field(7).Name, Iz.EqualTo("AccountNumber"))
+        Assert.That(ln(7), Iz.EqualTo("A1"))
+        Dim cp As New Loan(0)
+        ln.Clone(cp)
+        Assert.That(cp("InitialRate"), Iz.EqualTo(12))
+        Assert.That(cp("OpenDate"), Iz.EqualTo(#1/1/2025#))
+    End Sub
+
+    <Test>
+    Public Sub EnumNamesRoundTripThroughTheShownNames()
+        For Each svName As String In Config.EnumNames(GetType(PaymentSchedules))
+            Assert.That(Config.EnumToName(CType(Config.NameToEnum(svName, GetType(PaymentSchedules)), PaymentSchedules)), Iz.EqualTo(svName))
+        Next
+        Assert.That(Config.EnumToName(AutoBackupSchedules.Ten_Minutes), Iz.EqualTo("Ten Minutes"))
+        Assert.That(CByte(Config.NameToEnum("Interest Up Front", GetType(LoanTypes))), Iz.EqualTo(4))
+    End Sub
+
+    <Test>
+    Public Sub PortfolioKeepsItsRecordsAcrossCloseAndReopenWithItsPassword()
+        Dim pf As FilePortfolio = NewPortfolio()
+        Dim ln As Loan = SmallLoan("A1")
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 106.62, #2/1/2025#)
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 106.62, #3/1/2025#)
+        pf.Password = "secret1"
+        pf.Close()
+
+        Dim pf2 As New FilePortfolio
+        pf2.FileName = pf.FileName
+        Dim bOpened As Boolean
+        Dim nvAsked As Integer = TestSupport.AnswerDialogs(Of frmPassword)(
+            Sub(f)
+                f.Password = "secret1"
+                f.DialogResult = DialogResult.OK
+            End Sub, Sub() bOpened = pf2.Open())
+        Assert.That(bOpened, Iz.True)
+        Assert.That(nvAsked, Iz.EqualTo(1))
+        Dim aLoans() As LoanObject = pf2.SortRecords(MLP2ObjectTypes.Loan)
+        Assert.That(aLoans.Length, Iz.EqualTo(1))
+        Assert.That(aLoans(0)("AccountNumber"), Iz.EqualTo("A1"))
+        Dim aPayments() As LoanObject = pf2.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, aLoans(0).ObjectID)
+        Assert.That(aPayments.Length, Iz.EqualTo(2))
+        Assert.That(aPayments(1)("DateApplied"), Iz.EqualTo(#3/1/2025#))
+        pf2.Close()
+    End Sub
+
+    <Test>
+    Public Sub PortfolioWithAWrongPasswordStaysClosed()
+        Dim pf As FilePortfolio = NewPortfolio()
+        pf.Password = "secret1"
+        pf.Close()
+
+        Dim pf2 As New FilePortfolio
+        pf2.FileName = pf.FileName
+        Dim bOpened As Boolean = True
+        ' A wrong password asks again; the user then gives up.
+        Dim nvTries As Integer = 0
+        Dim nvAsked As Integer = TestSupport.AnswerDialogs(Of frmPassword)(
+            Sub(f)
+                nvTries += 1
+                If nvTries = 1 Then
+                    f.Password = "wrong"
+                    f.DialogResult = DialogResult.OK
+                Else
+                    f.DialogResult = DialogResult.Cancel
+                End If
+            End Sub, Sub() bOpened = pf2.Open())
+        Assert.That(bOpened, Iz.False)
+        Assert.That(nvAsked, Iz.EqualTo(2))
+    End Sub
+
+    <Test>
+    Public Sub RegularPaymentFollowsTheAnnuityFormula()
+        ' 1200 * 0.01 * 1.01^12 / (1.01^12 - 1) = 106.6185 -> 106.62
+        Assert.That(LoanCalculator.ComputeRegularPayment(12, 1200, 12, PaymentSchedules.Monthly, PaymentSchedules.Monthly, InterestTypes.Annual_Rate), Iz.EqualTo(106.62))
+        ' Without interest the principal is split evenly.
+        Assert.That(LoanCalculator.ComputeRegularPayment(0, 1200, 12, PaymentSchedules.Monthly, PaymentSchedules.Monthly, InterestTypes.Annual_Rate), Iz.EqualTo(100))
+    End Sub
+
+    <Test>
+    Public Sub BalanceDropsByThePrincipalPartOfAPayment()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("B1")
+        ln("LenderID") = lnd.ObjectID
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 106.62, #2/1/2025#)
+        LoanCalculator.ComputeBalance(ln, pf, True)
+        ' January's interest is 1200 * 12% / 12 = 12.00; the rest, 94.62, repays principal.
+        Dim pmt As LoanObject = pf.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, ln.ObjectID)(0)
+        Assert.That(pmt("Interest"), Iz.EqualTo(12).Within(0.005))
+        Assert.That(pmt("Principal"), Iz.EqualTo(94.62).Within(0.005))
+        Dim lnSaved As LoanObject = pf.LoanObject(ln.ObjectID, MLP2ObjectTypes.Loan, False)
+        Assert.That(lnSaved("Balance"), Iz.EqualTo(1105.38).Within(0.005))
+        Assert.That(lnSaved("NextPayment"), Iz.EqualTo(#3/1/2025#))
+        pf.Close()
+    End Sub
+
+    <Test>
+    Public Sub AmortizationRepaysThePrincipalOverTheTerm()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("C1")
+        ln("LenderID") = lnd.ObjectID
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        Dim recs() As LoanCalculator.AmortizationOutputRecord = LoanCalculator.AmortizeToRecords(New ComputePackage(pf, ln))
+        ' The opening row, then 12 payments; each month's interest is 1% of the balance before it.
+        Assert.That(recs.Length, Iz.EqualTo(13))
+        Assert.That(recs(2).PaymentDate, Iz.EqualTo(#3/1/2025#))
+        Assert.That(recs(2).InterestThisPayment, Iz.EqualTo(11.05).Within(0.005))
+        Assert.That(recs(2).PrincipalThisPayment, Iz.EqualTo(95.57).Within(0.005))
+        Assert.That(recs(12).ResultingBalance, Iz.EqualTo(0).Within(0.005))
+        pf.Close()
+    End Sub
+End Class
