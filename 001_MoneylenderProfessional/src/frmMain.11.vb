@@ -174,6 +174,20 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Runs the activation wizard; only a licence that passes its check is kept, else the program
+    ''' stays a demo.
+    ''' </summary>
+    Private Sub mnuActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuActivate.Click
+        Dim actLicence As New BelreRo.Activate
+        If actLicence.Run(Config.Title) Then
+            Config.LicenseKey = actLicence.LicenseKey
+            Config.HardwareKey = actLicence.HardwareKey
+            Config.Write(False)
+        End If
+        ToggleEnabledItems()
+    End Sub
+
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub
