@@ -234,6 +234,16 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    Private Sub mnuCreateMetro2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCreateMetro2.Click
+        If Not Config.Metro2Enabled Then
+            MsgBox("Metro2 reporting is not enabled for this portfolio. Turn it on in Portfolio Settings first.", MsgBoxStyle.Information, "Create Metro2 Report")
+            Exit Sub
+        End If
+        Dim sfd As New SaveFileDialog
+        sfd.Filter = "Metro 2 Files (*.txt)|*.txt|All Files (*.*)|*.*"
+        If sfd.ShowDialog = DialogResult.OK Then Metro2.WriteReport(pfl, sfd.FileName)
+    End Sub
+
     Private Sub mnuImportMLP1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportMLP1.Click
         Dim ofd As New OpenFileDialog
         ofd.Filter = "ML&P v1.0 Portfolio (*.mlp)|*.mlp|All Files (*.*)|*.*"
