@@ -257,14 +257,15 @@ Partial Public Class frmMain
                             ' on the update-checking thread.
                             Invoke(dBackup, New Object() {"update", Nothing})
                         Else
-                            ' End stops the process at once after the restart helper is launched.
-                            Process.Start(Application.StartupPath & "\AppRun.exe")
-                            Me.Close()
+                            ' End stops the process at once after the restart helper is launched;
+                            ' Close runs on the form's thread first, so the settings are saved whole.
+                            Process.Start(Path.Combine(Application.StartupPath, "AppRun.exe"))
+                            Invoke(New MethodInvoker(AddressOf Close))
                             End
                         End If
                     Else
-                        Process.Start(Application.StartupPath & "\AppRun.exe")
-                        Me.Close()
+                        Process.Start(Path.Combine(Application.StartupPath, "AppRun.exe"))
+                        Invoke(New MethodInvoker(AddressOf Close))
                         End
                     End If
                 End If
