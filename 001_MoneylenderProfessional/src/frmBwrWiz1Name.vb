@@ -78,4 +78,9 @@ Public Class frmBwrWiz1Name
         ' SelectionLength.
         sender.SelectionLength = Len(sender.Text)
     End Sub
+
+    Private Sub LabelCompany_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelCompany.Enter
+        ' A label takes no input: focus goes on to the company box after it.
+        txtCompany.Focus()
+    End Sub
 End Class

@@ -67,7 +67,7 @@ Public Class frmInterest
             nvPmt("DateApplied") = dtTotal.Value
             nvPmt("PrincipalOnly") = PaymentTypes.Interest_Strict
             nf.Payment = nvPmt
-            nf.RegularPayments = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, .ObjectID)
+            nf.RegularPayments = pfl.SortSubindexRecords(MLP2ObjectTypes.RegularPayment, 1, .ObjectID)
             nf.Loan = ln
             nf.MinDate = CDate(.Item("OpenDate"))
             nf.CurrencyCharacter = Config.CurrencyChar

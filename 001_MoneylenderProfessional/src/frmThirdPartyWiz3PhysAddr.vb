@@ -47,4 +47,8 @@ Public Class frmThirdPartyWiz3PhysAddr
         txtCountry.Text = tp("MailingCountry")
         txtPostalCode.Text = tp("MailingPostalCode")
     End Sub
+
+    Private Sub txtAddress_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAddress.TextChanged, txtAddress2.TextChanged, txtCity.TextChanged, txtCountry.TextChanged, txtPostalCode.TextChanged, txtState.TextChanged
+        VerifyDialog()
+    End Sub
 End Class
