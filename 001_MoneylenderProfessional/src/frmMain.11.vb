@@ -286,8 +286,10 @@ Partial Public Class frmMain
         End If
         pfl.Locked(CurrentLoan.ObjectID, MLP2ObjectTypes.Loan) = True
         Dim ln As Loan = CurrentLoan
-        If Wizards.LoanWizard(ln, pfl, 0) = WizardResponses.Complete Then RedrawSelectedLoan()
+        Dim r As WizardResponses = Wizards.LoanWizard(ln, pfl, 0)
+        ' Unlocked before the redraw, so the row's lock column shows the loan free.
         pfl.Locked(ln.ObjectID, MLP2ObjectTypes.Loan) = False
+        If r = WizardResponses.Complete Then RedrawSelectedLoan()
     End Sub
 
     Public Sub mnuNewPayment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewPayment.Click, mnuC_NewPayment.Click
@@ -307,12 +309,14 @@ Partial Public Class frmMain
         frm.CurrencyCharacter = Config.CurrencyChar
         frm.Custom1 = pfl.CustomField(MLP2ObjectTypes.Payment, 1)
         frm.Custom2 = pfl.CustomField(MLP2ObjectTypes.Payment, 2)
-        If frm.ShowDialog = DialogResult.OK Then
+        Dim bSaved As Boolean = frm.ShowDialog = DialogResult.OK
+        If bSaved Then
             pfl.LoanObject(0, MLP2ObjectTypes.Payment, True) = frm.Payment
             LoanCalculator.ComputeBalance(ln, pfl, True)
-            RedrawSelectedLoan()
         End If
+        ' Unlocked before the redraw, so the row's lock column shows the loan free.
         pfl.Locked(ln.ObjectID, MLP2ObjectTypes.Loan) = False
+        If bSaved Then RedrawSelectedLoan()
     End Sub
 
     Public Sub mnuRecalculateLoan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRecaclulateLoan.Click, mnuC_RecalculateLoan.Click

@@ -66,6 +66,7 @@ Partial Public Class frmMain
 
                 'Recompute current loan
                 MLP2.LoanCalculator.ComputeBalance(CurrentLoan, pfl, True)
+                RedrawSelectedLoan()
             End If
         End With
 
@@ -135,6 +136,7 @@ Partial Public Class frmMain
             ' on OK.
             pfl.LoanObject(FAF.AdditionalFee.ObjectID, MLP2.MLP2ObjectTypes.AdditionalFee, True) = FAF.AdditionalFee
             pfl.CalculateLoan(CurrentLoan.ObjectID)
+            RedrawSelectedLoan()
         End If
 
         'Unlock loan
@@ -156,6 +158,7 @@ Partial Public Class frmMain
 
         'Recompute current loan
         pfl.CalculateLoan(CurrentLoan.ObjectID)
+        RedrawSelectedLoan()
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
@@ -503,6 +506,10 @@ Partial Public Class frmMain
                     ' The external file is closed only after every selected loan and its records
                     ' have been written.
                     FPFL.Close()
+                    ' Each insert above gave its object the external portfolio's ID, and those
+                    ' objects are this portfolio's cached records and listed loans: reload them.
+                    pfl.ClearCache()
+                    RefreshView()
                     Config.PlaySounds = s
                     If s Then Beep()
                     ProgressUpdate("Export Complete", 0)

@@ -387,6 +387,7 @@ Partial Public Class frmMain
         DisableHide(mnuManageFees, (bView And bEdit And bLoan), False)
         DisableHide(mnuChangeRegularPayment, (bView And bEdit And bLoan And Not fup), False)
         DisableHide(mnuManageRegularPayments, (bView And bEdit And bLoan And Not fup), False)
+        DisableHide(mnu_ln_LateFeeSettings, (bView And bEdit And bLoan), False)
         DisableHide(mnuChangeBorrowers, (bView And bEdit And bLoan), False)
         DisableHide(mnuChangeLender, (bView And bEdit And bLoan), False)
         DisableHide(mnuMultipleLenders, (bView And bEdit And bLoan), False)

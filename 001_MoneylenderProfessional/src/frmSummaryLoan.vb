@@ -45,7 +45,7 @@ Public Class frmSummaryLoan
                     ' Enum fields pass through CByte, so the stored value must fit in 0 to 255, or
                     ' OverflowException stops the fill.
                     AddItem("Loan Type", EnumToName(CType(CByte(lo("LoanType")), LoanTypes)))
-                    AddItem("Loan Status", EnumToName(CType(CByte(lo("LoanStatus")), LoanStatuses)))
+                    AddItem("Loan Status", EnumToName(CType(lo, Loan).Status))
                     ' CDate throws on a value it cannot convert, which aborts the fill at this
                     ' row. The same applies to every date row.
                     AddItem("Open Date", FormatDateTime(CDate(lo("OpenDate")), DateFormat.ShortDate))

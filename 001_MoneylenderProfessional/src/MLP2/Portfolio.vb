@@ -356,6 +356,8 @@ Public MustInherit Class Portfolio
         End Get
         Set(Value As LoanObject)
             handleLoanObject(ObjectID, ObjectType) = Value
+            ' A cached copy read earlier would otherwise be served stale after this write.
+            SetObj(Value.ObjectID, ObjectType, Value)
         End Set
     End Property
 
