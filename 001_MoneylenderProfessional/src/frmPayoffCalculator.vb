@@ -85,7 +85,7 @@ Public Class frmPayoffCalculator
         End If
 
         frmPayments.Payment = pmt
-        frmPayments.RegularPayments = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, ln.ObjectID)
+        frmPayments.RegularPayments = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID)
         frmPayments.Loan = ln
 
         If frmPayments.ShowDialog = DialogResult.OK Then
@@ -342,7 +342,7 @@ Public Class frmPayoffCalculator
         pmt.Item("DateApplied") = pkg.ln("NextPayment")
 
         frmPayments.Payment = pmt
-        frmPayments.RegularPayments = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, ln.ObjectID)
+        frmPayments.RegularPayments = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID)
         frmPayments.Loan = ln
 
         If frmPayments.ShowDialog = DialogResult.OK Then
