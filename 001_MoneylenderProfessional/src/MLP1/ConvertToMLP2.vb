@@ -287,8 +287,8 @@ Public Module ConvertToMLP2
                         End While
                     End While
                     MainWindow.ProgressUpdate("Import Complete", 100)
-                    MainWindow.Cursor = Cursors.Default
             End Select
+            MainWindow.Cursor = Cursors.Default
             MLP2.Config.PlaySounds = bolSound
             If MLP2.Config.PlaySounds Then MLP2.SoundClass.SaveBeep()
         End If

@@ -678,9 +678,10 @@ TryAgainImportDocument:
 
 Import:
         ' ImportPayments reads its column and mapping choices from the Config.IMPMT_* values, not
-        ' from the dialog.
-        ImportPayments(pfl, cnn.Tables(tbl), True)
-        System.Windows.Forms.MessageBox.Show("Import complete.")
+        ' from the dialog. Its log, rows that found no loan included, is shown at the end.
+        Dim txtLog As New TextBox With {.Multiline = True}
+        ImportPayments(pfl, cnn.Tables(tbl), True, txtLog)
+        System.Windows.Forms.MessageBox.Show(txtLog.Text)
 
         done = True
 ImportCancelled:
