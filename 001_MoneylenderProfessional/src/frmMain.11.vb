@@ -149,7 +149,7 @@ Partial Public Class frmMain
         End If
         ' Called with "update" before a restart: AppRun applies the downloaded update.
         If TypeOf sender Is String AndAlso CStr(sender) = "update" Then
-            Process.Start(Application.StartupPath & "\AppRun.exe")
+            Process.Start(Path.Combine(Application.StartupPath, "AppRun.exe"))
             Me.Close()
             End
         End If

@@ -7,7 +7,7 @@ Imports System.Threading
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub tmrAutoBackup_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrAutoBackup.Tick
+    Private Sub tmrAutoBackup_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrAutoBackup.Tick, mnuAutoBackupPortfolio.Click
         If pfl.IsNetwork Then
             pnlBackup.Text = "Network"
             ' The timer is stopped in the network, missing-folder and disabled cases, and nothing
@@ -27,9 +27,9 @@ Partial Public Class frmMain
                 Dim sBFile As String
                 ' A network portfolio has already left this handler, so the portfolio is read here
                 ' as a FilePortfolio.
-                Dim lLoc As Integer = InStrRev(DirectCast(pfl, FilePortfolio).FileName, "\") + 1
-                ' The portfolio name is the text between the last "\" and the last ".". For
-                ' example, "C:\Data\Book.mlp" gives "Book".
+                Dim lLoc As Integer = InStrRev(DirectCast(pfl, FilePortfolio).FileName, Path.DirectorySeparatorChar) + 1
+                ' The portfolio name is the text between the last directory separator and the last
+                ' ".". For example, "C:\Data\Book.mlp" gives "Book".
                 Dim sPortfolio As String = Mid(DirectCast(pfl, FilePortfolio).FileName, lLoc, (InStrRev(DirectCast(pfl, FilePortfolio).FileName, ".") - lLoc))
                 sFiles = Directory.GetFiles(Config.AutoBackupFile & "\", sPortfolio & " (" & "????-??-?? ??-??-??" & ").mlp")
                 Dim sFile As String
@@ -258,12 +258,12 @@ Partial Public Class frmMain
                             Invoke(dBackup, New Object() {"update", Nothing})
                         Else
                             ' End stops the process at once after the restart helper is launched.
-                            Process.Start(Application.StartupPath & "\AppRun.exe")
+                            Process.Start(Path.Combine(Application.StartupPath, "AppRun.exe"))
                             Me.Close()
                             End
                         End If
                     Else
-                        Process.Start(Application.StartupPath & "\AppRun.exe")
+                        Process.Start(Path.Combine(Application.StartupPath, "AppRun.exe"))
                         Me.Close()
                         End
                     End If

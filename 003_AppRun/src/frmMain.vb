@@ -79,7 +79,7 @@ Public Class frmMain
                     StartupFile = """" & StartupFile & """"
                 End If
 
-                System.Diagnostics.Process.Start(path & "\mlp.exe", StartupFile)
+                System.Diagnostics.Process.Start(System.IO.Path.Combine(path, "mlp.exe"), StartupFile)
 
             Catch ex As Exception
                 Thread.Sleep(1000)

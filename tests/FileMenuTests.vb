@@ -1,0 +1,157 @@
+Imports System.IO
+Imports System.Reflection
+Imports NUnit.Framework
+Imports Moneylender_Professional
+Imports Moneylender_Professional.MLP2
+
+''' <summary>
+''' The File menu's portfolio jobs, run through the main window's own handlers with their dialogs
+''' answered as a user would: Mono's file dialogs are forms too (CommonDialog+DialogForm).
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class FileMenuTests
+
+    Private f As frmMain
+
+    <SetUp>
+    Public Sub OpenMainWindow()
+        Config.DefaultOpenDirectory = TestSupport.NewFolder()
+        f = New frmMain
+        f.Show()
+    End Sub
+
+    <TearDown>
+    Public Sub CloseMainWindow()
+        Config.AutoBackup = False
+        f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs a frmMain handler; each dialog it opens is answered: a file dialog with svFile, a
+    ''' password prompt with svPassword (Nothing cancels it), anything else (settings, message) OK.
+    ''' </summary>
+    Private Sub Run(ByVal svHandler As String, Optional ByVal svFile As String = Nothing, Optional ByVal svPassword As String = Nothing)
+        TestSupport.AnswerDialogs(Of Form)(
+            Sub(d)
+                If d.GetType.Name = "DialogForm" Then
+                    d.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = svFile
+                    d.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                ElseIf TypeOf d Is frmPassword Then
+                    DirectCast(d, frmPassword).Password = svPassword
+                    d.DialogResult = If(svPassword Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                ElseIf TypeOf d Is frmChangePassword Then
+                    DirectCast(d, frmChangePassword).txtPassword.Text = svPassword
+                    DirectCast(d, frmChangePassword).txtPassword2.Text = svPassword
+                    DirectCast(d, frmChangePassword).btnOK.PerformClick()
+                ElseIf TypeOf d Is frmPortfolioSettings Then
+                    DirectCast(d, frmPortfolioSettings).btnOK.PerformClick()
+                Else
+                    d.DialogResult = DialogResult.OK
+                End If
+            End Sub,
+            Sub() GetType(frmMain).GetMethod(svHandler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {Nothing, EventArgs.Empty}))
+    End Sub
+
+    ''' <summary>A lender, a borrower and loan A1 with payments of 106.62 on 1 Feb and 1 Mar 2025.</summary>
+    Private Shared Sub AddLoanWithPayments(ByVal pf As Portfolio)
+        Dim lnd As New Lender(0, 0)
+        lnd("Company") = "Len"
+        pf.LoanObject(0, MLP2ObjectTypes.Lender, True) = lnd
+        Dim bwr As New Borrower(0, 0)
+        bwr("FirstName") = "Ann"
+        bwr("LastName") = "Bee"
+        pf.LoanObject(0, MLP2ObjectTypes.Borrower, True) = bwr
+        Dim ln As Loan = ModelTests.SmallLoan("A1")
+        ln("LenderID") = lnd.ObjectID
+        ln("Borrower1") = bwr.ObjectID
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = ModelTests.NewPayment(ln, 106.62, #2/1/2025#)
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = ModelTests.NewPayment(ln, 106.62, #3/1/2025#)
+    End Sub
+
+    Private Shared Function PaymentCount(ByVal pf As Portfolio) As Integer
+        Return pf.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, pf.SortRecords(MLP2ObjectTypes.Loan)(0).ObjectID).Length
+    End Function
+
+    ''' <summary>
+    ''' File > New Portfolio creates the file, Change Password and Close write it encrypted, and
+    ''' Open Portfolio brings its records back with that password; a cancelled password leaves
+    ''' no portfolio open.
+    ''' </summary>
+    <Test>
+    Public Sub NewPortfolioIsClosedAndReopenedWithItsPassword()
+        Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "New.mlp")
+        Run("mnuNewPortfolio_Click", svFile)
+        Assert.That(f.pfl.ConnectionState, Iz.EqualTo(ConnectionState.Open))
+        AddLoanWithPayments(f.pfl)
+        Run("mnuChangePassword_Click", svPassword:="pw1")
+        Run("mnuClosePortfolio_Click")
+        Assert.That(f.pfl, Iz.Null)
+        Assert.That(f.Text, Iz.EqualTo("Moneylender Professional"))
+        Assert.That(File.Exists(svFile), Iz.True)
+
+        Run("mnuOpenPortfolio_Click", svFile, Nothing)
+        Assert.That(f.pfl, Iz.Null)
+        Assert.That(f.lvLoans.Items.Count, Iz.EqualTo(0))
+
+        Run("mnuOpenPortfolio_Click", svFile, "pw1")
+        Assert.That(f.lvLoans.Items.Count, Iz.EqualTo(1))
+        Assert.That(f.lvLoans.Items(0).Text, Iz.EqualTo("A1"))
+        Assert.That(PaymentCount(f.pfl), Iz.EqualTo(2))
+    End Sub
+
+    ''' <summary>File > Backup Portfolio writes a copy that opens with the same records.</summary>
+    <Test>
+    Public Sub BackupCopyOpensWithTheSameRecords()
+        Dim svDir As String = TestSupport.NewFolder()
+        Run("mnuNewPortfolio_Click", Path.Combine(svDir, "Live.mlp"))
+        AddLoanWithPayments(f.pfl)
+        Run("mnuBackupPortfolio_Click", Path.Combine(svDir, "Copy.mlp"))
+
+        Dim pf As New FilePortfolio
+        pf.FileName = Path.Combine(svDir, "Copy.mlp")
+        Assert.That(pf.Open(), Iz.True)
+        Assert.That(pf.SortRecords(MLP2ObjectTypes.Loan)(0)("AccountNumber"), Iz.EqualTo("A1"))
+        Assert.That(PaymentCount(pf), Iz.EqualTo(2))
+        pf.Close()
+    End Sub
+
+    ''' <summary>
+    ''' An auto-backup tick writes a dated copy of the open portfolio and deletes the oldest
+    ''' copies so that only the set number remain.
+    ''' </summary>
+    <Test>
+    Public Sub AutoBackupKeepsOnlyTheSetNumberOfCopies()
+        ' The tick joins its folder and files with "\", as the program does when run (README).
+        Assume.That(Environment.GetEnvironmentVariable("MONO_IOMAP"), Iz.EqualTo("all"), "needs MONO_IOMAP=all")
+        Dim svDir As String = TestSupport.NewFolder()
+        Run("mnuNewPortfolio_Click", Path.Combine(TestSupport.NewFolder(), "Shop.mlp"))
+        For i As Integer = 1 To 3
+            File.WriteAllText(Path.Combine(svDir, "Shop (2020-01-0" & i & " 00-00-00).mlp"), "")
+        Next
+        Config.AutoBackup = True
+        Config.AutoBackupFile = svDir
+        Config.AutoBackupCopyCount = 2
+        Run("tmrAutoBackup_Tick")
+
+        Dim aFiles() As String = Directory.GetFiles(svDir, "Shop (*).mlp")
+        Array.Sort(aFiles)
+        Assert.That(aFiles.Length, Iz.EqualTo(2))
+        Assert.That(Path.GetFileName(aFiles(0)), Iz.EqualTo("Shop (2020-01-03 00-00-00).mlp"))
+        Assert.That(Path.GetFileName(aFiles(1)), Does.StartWith("Shop (" & Now.Year & "-"))
+    End Sub
+
+    ''' <summary>File > Export Payments writes one CSV row for each payment entered.</summary>
+    <Test>
+    Public Sub ExportPaymentsWritesThePaymentsEntered()
+        Dim svCsv As String = Path.Combine(TestSupport.NewFolder(), "pay.csv")
+        Run("mnuNewPortfolio_Click", Path.Combine(TestSupport.NewFolder(), "Pay.mlp"))
+        AddLoanWithPayments(f.pfl)
+        Run("mnuExportPayments_Click", svCsv)
+
+        Dim aLines() As String = File.ReadAllLines(svCsv)
+        Assert.That(aLines.Length, Iz.EqualTo(3))
+        Assert.That(aLines(1), Does.StartWith("""A1"",""Bee, Ann"",""Regular Payment"",106.62,"))
+        Assert.That(aLines(2), Does.Contain("""" & FormatDateTime(#3/1/2025#, DateFormat.ShortDate) & """"))
+    End Sub
+End Class
