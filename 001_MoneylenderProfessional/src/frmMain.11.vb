@@ -127,12 +127,22 @@ Partial Public Class frmMain
         Dim pf As Portfolio = pfl
         pfl = Nothing
         If pf.IsNetwork Then RemoveHandler DirectCast(pf, NetworkPortfolio).ConnectionAborted, AddressOf mnuClosePortfolio_Click
+        ' Raised by a lost connection, this runs inside the request that failed, after its message;
+        ' the command that made the request then ends at its next error, which is let go once.
+        If TypeOf sender Is NetworkPortfolio Then
+            AddHandler Application.ThreadException, AddressOf EndAbortedCommand
+            BeginInvoke(New MethodInvoker(Sub() RemoveHandler Application.ThreadException, AddressOf EndAbortedCommand))
+        End If
         pf.Close()
         niNetwork.Visible = False
         mnuNetworkPublish.Checked = False
         Text = "Moneylender Professional"
         StartAutoBackup()
         RefreshView()
+    End Sub
+
+    Private Sub EndAbortedCommand(ByVal sender As Object, ByVal e As ThreadExceptionEventArgs)
+        RemoveHandler Application.ThreadException, AddressOf EndAbortedCommand
     End Sub
 
     Public Sub mnuBackupPortfolio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBackupPortfolio.Click
