@@ -138,7 +138,6 @@ Partial Public Module Reporting
 
 			ReportHeader(g, svTitle, Nothing, Nothing, Nothing)
 
-			If z = 1 Then z = 0
 			For Lender As Integer = x To z
 				' Before a lender header, room is reserved for two lines (header plus at least one
 				' row) above the 100-unit bottom margin. Otherwise the header could end up alone
@@ -403,9 +402,6 @@ Partial Public Module Reporting
 
 			nvCursor += nvHeight
 			g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
-
-			' The running total is updated only when a row is actually drawn.
-			nvTotals(0) += pmt("Amount")
 		Else
 			Dim s As String = ""
 
@@ -418,6 +414,8 @@ Partial Public Module Reporting
 			sw.WriteLine(s)
 
 		End If
+		' The running total counts every row drawn or written.
+		nvTotals(0) += pmt("Amount")
 	End Sub
 	Private Sub ReceiptFooter(ByVal g As Graphics, ByVal f As Font, _
 	 ByVal b As Brush, ByVal nvTotals() As Double, Optional ByVal sw As StreamWriter = Nothing)

@@ -50,6 +50,7 @@ Partial Public Module Reporting
             For i As Integer = 0 To UBound(lds(z).lt)
                 lds(z).lt(i) = New LenderTotal
             Next
+            lds(z).lt(ctMonths + 1).MonthString = "Portfolio Total"
 
             For i As Integer = 0 To z - 1
                 lds(i) = New LenderData
@@ -115,6 +116,7 @@ Partial Public Module Reporting
                     lds(i).lt(ctMonths + 1).Principal += lds(i).lt(ict).Principal
                     lds(i).lt(ctMonths + 1).TotalPaid += lds(i).lt(ict).TotalPaid
 
+                    lds(z).lt(ict).MonthString = lds(i).lt(ict).MonthString
                     lds(z).lt(ict).Balance += lds(i).lt(ict).Balance
                     lds(z).lt(ict).Fees += lds(i).lt(ict).Fees
                     lds(z).lt(ict).Interest += lds(i).lt(ict).Interest
@@ -219,6 +221,7 @@ Partial Public Module Reporting
             For i As Integer = 0 To UBound(lcf(z).cft)
                 lcf(z).cft(i) = New CashFlowTotal
             Next
+            lcf(z).cft(ctMonths + 1).MonthString = "Portfolio Total"
 
             For i As Integer = 0 To z - 1
                 lcf(i) = New LenderCashFlow
@@ -301,6 +304,7 @@ Partial Public Module Reporting
                     lcf(i).cft(ctMonths + 1).PaidOut += lcf(i).cft(ict).PaidOut
                     lcf(i).cft(ctMonths + 1).Received += lcf(i).cft(ict).Received
 
+                    lcf(z).cft(ict).MonthString = lcf(i).cft(ict).MonthString
                     lcf(z).cft(ict).Fees += lcf(i).cft(ict).Fees
                     lcf(z).cft(ict).PaidOut += lcf(i).cft(ict).PaidOut
                     lcf(z).cft(ict).Received += lcf(i).cft(ict).Received

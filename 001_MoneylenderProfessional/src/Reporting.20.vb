@@ -39,7 +39,7 @@ Partial Public Module Reporting
 
             For i As Integer = 0 To flLoans.Length - 1
 
-                Dim slAssociations() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation, 1, flLoans(i).ObjectID)
+                Dim slAssociations() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation2, 1, flLoans(i).ObjectID)
                 Dim slPayments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, flLoans(i).ObjectID)
                 Dim borrower1 As MLP2.LoanObject = pfl.LoanObject(flLoans(i)("Borrower1"), MLP2.MLP2ObjectTypes.Borrower, True)
                 Dim asAccountNumber As String = flLoans(i)("AccountNumber")

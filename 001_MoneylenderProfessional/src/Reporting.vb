@@ -288,9 +288,9 @@ Partial Public Module Reporting
                         svStatus = "Severely Late"
                 End Select
                 ExportFile.WriteLine("""Status"",""" & svStatus & """")
-                ExportFile.WriteLine("""Amount Due""," & FormatNumber(ln("AmountDue"), Config.CurrencyPrecision))
-                ExportFile.WriteLine("""Regular Payment""," & FormatNumber(ln("RegularPayment"), Config.CurrencyPrecision))
-                ExportFile.WriteLine("""Current Balance""," & FormatNumber(ln("Balance"), Config.CurrencyPrecision))
+                ExportFile.WriteLine("""Amount Due""," & FormatNumber(ln("AmountDue"), Config.CurrencyPrecision, , , TriState.False))
+                ExportFile.WriteLine("""Regular Payment""," & FormatNumber(nvRegPmt, Config.CurrencyPrecision, , , TriState.False))
+                ExportFile.WriteLine("""Current Balance""," & FormatNumber(ln("Balance"), Config.CurrencyPrecision, , , TriState.False))
             End If
             ExportFile.WriteLine("""Report Date"",""" & FormatDateTime(Today, DateFormat.ShortDate) & """")
             ExportFile.WriteLine("""Beginning"",""" & FormatDateTime(dtStart, DateFormat.ShortDate) & """")

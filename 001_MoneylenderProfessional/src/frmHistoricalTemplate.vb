@@ -83,6 +83,10 @@ Public Class frmHistoricalTemplate
     End Function
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-
+        If cmbTemplate.SelectedItem IsNot Nothing AndAlso InitializePage() Then
+            Dim pDg As New PrintDialog
+            pDg.Document = TemplateText.Doc
+            If pDg.ShowDialog() = DialogResult.OK Then TemplateText.Doc.Print()
+        End If
     End Sub
 End Class

@@ -581,6 +581,7 @@ Partial Public Class frmMain
         If Not IsNothing(CurrentLoan) Then
             ' The historical template form receives the whole portfolio rather than the current
             ' loan.
+            TemplateText.MainWindow = Me
             Dim HST As New frmHistoricalTemplate(pfl)
             HST.Owner = Me
             HST.ShowDialog()

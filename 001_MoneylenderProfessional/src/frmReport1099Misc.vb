@@ -253,7 +253,7 @@ Public Class frmReport1099Misc
         lns = pfl.SortRecords(MLP2ObjectTypes.Loan)
         ReDim las(UBound(lns)), pmt(UBound(lns))
         For i As Integer = 0 To UBound(lns)
-            las(i) = pfl.SortSubindexRecords(MLP2ObjectTypes.LenderAssociation, 1, lns(i).ObjectID)
+            las(i) = pfl.SortSubindexRecords(MLP2ObjectTypes.LenderAssociation2, 1, lns(i).ObjectID)
             pmt(i) = pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, lns(i).ObjectID)
         Next
 

@@ -216,10 +216,8 @@ Partial Public Module TemplateText
         doc = New System.Drawing.Printing.PrintDocument
         ' With zero margins and OriginAtMargins set, drawing coordinates start at the page corner.
         doc.OriginAtMargins = True
-        doc.DefaultPageSettings.Margins.Top = 0
-        doc.DefaultPageSettings.Margins.Bottom = 0
-        doc.DefaultPageSettings.Margins.Left = 0
-        doc.DefaultPageSettings.Margins.Right = 0
+        ' Set as a whole: reading Margins needs an installed printer under Mono.
+        doc.DefaultPageSettings.Margins = New Printing.Margins(0, 0, 0, 0)
 
         Dim ps As Printing.PaperSize
         Select Case CType(tmp("PaperType"), PaperTypes)
@@ -294,6 +292,7 @@ Partial Public Module TemplateText
                         p = enP.Current
                         ln = pfl.LoanObject(p.ln.ObjectID, MLP2ObjectTypes.Loan, False)
                         pkg = New ComputePackage(pfl, ln)
+                        If p.pkg.bDateOverride Then pkg.OverrideDate = p.pkg.OverrideDate
                         bwr = p.bwr
                         fees = pkg.AdditionalFees
                         lndr = p.lndr
@@ -337,6 +336,7 @@ Partial Public Module TemplateText
             ln = pfl.LoanObject(p.ln.ObjectID, MLP2ObjectTypes.Loan, False)
 
             pkg = New ComputePackage(pfl, ln)
+            If p.pkg.bDateOverride Then pkg.OverrideDate = p.pkg.OverrideDate
             bwr = p.bwr
             fees = pkg.AdditionalFees
             lndr = p.lndr
@@ -439,7 +439,7 @@ Partial Public Module TemplateText
         Dim lgr As Boolean
         Dim r, rp, f, p As Double
         lgr = False
-        r = LoanCalculator.GetRate(dt, rate, rates, lgr)
+        r = LoanCalculator.GetRate(dt, rate, rates, lgr) * 100
         TagValue("LoanCurrentRate") = FormatNumber(r, Config.RatePrecision) & "%"
         rp = LoanCalculator.GetRegularPayment(dtCurrent, ln("RegularPayment"), regpmt)
         TagValue("LoanRegularPayment") = Config.CurrencyChar & FormatNumber(rp, Config.CurrencyPrecision)

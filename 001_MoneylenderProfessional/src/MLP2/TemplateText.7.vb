@@ -413,6 +413,7 @@ Public Class PrintRecord
     End Sub
     Public Sub New(pfl As Portfolio, ln As Loan, dtTarget As Date)
         Me.New(pfl, ln)
+        pkg.OverrideDate = dtTarget
         LoanCalculator.ComputeBalance(pkg, False)
     End Sub
     Public ReadOnly Property ln() As Loan
