@@ -52,10 +52,7 @@ Public Class frmWizard
     End Property
 
     ''' <summary>The wizard button that Enter presses.</summary>
-    Public Shadows Property AcceptButton() As WizardButtons
-        Get
-            Return CType(Array.IndexOf(New Button() {btnBack, btnNext, btnFinish, btnCancel}, MyBase.AcceptButton), WizardButtons)
-        End Get
+    Public Shadows WriteOnly Property AcceptButton() As WizardButtons
         Set(ByVal Value As WizardButtons)
             MyBase.AcceptButton = New Button() {btnBack, btnNext, btnFinish, btnCancel}(Value)
         End Set

@@ -29,13 +29,6 @@ Public Class Activate
         End Get
     End Property
 
-    ''' <summary>This computer's local key once MakeLocalKey has built it, else "".</summary>
-    Public ReadOnly Property LocalKey() As String
-        Get
-            Return svLocal
-        End Get
-    End Property
-
     ''' <summary>
     ''' Runs the wizard for svApplication. Returns True only when a licence was granted and
     ''' passed cak (LicenseKey and HardwareKey then hold it); False when the user leaves or runs
@@ -171,7 +164,7 @@ Public Class Activate
     ''' Builds the local key once, on frmCreateLocalKey's worker thread (lk). Returns False when
     ''' the user cancels before it is built.
     ''' </summary>
-    Public Function MakeLocalKey() As Boolean
+    Private Function MakeLocalKey() As Boolean
         If svLocal <> "" Then Return True
         frmKey = New frmCreateLocalKey
         frmKey.SetParent(Me)
