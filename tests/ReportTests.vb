@@ -532,4 +532,64 @@ Public Class ReportTests
         Assert.That(TemplateText.ReplaceTags(aBoxes(0)("Text")), Iz.EqualTo("Bal $1,034.81"))
         f.Close()
     End Sub
+
+    ''' <summary>
+    ''' Portfolio > Manage Templates: a template's image box (100,100 to 300,200; the designer's own
+    ''' image tool is hidden, so it comes with the template) is edited in its layout to hold a
+    ''' picture browsed for, red on its left half and blue on its right; the picture is kept in
+    ''' the portfolio file and, opened again, prints stretched over its box.
+    ''' </summary>
+    <Test>
+    Public Sub TemplateImageBoxTakesAPictureThatIsSavedAndPrinted()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim svBmp As String = Path.Combine(TestSupport.NewFolder(), "rb.bmp")
+        Using bmp As New Bitmap(60, 30)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.Blue)
+                g.FillRectangle(Brushes.Red, 0, 0, 30, 30)
+            End Using
+            bmp.Save(svBmp, Imaging.ImageFormat.Bmp)
+        End Using
+        Dim tmp As Template = NewTemplate(pf, "Pic", VoucherTypes.Individual_Loans, "")
+        Dim ti As New TemplateImage(0)
+        ti("TemplateID") = tmp.ObjectID : ti("Left") = 100 : ti("Top") = 100 : ti("Width") = 200 : ti("Height") = 100
+        pf.LoanObject(0, MLP2ObjectTypes.TemplateImage, True) = ti
+        Dim f As frmMain = MainWindowOn(pf, ln1)
+        Dim clrShown As Color
+        TestSupport.AnswerDialogs(Of frmManageTemplates)(
+            Sub(m)
+                m.lvTemplates.Items(0).Selected = True
+                TestSupport.AnswerDialogs(Of frmTemplateDesigner)(
+                    Sub(d)
+                        d.lvItems.Items.Cast(Of ListViewItem).First(Function(it) TypeOf it.Tag Is TemplateImage).Selected = True
+                        TestSupport.AnswerDialogs(Of frmEditTempObjImage)(
+                            Sub(o)
+                                Answering(svBmp, Sub() o.btnImage.PerformClick())
+                                clrShown = CType(o.pbImage.Image, Bitmap).GetPixel(10, 10)
+                                o.btnOK.PerformClick()
+                            End Sub,
+                            Sub() GetType(frmTemplateDesigner).GetMethod("EditSelected", BF).Invoke(d, {d.lvItems, EventArgs.Empty}))
+                        d.DialogResult = DialogResult.OK
+                    End Sub, Sub() m.btnEditLayout.PerformClick())
+                m.DialogResult = DialogResult.OK
+            End Sub, Sub() GetType(frmMain).GetMethod("mnuManageTemplates_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        f.Close()
+        Assert.That(clrShown.ToArgb, Iz.EqualTo(Color.Red.ToArgb))
+
+        Dim pf2 As New FilePortfolio With {.FileName = pf.FileName}
+        Assert.That(pf2.Open(), Iz.True)
+        Dim aImages() As LoanObject = pf2.SortSubindexRecords(MLP2ObjectTypes.TemplateImage, 1, tmp.ObjectID)
+        Assert.That(aImages.Length, Iz.EqualTo(1))
+        Dim ln As Loan = pf2.SortRecords(MLP2ObjectTypes.Loan)(0)
+        Dim f2 As frmMain = MainWindowOn(pf2, ln)
+        TemplateText.MainWindow = f2
+        TemplateText.ResetRecords()
+        TemplateText.AddRecord(New PrintRecord(pf2, ln))
+        Assert.That(TemplateText.InitializePrinting(pf2.SortRecords(MLP2ObjectTypes.Template)(0), aImages), Iz.True)
+        Dim page As Bitmap = Pages(TemplateText.Doc).Single
+        f2.Close()
+        Assert.That({page.GetPixel(150, 150).ToArgb, page.GetPixel(250, 150).ToArgb, page.GetPixel(350, 150).ToArgb},
+                    Iz.EqualTo({Color.Red.ToArgb, Color.Blue.ToArgb, Color.White.ToArgb}))
+    End Sub
 End Class

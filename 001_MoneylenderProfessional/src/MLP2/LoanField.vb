@@ -311,7 +311,7 @@ Public Class LoanField
                 bw.Write(byBuffer)
             Case MLP2BaseDataTypes.DoubleDataType
                 bw.Write(CDbl(Me.objValue))
-            Case MLP2BaseDataTypes.ImageType
+            Case MLP2BaseDataTypes.ImageType, MLP2BaseDataTypes.GrayscaleImageType
                 CType(Me.objValue, SimpleImage).Write(bw, bOptimize)
             Case MLP2BaseDataTypes.IntegerDataType
                 bw.Write(CInt(Me.objValue))

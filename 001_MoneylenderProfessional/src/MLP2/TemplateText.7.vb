@@ -255,9 +255,9 @@ Public Class SimpleImage
     Public Sub Read(br As BinaryReader, bOptimize As Boolean)
         PhysicalSize = New Size(br.ReadInt32, br.ReadInt32)
         ImageSize = New Size(br.ReadInt32, br.ReadInt32)
-        ReDim file(PhysicalSize.Width * PhysicalSize.Height)
+        file = {}
         If Not bOptimize Then
-            file = br.ReadBytes(PhysicalSize.Width * PhysicalSize.Height)
+            file = br.ReadBytes(Length - 16)
         End If
         BaseImage = Nothing
     End Sub
@@ -267,20 +267,35 @@ Public Class SimpleImage
         bw.Write(ImageSize.Width)
         bw.Write(ImageSize.Height)
         If Not bOptimize Then
-            Dim temparray(PhysicalSize.Width * PhysicalSize.Height - 1) As Byte
+            Dim temparray(Length - 17) As Byte
+            ' Bytes past the picture are written as 255, which reads back as white.
+            For i As Integer = 0 To temparray.Length - 1
+                temparray(i) = If(i < file.Length, file(i), CByte(255))
+            Next
             bw.Write(temparray)
 
         End If
     End Sub
     Public Sub FromFile(svFile As String)
-
+        Using bmp As New Bitmap(svFile)
+            FromImage(bmp)
+        End Using
     End Sub
+    ''' <summary>
+    ''' Scales the picture to fit the physical size, keeping its proportions, and stores it.
+    ''' </summary>
     Public Sub FromImage(img As Bitmap)
-
+        Dim nvScale As Double = Math.Min(PhysicalSize.Width / img.Width, PhysicalSize.Height / img.Height)
+        ImageSize = New Size(Math.Max(1, CInt(img.Width * nvScale)), Math.Max(1, CInt(img.Height * nvScale)))
+        BaseImage = New Bitmap(img, ImageSize)
+        InitializeFile()
+        ' Picture is decoded again from the stored bytes, so it shows what is kept.
+        BaseImage = Nothing
     End Sub
     Public ReadOnly Property Picture() As Image
         Get
-            Return (New Bitmap(10, 10))
+            If BaseImage Is Nothing Then InitializeImage()
+            Return BaseImage
         End Get
     End Property
     ''' <summary>
@@ -312,8 +327,28 @@ Public Class SimpleImage
         x = c.R / CLRMULT : y = c.G / CLRMULT : z = c.B / CLRMULT
         ColorToByte = x * 36 + y * 6 + z
     End Function
+    ''' <summary>
+    ''' Fills file from BaseImage, one byte per pixel, column by column.
+    ''' </summary>
+    Protected Overridable Sub InitializeFile()
+        ReDim file(ImageSize.Width * ImageSize.Height - 1)
+        For x As Integer = 0 To ImageSize.Width - 1
+            For y As Integer = 0 To ImageSize.Height - 1
+                file(x * ImageSize.Height + y) = ColorToByte(BaseImage.GetPixel(x, y))
+            Next
+        Next
+    End Sub
+    ''' <summary>
+    ''' Builds BaseImage from file; a pixel with no stored byte is white.
+    ''' </summary>
     Protected Overridable Sub InitializeImage()
-
+        BaseImage = New Bitmap(ImageSize.Width, ImageSize.Height)
+        For x As Integer = 0 To ImageSize.Width - 1
+            For y As Integer = 0 To ImageSize.Height - 1
+                Dim i As Integer = x * ImageSize.Height + y
+                BaseImage.SetPixel(x, y, ByteToColor(If(i < file.Length, file(i), CByte(255))))
+            Next
+        Next
     End Sub
 End Class
 Public Class GrayscaleImage : Inherits SimpleImage
@@ -325,13 +360,39 @@ Public Class GrayscaleImage : Inherits SimpleImage
         Get
             ' Pixels are packed four to a byte along the height. For example, a height of 10 needs
             ' 3 bytes per column.
-            Return 4 * 4 + (PhysicalSize.Width * Math.Ceiling(PhysicalSize.Height / 4) - 1)
+            Return 4 * 4 + PhysicalSize.Width * Math.Ceiling(PhysicalSize.Height / 4)
         End Get
     End Property
 
+    ''' <summary>
+    ''' Column by column, each byte holds four pixels going down; rows past the height are white.
+    ''' </summary>
+    Protected Overrides Sub InitializeFile()
+        Dim nvRows As Integer = Math.Ceiling(ImageSize.Height / 4)
+        Dim bools(3)() As Boolean
+        ReDim file(ImageSize.Width * nvRows - 1)
+        For x As Integer = 0 To ImageSize.Width - 1
+            For r As Integer = 0 To nvRows - 1
+                For i As Integer = 0 To 3
+                    bools(i) = If(r * 4 + i < ImageSize.Height, ColorToBools(BaseImage.GetPixel(x, r * 4 + i)), {True, True})
+                Next
+                file(x * nvRows + r) = BoolsToByte(bools(0), bools(1), bools(2), bools(3))
+            Next
+        Next
+    End Sub
+
     Protected Overrides Sub InitializeImage()
-
-
+        Dim nvRows As Integer = Math.Ceiling(ImageSize.Height / 4)
+        BaseImage = New Bitmap(ImageSize.Width, ImageSize.Height)
+        For x As Integer = 0 To ImageSize.Width - 1
+            For r As Integer = 0 To nvRows - 1
+                Dim n As Integer = x * nvRows + r
+                Dim colors() As Color = ByteToColors(If(n < file.Length, file(n), CByte(255)))
+                For i As Integer = 0 To Math.Min(3, ImageSize.Height - r * 4 - 1)
+                    BaseImage.SetPixel(x, r * 4 + i, colors(i))
+                Next
+            Next
+        Next
     End Sub
     Private Function ByteToColors(by As Byte) As Color()
         Dim colors(3) As Color
