@@ -534,6 +534,44 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' Portfolio > Manage Templates > Import Templates first lists the default templates shipped
+    ''' beside mlp.exe (sizes in inches); the checked statement comes in with its boxes and prints
+    ''' loan A1's figures.
+    ''' </summary>
+    <Test>
+    Public Sub ImportTemplatesBringsInTheShippedDefaults()
+        ' The test host is not mlp.exe, so the setting points at a copy of the shipped file.
+        Config.DefaultTemplateFile = Path.Combine(TestSupport.NewFolder(), "Templates.mlp")
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "Templates.mlp"), Config.DefaultTemplateFile)
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim f As frmMain = MainWindowOn(pf, ln1)
+        Dim asListed() As String = Nothing
+        TestSupport.AnswerDialogs(Of frmManageTemplates)(
+            Sub(m)
+                TestSupport.AnswerDialogs(Of frmExternalTemplates)(
+                    Sub(x)
+                        asListed = x.lvTemplates.Items.Cast(Of ListViewItem).Select(Function(it) it.Text & " " & it.SubItems(1).Text).ToArray
+                        x.lvTemplates.Items(0).Checked = True
+                        x.btnImport.PerformClick()
+                    End Sub, Sub() m.btnImport.PerformClick())
+                m.DialogResult = DialogResult.OK
+            End Sub, Sub() GetType(frmMain).GetMethod("mnuManageTemplates_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        ' The demo shortens the titles to three letters.
+        Assert.That(asListed, Iz.EqualTo({"Loa 8.50"" x 11.00""", "Pay 8.50"" x 3.50""", "Qui 8.50"" x 11.00"""}))
+        Dim tmp As Template = pf.SortRecords(MLP2ObjectTypes.Template).Single
+        Dim aBoxes() As LoanObject = pf.SortSubindexRecords(MLP2ObjectTypes.TemplateTextBox, 1, tmp.ObjectID)
+        Assert.That(aBoxes.Length, Iz.EqualTo(3))
+        TemplateText.ResetRecords()
+        TemplateText.AddRecord(New PrintRecord(pf, ln1))
+        Assert.That(TemplateText.InitializePrinting(tmp, aBoxes), Iz.True)
+        Assert.That(Pages(TemplateText.Doc).Count, Iz.EqualTo(1))
+        Dim svLoanBox As String = aBoxes.Select(Function(b) CStr(b("Text"))).Single(Function(t) t.Contains("<LoanBalance>"))
+        Assert.That(TemplateText.ReplaceTags(svLoanBox), Does.Contain("Account: A1").And.Contain("Balance: $1,034.81"))
+        f.Close()
+    End Sub
+
+    ''' <summary>
     ''' Portfolio > Manage Templates: a template's image box (100,100 to 300,200; the designer's own
     ''' image tool is hidden, so it comes with the template) is edited in its layout to hold a
     ''' picture browsed for, red on its left half and blue on its right; the picture is kept in

@@ -33,7 +33,7 @@ Public Class frmExternalTemplates
                     For i As Integer = 0 To UBound(lo)
                         Dim lvi As New ListViewItem(lo(i).ToString)
                         ' Page size reads, for example, 8.50" x 11.00".
-                        lvi.SubItems.Add(lo(i)("PageWidth") & """" & " x " & lo(i)("PageHeight") & """")
+                        lvi.SubItems.Add(FormatNumber(lo(i)("PageWidth") / 100, 2) & """" & " x " & FormatNumber(lo(i)("PageHeight") / 100, 2) & """")
                         lvi.SubItems.Add(lo(i)("Description"))
                         ' The tag keeps the ObjectID so a checked row maps back to its record.
                         lvi.Tag = lo(i).ObjectID
@@ -51,7 +51,7 @@ Public Class frmExternalTemplates
                 Dim lo As MLP2.LoanObject() = tf.DataObjects(MLP2.MLP2ObjectTypes.Template)
                 For i As Integer = 0 To UBound(lo)
                     Dim lvi As New ListViewItem(lo(i).ToString)
-                    lvi.SubItems.Add(lo(i)("PageWidth") & """" & " x " & lo(i)("PageHeight") & """")
+                    lvi.SubItems.Add(FormatNumber(lo(i)("PageWidth") / 100, 2) & """" & " x " & FormatNumber(lo(i)("PageHeight") / 100, 2) & """")
                     lvi.SubItems.Add(lo(i)("Description"))
                     lvi.Tag = lo(i).ObjectID
                     lvTemplates.Items.Add(lvi)

@@ -48,7 +48,7 @@ Public Module Config
     Public AutoBackupSchedule As AutoBackupSchedules = AutoBackupSchedules.One_Hour
     Public AutoBackupCopyCount As Integer = 5
     Public DefaultOpenDirectory As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Moneylender Professional")
-    Public DefaultTemplateFile As String = Path.Combine(Application.StartupPath, "Templates.mlt")
+    Public DefaultTemplateFile As String = Path.Combine(Application.StartupPath, "Templates.mlp")
     Public LastCompany As String = ""
     Public LastWindowState As FormWindowState = FormWindowState.Normal
     Public LicenseKey As String = ""
