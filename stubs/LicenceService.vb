@@ -53,7 +53,6 @@ Namespace GardeDor
 
         Public Sub CreateAccount(ByVal usr As UserAccount)
             dAccounts(LCase(usr.Email)) = usr
-            If Not dLicenses.ContainsKey(LCase(usr.Email)) Then dLicenses(LCase(usr.Email)) = 0
         End Sub
 
         ''' <summary>

@@ -4,13 +4,11 @@
 ''' </summary>
 Public Class frmImportPayment2
 
-    Private pfl As MLP2.Portfolio
     Private dsConn As DataSet
 
     Public Sub New(ByVal pfl As MLP2.Portfolio)
         MyBase.New()
         InitializeComponent()
-        Me.pfl = pfl
     End Sub
 
     ''' <summary>

@@ -31,21 +31,21 @@ Public Class frmImportPayment3
     ''' follow. cmbNotes and cmbMap2 start with "(None)", stored as -1.
     ''' </summary>
     Private Sub frmImportPayment3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim nvApplied As Integer = Val(CStr(MLP2.Config.IMPMT_Applied))
+        Dim nvApplied As Integer = MLP2.Config.IMPMT_Applied
 
         chkHeaders.Checked = MLP2.Config.IMPMT_Headers
         ' Choosing the mode fills the lists through its handler.
-        cmbMapping.SelectedIndex = Math.Max(0, cmbMapping.Items.IndexOf(CStr(MLP2.Config.IMPMT_Mapping)))
+        cmbMapping.SelectedIndex = Math.Max(0, cmbMapping.Items.IndexOf(MLP2.Config.IMPMT_Mapping))
         If cmbMapping.SelectedIndex = 2 Then
-            SelectIndex(cmbMap1, cmbMap1.Items.IndexOf(CStr(MLP2.Config.IMPMT_Map1)))
+            SelectIndex(cmbMap1, cmbMap1.Items.IndexOf(MLP2.Config.IMPMT_Map1))
         Else
-            SelectIndex(cmbMap1, Val(CStr(MLP2.Config.IMPMT_Map1)))
+            SelectIndex(cmbMap1, Val(MLP2.Config.IMPMT_Map1))
         End If
-        SelectIndex(cmbMap2, Val(CStr(MLP2.Config.IMPMT_Map2)) + 1)
-        SelectIndex(cmbAmount, Val(CStr(MLP2.Config.IMPMT_Amount)))
-        SelectIndex(cmbReceived, Val(CStr(MLP2.Config.IMPMT_Recieved)))
+        SelectIndex(cmbMap2, MLP2.Config.IMPMT_Map2 + 1)
+        SelectIndex(cmbAmount, MLP2.Config.IMPMT_Amount)
+        SelectIndex(cmbReceived, MLP2.Config.IMPMT_Recieved)
         SelectIndex(cmbApplied, If(nvApplied < 0, -nvApplied - 1, nvApplied + 3))
-        SelectIndex(cmbNotes, Val(CStr(MLP2.Config.IMPMT_Notes)) + 1)
+        SelectIndex(cmbNotes, MLP2.Config.IMPMT_Notes + 1)
         VerifyDialog()
     End Sub
 

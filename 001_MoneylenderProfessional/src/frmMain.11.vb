@@ -46,7 +46,6 @@ Partial Public Class frmMain
                 ChangePortfolio(False, Config.LastCompany)
             End If
         End If
-        ToggleEnabledItems()
         If Config.AutoUpdate Then
             thdUpdate = New Thread(AddressOf CheckUpdates)
             thdUpdate.IsBackground = True
@@ -227,7 +226,6 @@ Partial Public Class frmMain
     Private Sub mnuPortfolioSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPortfolioSettings.Click
         pfl.ShowSettings()
         RefreshView()
-        ToggleEnabledItems()
     End Sub
 
     Private Sub mnuManageTemplates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuManageTemplates.Click
