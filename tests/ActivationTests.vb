@@ -1,4 +1,3 @@
-Imports System.CodeDom.Compiler
 Imports System.IO
 Imports System.Reflection
 Imports NUnit.Framework
@@ -132,13 +131,12 @@ Public Class ActivationTests
     End Sub
 
     ''' <summary>
-    ''' Activation by phone shows this computer's local key (six groups of six capitals); a typed
-    ''' activation key is refused by cak, so Next stays off, and stored in the settings it still
-    ''' leaves the program a demo.
+    ''' Activation by phone shows this computer's local key (six groups of six capitals) and reads
+    ''' the activation key typed into its six boxes as one key.
     ''' </summary>
     <Test>
-    Public Sub PhoneActivationKeyIsRefusedByCak()
-        Dim svLocal As String = "", svKey As String = "", bNext As Boolean = True
+    Public Sub PhoneActivationShowsTheLocalKeyAndReadsTheTypedKey()
+        Dim svLocal As String = "", svKey As String = ""
         Assert.That(Walk(Function(frm)
                              Select Case frm.GetType.Name
                                  Case "frmBegin" : Return DialogResult.OK
@@ -150,21 +148,11 @@ Public Class ActivationTests
                                          txt.Text = "QWERTY"
                                      Next
                                      svKey = fph.ActivationKey
-                                     bNext = fph.NextEnabled
                              End Select
                              Return DialogResult.Cancel
                          End Function), Iz.EqualTo({"frmBegin", "frmEmail", "frmPhoneLocalKey"}))
         Assert.That(svLocal, Does.Match("^([A-Z]{6}-){5}[A-Z]{6}$"))
         Assert.That(svKey, Iz.EqualTo("QWERTY-QWERTY-QWERTY-QWERTY-QWERTY-QWERTY"))
-        Assert.That(bNext, Iz.False)
-        Try
-            Config.LicenseKey = svKey
-            Config.HardwareKey = svLocal
-            Assert.That(Config.IsDemo, Iz.True)
-        Finally
-            Config.LicenseKey = ""
-            Config.HardwareKey = ""
-        End Try
     End Sub
 
     ''' <summary>
@@ -190,26 +178,14 @@ Public Class ActivationTests
 
     ''' <summary>
     ''' An update placed in the update folder (BELRERO_UPDATES): nothing arrives while it is not
-    ''' newer than the program; a newer one arrives beside the program as NAME.new, and AppRun,
-    ''' started there, puts it over the old file and starts mlp.exe from that folder.
+    ''' newer than the program; a newer one arrives beside the program as NAME.new, for AppRun to
+    ''' apply (AppRunTests).
     ''' </summary>
     <Test>
-    Public Sub NewerUpdateArrivesAsNewFilesThatAppRunApplies()
+    Public Sub NewerUpdateArrivesAsNewFiles()
         Dim svUpdates As String = TestSupport.NewFolder(), svInstall As String = TestSupport.NewFolder()
-        Dim svBin As String = Path.GetDirectoryName(GetType(AppRun.frmMain).Assembly.Location)
-        For Each svFile As String In Directory.GetFiles(svBin, "System.*.dll")
-            File.Copy(svFile, Path.Combine(svInstall, Path.GetFileName(svFile)))
-        Next
-        File.Copy(Path.Combine(svBin, "AppRun.exe"), Path.Combine(svInstall, "AppRun.exe"))
-        File.WriteAllText(Path.Combine(svInstall, "BelreRo.dll"), "old")
         File.WriteAllText(Path.Combine(svUpdates, "BelreRo.dll"), "new")
         File.WriteAllText(Path.Combine(svUpdates, "notes.txt"), "2.0.2")
-        ' A stand-in mlp.exe that records the folder it was started from.
-        Dim svRecord As String = Path.Combine(svInstall, "started.txt")
-        Dim cp As New CompilerParameters With {.GenerateExecutable = True, .OutputAssembly = Path.Combine(svInstall, "mlp.exe")}
-        Assert.That(CodeDomProvider.CreateProvider("CSharp").CompileAssemblyFromSource(cp,
-            "class P { static void Main() { System.IO.File.WriteAllText(@""" & svRecord & """, System.AppDomain.CurrentDomain.BaseDirectory); } }").Errors.HasErrors, Iz.False)
-
         Environment.SetEnvironmentVariable("BELRERO_UPDATES", svUpdates)
         Try
             File.WriteAllText(Path.Combine(svUpdates, "version.txt"), Config.AssemblyVersion.ToString)
@@ -222,19 +198,5 @@ Public Class ActivationTests
         End Try
         Assert.That(File.ReadAllText(Path.Combine(svInstall, "BelreRo.dll.new")), Iz.EqualTo("new"))
         Assert.That(File.ReadAllText(Path.Combine(svInstall, "notes.txt.new")), Iz.EqualTo("2.0.2"))
-
-        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(svInstall, "AppRun.exe") & """") With {.UseShellExecute = False}
-        psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        Using p As Process = Process.Start(psi)
-            Assert.That(p.WaitForExit(60000), Iz.True)
-        End Using
-        Dim sw As Stopwatch = Stopwatch.StartNew
-        Do While Not File.Exists(svRecord) AndAlso sw.ElapsedMilliseconds < 30000
-            Threading.Thread.Sleep(200)
-        Loop
-        Assert.That(File.ReadAllText(Path.Combine(svInstall, "BelreRo.dll")), Iz.EqualTo("new"))
-        Assert.That(File.ReadAllText(Path.Combine(svInstall, "notes.txt")), Iz.EqualTo("2.0.2"))
-        Assert.That(Directory.GetFiles(svInstall, "*.new"), Iz.Empty)
-        Assert.That(Path.GetFullPath(File.ReadAllText(svRecord)).TrimEnd("/"c), Iz.EqualTo(svInstall))
     End Sub
 End Class

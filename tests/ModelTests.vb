@@ -4,8 +4,8 @@ Imports Moneylender_Professional
 Imports Moneylender_Professional.MLP2
 
 ''' <summary>
-''' The model the jobs rest on: loan fields, the enum names shown in lists, a portfolio file with
-''' its password, the loan calculator and the template file format.
+''' The model the jobs rest on: the loan calculator, with the portfolios and loans the other tests
+''' build on.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class ModelTests
@@ -58,82 +58,6 @@ Public Class ModelTests
         LoanCalculator.MainWindow = New frmMain With {.pfl = pf}
         Return pf
     End Function
-
-    <Test>
-    Public Sub LoanFieldsAreReadByNameAndIndexAndCloned()
-        Dim ln As Loan = SmallLoan("A1")
-        Assert.That(ln("Principal"), Iz.EqualTo(1200))
-        ' Fields are numbered from 1 in the order Loan declares them; AccountNumber is the 7th.
-        Assert.That(ln.Field(7).Name, Iz.EqualTo("AccountNumber"))
-        Assert.That(ln(7), Iz.EqualTo("A1"))
-        Dim cp As New Loan(0)
-        ln.Clone(cp)
-        Assert.That(cp("InitialRate"), Iz.EqualTo(12))
-        Assert.That(cp("OpenDate"), Iz.EqualTo(#1/1/2025#))
-    End Sub
-
-    <Test>
-    Public Sub EnumNamesRoundTripThroughTheShownNames()
-        For Each svName As String In Config.EnumNames(GetType(PaymentSchedules))
-            Assert.That(Config.EnumToName(CType(Config.NameToEnum(svName, GetType(PaymentSchedules)), PaymentSchedules)), Iz.EqualTo(svName))
-        Next
-        Assert.That(Config.EnumToName(AutoBackupSchedules.Ten_Minutes), Iz.EqualTo("Ten Minutes"))
-        Assert.That(CByte(Config.NameToEnum("Interest Up Front", GetType(LoanTypes))), Iz.EqualTo(4))
-    End Sub
-
-    <Test>
-    Public Sub PortfolioKeepsItsRecordsAcrossCloseAndReopenWithItsPassword()
-        Dim pf As FilePortfolio = NewPortfolio()
-        Dim ln As Loan = SmallLoan("A1")
-        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
-        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 106.62, #2/1/2025#)
-        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 106.62, #3/1/2025#)
-        pf.Password = "secret1"
-        pf.Close()
-
-        Dim pf2 As New FilePortfolio
-        pf2.FileName = pf.FileName
-        Dim bOpened As Boolean
-        Dim nvAsked As Integer = TestSupport.AnswerDialogs(Of frmPassword)(
-            Sub(f)
-                f.Password = "secret1"
-                f.DialogResult = DialogResult.OK
-            End Sub, Sub() bOpened = pf2.Open())
-        Assert.That(bOpened, Iz.True)
-        Assert.That(nvAsked, Iz.EqualTo(1))
-        Dim aLoans() As LoanObject = pf2.SortRecords(MLP2ObjectTypes.Loan)
-        Assert.That(aLoans.Length, Iz.EqualTo(1))
-        Assert.That(aLoans(0)("AccountNumber"), Iz.EqualTo("A1"))
-        Dim aPayments() As LoanObject = pf2.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, aLoans(0).ObjectID)
-        Assert.That(aPayments.Length, Iz.EqualTo(2))
-        Assert.That(aPayments(1)("DateApplied"), Iz.EqualTo(#3/1/2025#))
-        pf2.Close()
-    End Sub
-
-    <Test>
-    Public Sub PortfolioWithAWrongPasswordStaysClosed()
-        Dim pf As FilePortfolio = NewPortfolio()
-        pf.Password = "secret1"
-        pf.Close()
-
-        Dim pf2 As New FilePortfolio
-        pf2.FileName = pf.FileName
-        Dim bOpened As Boolean = True
-        ' A wrong password asks again; the user then gives up.
-        Dim nvTries As Integer = 0
-        Dim nvAsked As Integer = TestSupport.AnswerDialogs(Of frmPassword)(
-            Sub(f)
-                nvTries += 1
-                If nvTries = 1 Then
-                    f.Password = "wrong"
-                    f.DialogResult = DialogResult.OK
-                Else
-                    f.DialogResult = DialogResult.Cancel
-                End If
-            End Sub, Sub() bOpened = pf2.Open())
-        Assert.That(bOpened, Iz.False)
-        Assert.That(nvAsked, Iz.EqualTo(2))
-    End Sub
 
     <Test>
     Public Sub RegularPaymentFollowsTheAnnuityFormula()

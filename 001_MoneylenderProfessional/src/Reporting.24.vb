@@ -1,4 +1,3 @@
-Imports Moneylender_Professional.MLP2
 Partial Public Module Reporting
     Partial Public Class ArrearsTotal
 

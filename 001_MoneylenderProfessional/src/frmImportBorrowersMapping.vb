@@ -1,5 +1,3 @@
-Imports ExcelDataReader
-
 Public Class frmImportBorrowersMapping
 
     Private skipDest() As String = {"BorrowerID", "Picture"}

@@ -1,6 +1,5 @@
 Imports Moneylender_Professional.MLP2
 Imports System.Threading
-Imports Help = System.Windows.Forms.Help
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -519,11 +518,11 @@ Partial Public Class frmMain
     Private Sub mnuUserGuide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUserGuide.Click
         ' The help file is looked up next to the executable, and the topic is chosen by keyword
         ' index entry.
-        Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome")
+        System.Windows.Forms.Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome")
     End Sub
 
     Private Sub mnuQuickstart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuQuickstart.Click
-        Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Quickstart Tutorials")
+        System.Windows.Forms.Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Quickstart Tutorials")
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
@@ -632,11 +631,11 @@ Partial Public Class frmMain
                 ' welcome page opens.
                 If IsNothing(pfl) Then
                     'gives the impression the help is loan specific, but it is also important to give the impression that the button is not meant for this particlular function.
-                    Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome - No Portfolio")
+                    System.Windows.Forms.Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome - No Portfolio")
                 ElseIf lvLoans.Items.Count < 1 Then
-                    Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome - No Loan")
+                    System.Windows.Forms.Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome - No Loan")
                 Else 'Show the top of the handbook
-                    Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome")
+                    System.Windows.Forms.Help.ShowHelp(Me, Application.StartupPath & "\mlp2.chm", HelpNavigator.KeywordIndex, "Welcome")
                 End If
         End Select
     End Sub

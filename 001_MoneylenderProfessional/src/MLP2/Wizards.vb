@@ -1,6 +1,4 @@
 Imports System.IO
-Imports Excel = ExcelDataReader
-Imports System.Windows.Forms.Application
 
 Namespace MLP2
 Public Module Wizards
