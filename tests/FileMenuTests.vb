@@ -100,17 +100,53 @@ Public Class FileMenuTests
         Assert.That(PaymentCount(f.pfl), Iz.EqualTo(2))
     End Sub
 
-    ''' <summary>File > Backup Portfolio writes a copy that opens with the same records.</summary>
+    ''' <summary>
+    ''' At start (Settings > auto-open), a cancelled password prompt leaves no portfolio open, and
+    ''' Exit leaves the portfolio's files as they were.
+    ''' </summary>
     <Test>
-    Public Sub BackupCopyOpensWithTheSameRecords()
+    Public Sub CancelledPasswordAtStartOpensNothingAndLeavesTheFile()
+        Dim pf As FilePortfolio = ModelTests.NewPortfolio()
+        AddLoanWithPayments(pf)
+        pf.Password = "pw1"
+        pf.Close()
+        Dim svIndex As String = Path.ChangeExtension(pf.FileName, "mlx")
+        Dim aBefore()() As Byte = {File.ReadAllBytes(pf.FileName), File.ReadAllBytes(svIndex)}
+        Config.AutoOpen = True
+        Config.LastCompany = pf.FileName
+        Dim g As New frmMain
+        Try
+            Assert.That(TestSupport.AnswerDialogs(Of frmPassword)(Sub(d) d.DialogResult = DialogResult.Cancel, Sub() g.Show()), Iz.EqualTo(1))
+            Assert.That(g.pfl, Iz.Null)
+            Assert.That(g.Text, Iz.EqualTo("Moneylender Professional"))
+            g.Close()
+        Finally
+            Config.AutoOpen = False
+        End Try
+        Assert.That({File.ReadAllBytes(pf.FileName), File.ReadAllBytes(svIndex)}, Iz.EqualTo(aBefore))
+    End Sub
+
+    ''' <summary>
+    ''' File > Backup Portfolio writes a copy that asks for the portfolio's password and opens with
+    ''' the same records.
+    ''' </summary>
+    <Test>
+    Public Sub BackupCopyOpensWithTheSameRecordsAndPassword()
         Dim svDir As String = TestSupport.NewFolder()
         Run("mnuNewPortfolio_Click", Path.Combine(svDir, "Live.mlp"))
         AddLoanWithPayments(f.pfl)
+        Run("mnuChangePassword_Click", svPassword:="pw1")
         Run("mnuBackupPortfolio_Click", Path.Combine(svDir, "Copy.mlp"))
 
         Dim pf As New FilePortfolio
         pf.FileName = Path.Combine(svDir, "Copy.mlp")
-        Assert.That(pf.Open(), Iz.True)
+        Dim bOpened As Boolean
+        Assert.That(TestSupport.AnswerDialogs(Of frmPassword)(
+            Sub(d)
+                d.Password = "pw1"
+                d.DialogResult = DialogResult.OK
+            End Sub, Sub() bOpened = pf.Open()), Iz.EqualTo(1))
+        Assert.That(bOpened, Iz.True)
         Assert.That(pf.SortRecords(MLP2ObjectTypes.Loan)(0)("AccountNumber"), Iz.EqualTo("A1"))
         Assert.That(PaymentCount(pf), Iz.EqualTo(2))
         pf.Close()
@@ -139,6 +175,24 @@ Public Class FileMenuTests
         Assert.That(aFiles.Length, Iz.EqualTo(2))
         Assert.That(Path.GetFileName(aFiles(0)), Iz.EqualTo("Shop (2020-01-03 00-00-00).mlp"))
         Assert.That(Path.GetFileName(aFiles(1)), Does.StartWith("Shop (" & Now.Year & "-"))
+    End Sub
+
+    ''' <summary>Portfolio > Portfolio Settings reopens with the currency chosen, and OK keeps it.</summary>
+    <Test>
+    Public Sub PortfolioSettingsKeepTheCurrencyChosen()
+        Run("mnuNewPortfolio_Click", Path.Combine(TestSupport.NewFolder(), "Cur.mlp"))
+        Dim svShown As String = ""
+        For Each svPick As String In {"£ - Pounds", Nothing}
+            TestSupport.AnswerDialogs(Of frmPortfolioSettings)(
+                Sub(d)
+                    svShown = d.cmbCurrency.Text
+                    If svPick IsNot Nothing Then d.cmbCurrency.SelectedItem = svPick
+                    d.btnOK.PerformClick()
+                End Sub,
+                Sub() GetType(frmMain).GetMethod("mnuPortfolioSettings_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty}))
+        Next
+        Assert.That(svShown, Iz.EqualTo("£ - Pounds"))
+        Assert.That(f.pfl.phHeader.CurrencyCode, Iz.EqualTo(&HA3))
     End Sub
 
     ''' <summary>File > Export Payments writes one CSV row for each payment entered.</summary>

@@ -102,12 +102,6 @@ Partial Public Class frmMain
         ofd.InitialDirectory = Config.DefaultOpenDirectory
         If ofd.ShowDialog = DialogResult.OK Then
             ChangePortfolio(False, ofd.FileName)
-            ' A wrong password or a cancelled prompt leaves the portfolio closed.
-            If Not IsNothing(pfl) AndAlso pfl.ConnectionState <> ConnectionState.Open Then
-                pfl = Nothing
-                Text = "Moneylender Professional"
-                RefreshView()
-            End If
         End If
     End Sub
 

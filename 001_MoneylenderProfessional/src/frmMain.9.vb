@@ -301,6 +301,8 @@ Partial Public Class frmMain
             End If
         End If
 
+        ' A wrong password or a cancelled prompt leaves no portfolio, as a failed network open does.
+        If Not IsNothing(pfl) AndAlso pfl.ConnectionState <> ConnectionState.Open Then pfl = Nothing
         If Not IsNothing(pfl) Then
             If pfl.ConnectionState = ConnectionState.Open Then
                 mnuClosePortfolio.Enabled = True

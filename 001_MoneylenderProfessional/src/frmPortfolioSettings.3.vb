@@ -68,41 +68,10 @@ Partial Public Class frmPortfolioSettings
         'set currency combo idx
         nmCurrencyCode.Value = phead.CurrencyCode
         cmbCurrency.SelectedValue = 0
-        ' Each Case value must equal the character code of the first character of the item at that
-        ' index. Otherwise the SelectedIndexChanged handler replaces the stored code. Codes not
-        ' listed leave the combo index unchanged.
-        Select Case phead.CurrencyCode
-            Case &H24
-                cmbCurrency.SelectedIndex = 0
-            Case &HA3
-                cmbCurrency.SelectedIndex = 1
-            Case &HA5
-                cmbCurrency.SelectedIndex = 2
-            Case &H20AC
-                cmbCurrency.SelectedIndex = 3
-            Case &H192
-                cmbCurrency.SelectedIndex = 4
-            Case &H20A2
-                cmbCurrency.SelectedIndex = 5
-            Case &H20A1
-                cmbCurrency.SelectedIndex = 6
-            Case &H20A8
-                cmbCurrency.SelectedIndex = 7
-            Case &H20AA
-                cmbCurrency.SelectedIndex = 8
-            Case &H20A9
-                cmbCurrency.SelectedIndex = 9
-            Case &H20A4
-                cmbCurrency.SelectedIndex = 10
-            Case &H20AE
-                cmbCurrency.SelectedIndex = 11
-            Case &H20A6
-                cmbCurrency.SelectedIndex = 12
-            Case &HE3F
-                cmbCurrency.SelectedIndex = 13
-            Case &H20AB
-                cmbCurrency.SelectedIndex = 14
-        End Select
+        ' The entry whose first character has the stored code; a code not listed stays "Custom".
+        For i As Integer = 1 To cmbCurrency.Items.Count - 1
+            If AscW(CStr(cmbCurrency.Items(i))) = phead.CurrencyCode Then cmbCurrency.SelectedIndex = i
+        Next
 
         'interest defaults
         cmbInterestModifier.SelectedIndex = phead.InterestModifier

@@ -563,8 +563,9 @@ Namespace MLP2
                 'set up the backup portfolio
                 fr = New FilePortfolio
                 fr.FileName = svFile
-                fr.Password = svPassword
                 fr.Open()
+                ' Open resets the password to the default, so the copy's is set after it.
+                fr.Password = svPassword
                 fr.Header = Header
                 fr.SaveHeader()
 
