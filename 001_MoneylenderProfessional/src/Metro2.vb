@@ -116,44 +116,44 @@ Public Module Metro2
             If Len(Trim(ln("M2AccountType"))) < 2 Or Len(Trim(ln("M2PortfolioType"))) < 1 Or IsNothing(bw) Or IsNothing(lnd) Then Continue For
             If IsNothing(lndr) Then lndr = lnd
             Dim svStatus As String = AccountStatus(ln)
-            Dim svSSN As String = N(bw("SSN"), 9), svPhone As String = N(bw("DayPhone"), 10)
-            Dim svDOB As String = IIf(CDate(bw("DOB")) < Today, D(bw("DOB")), D(Nothing))
+            Dim svSSN As String = NumericField(bw("SSN"), 9), svPhone As String = NumericField(bw("DayPhone"), 10)
+            Dim svDOB As String = IIf(CDate(bw("DOB")) < Today, DateField(bw("DOB")), DateField(Nothing))
             ' The name is the company's when the portfolio prefers borrower companies and one is given.
             Dim bCo As Boolean = MLP2.Config.CompanyPreference And Len(Trim(bw("Company"))) > 0
             ' The mailing address, or the physical one when no mailing address is given.
             Dim svAddr As String = IIf(Len(Trim(bw("MailingAddress"))) > 0, "Mailing", "Physical")
             Dim bDelinquent As Boolean = svStatus <> "11" And svStatus <> "13"
-            colRecs.Add("0426" & "1" & Format(Now, "MMddyyyyHHmmss") & "0" & A(lnd("M2IDNumber"), 20) &
-                A(IIf(Len(Trim(ln("Cycle"))) > 0, ln("Cycle"), lnd("M2CycleCode")), 2) & A(ln("AccountNumber"), 30) &
-                A(ln("M2PortfolioType"), 1) & A(ln("M2AccountType"), 2) & D(ln("OpenDate")) &
-                Amt(IIf(ln("LoanType") = MLP2.LoanTypes.Variable, ln("Principal"), 0)) & Amt(ln("Principal")) &
-                IIf(ln("LoanType") = MLP2.LoanTypes.Variable, "LOC", N(ln("PaymentCount"), 3)) &
+            colRecs.Add("0426" & "1" & Format(Now, "MMddyyyyHHmmss") & "0" & AlphanumericField(lnd("M2IDNumber"), 20) &
+                AlphanumericField(IIf(Len(Trim(ln("Cycle"))) > 0, ln("Cycle"), lnd("M2CycleCode")), 2) & AlphanumericField(ln("AccountNumber"), 30) &
+                AlphanumericField(ln("M2PortfolioType"), 1) & AlphanumericField(ln("M2AccountType"), 2) & DateField(ln("OpenDate")) &
+                AmountField(IIf(ln("LoanType") = MLP2.LoanTypes.Variable, ln("Principal"), 0)) & AmountField(ln("Principal")) &
+                IIf(ln("LoanType") = MLP2.LoanTypes.Variable, "LOC", NumericField(ln("PaymentCount"), 3)) &
                 IIf(ln("M2IsDeferred"), "D", Mid(" WBEMLQSY", ln("PaymentFrequency") + 1, 1)) &
-                Amt(ln("RegularPayment")) & Amt(ln("M2PaymentReceived")) & svStatus & A(ln("M2PaymentRating"), 1) &
-                A(ln("M2HistoryProfile"), 24) & A(ln("M2SpecialComment"), 2) & A(ln("M2ComplianceCondition"), 2) &
-                Amt(ln("Balance")) & Amt(ln("AmountPastDue")) & Amt(ln("ChargeOffAmount")) & D(ln("ComputationDate")) &
-                IIf(bDelinquent, D(ln("M2FirstDelinquency")), D(Nothing)) &
-                IIf(ln("Closed") <> MLP2.LoanClosedStatuses.Open, D(ln("CloseDate")), D(Nothing)) &
-                IIf(ln("M2PaymentReceived") > 0, D(ln("MostRecentPayment")), D(Nothing)) & Space(17) &
-                A(bw("M2ConsumerTransactionType"), 1) & A(IIf(bCo, bw("Company"), bw("LastName")), 25) &
-                A(IIf(bCo, "", bw("FirstName")), 20) & A(IIf(bCo, "", bw("MiddleName")), 20) & " " & svSSN & svDOB & svPhone &
-                A(bw("M2ECOACode"), 1) & A(bw("M2ConsumerInformationIndicator"), 2) & A(bw("M2CountryCode"), 2) &
-                A(bw(svAddr & "Address"), 32) & A(bw(svAddr & "Address2"), 32) & A(bw(svAddr & "City"), 20) &
-                A(bw("M2StateCode"), 2) & A(Replace(bw(svAddr & "PostalCode"), "-", ""), 9) &
-                A(bw("M2AddressIndicator"), 1) & A(bw("M2ResidenceCode"), 1))
+                AmountField(ln("RegularPayment")) & AmountField(ln("M2PaymentReceived")) & svStatus & AlphanumericField(ln("M2PaymentRating"), 1) &
+                AlphanumericField(ln("M2HistoryProfile"), 24) & AlphanumericField(ln("M2SpecialComment"), 2) & AlphanumericField(ln("M2ComplianceCondition"), 2) &
+                AmountField(ln("Balance")) & AmountField(ln("AmountPastDue")) & AmountField(ln("ChargeOffAmount")) & DateField(ln("ComputationDate")) &
+                IIf(bDelinquent, DateField(ln("M2FirstDelinquency")), DateField(Nothing)) &
+                IIf(ln("Closed") <> MLP2.LoanClosedStatuses.Open, DateField(ln("CloseDate")), DateField(Nothing)) &
+                IIf(ln("M2PaymentReceived") > 0, DateField(ln("MostRecentPayment")), DateField(Nothing)) & Space(17) &
+                AlphanumericField(bw("M2ConsumerTransactionType"), 1) & AlphanumericField(IIf(bCo, bw("Company"), bw("LastName")), 25) &
+                AlphanumericField(IIf(bCo, "", bw("FirstName")), 20) & AlphanumericField(IIf(bCo, "", bw("MiddleName")), 20) & " " & svSSN & svDOB & svPhone &
+                AlphanumericField(bw("M2ECOACode"), 1) & AlphanumericField(bw("M2ConsumerInformationIndicator"), 2) & AlphanumericField(bw("M2CountryCode"), 2) &
+                AlphanumericField(bw(svAddr & "Address"), 32) & AlphanumericField(bw(svAddr & "Address2"), 32) & AlphanumericField(bw(svAddr & "City"), 20) &
+                AlphanumericField(bw("M2StateCode"), 2) & AlphanumericField(Replace(bw(svAddr & "PostalCode"), "-", ""), 9) &
+                AlphanumericField(bw("M2AddressIndicator"), 1) & AlphanumericField(bw("M2ResidenceCode"), 1))
             For Each svKey As String In New String() {"S" & svStatus, "E" & Trim(bw("M2ECOACode")), IIf(Val(svSSN) > 0, "SSN", ""), IIf(Val(svDOB) > 0, "DOB", ""), IIf(Val(svPhone) > 0, "TEL", "")}
                 colCount(svKey) = If(colCount.ContainsKey(svKey), colCount(svKey), 0) + 1
             Next
         Next
         If IsNothing(lndr) Then lndr = New MLP2.Lender
-        colRecs.Insert(0, "0426" & "HEADER" & A(lndr("M2CycleCode"), 2) & A(lndr("InnovisID"), 10) & A(lndr("EquifaxID"), 10) &
-            A(lndr("ExperianID"), 5) & A(lndr("TransUnionID"), 10) & D(lndr("M2ActivityDate")) & D(Today) & D(Nothing) & D(Nothing) &
-            A(lndr.ToString, 40) & A(Join(New String() {lndr("MailingAddress"), lndr("MailingAddress2"), lndr("MailingCity"), lndr("MailingState"), lndr("MailingPostalCode")}), 96) &
-            N(lndr("ServicePhone"), 10) & Space(40 + 5 + 10 + 146))
+        colRecs.Insert(0, "0426" & "HEADER" & AlphanumericField(lndr("M2CycleCode"), 2) & AlphanumericField(lndr("InnovisID"), 10) & AlphanumericField(lndr("EquifaxID"), 10) &
+            AlphanumericField(lndr("ExperianID"), 5) & AlphanumericField(lndr("TransUnionID"), 10) & DateField(lndr("M2ActivityDate")) & DateField(Today) & DateField(Nothing) & DateField(Nothing) &
+            AlphanumericField(lndr.ToString, 40) & AlphanumericField(Join(New String() {lndr("MailingAddress"), lndr("MailingAddress2"), lndr("MailingCity"), lndr("MailingState"), lndr("MailingPostalCode")}), 96) &
+            NumericField(lndr("ServicePhone"), 10) & Space(40 + 5 + 10 + 146))
         ' Trailer counts in the format's order; keys never counted here (other segments, block count) give zeros.
-        Dim svTrailer As String = "0426" & "TRAILER" & N(colRecs.Count - 1, 9) & Space(9)
+        Dim svTrailer As String = "0426" & "TRAILER" & NumericField(colRecs.Count - 1, 9) & Space(9)
         For Each svKey As String In Split("SDF J1 J2 BLK SDA S05 S11 S13 S61 S62 S63 S64 S65 S71 S78 S80 S82 S83 S84 S88 S89 S93 S94 S95 S96 S97 EZ N1 K1 K2 K3 K4 L1 SSN SSN J1 J2 DOB DOB J1 J2 TEL")
-            svTrailer &= N(If(colCount.ContainsKey(svKey), colCount(svKey), 0), 9)
+            svTrailer &= NumericField(If(colCount.ContainsKey(svKey), colCount(svKey), 0), 9)
         Next
         colRecs.Add(svTrailer & Space(19))
         IO.File.WriteAllText(svFile, Join(colRecs.ToArray, vbCrLf) & vbCrLf, Text.Encoding.ASCII)
@@ -167,22 +167,22 @@ Public Module Metro2
     End Function
 
     ''' <summary>Alphanumeric field: upper case, left-justified, blank-filled, cut to nvLen.</summary>
-    Private Function A(ByVal v As Object, ByVal nvLen As Integer) As String
+    Private Function AlphanumericField(ByVal v As Object, ByVal nvLen As Integer) As String
         Return UCase(Left(CStr(v) & Space(nvLen), nvLen))
     End Function
 
     ''' <summary>Numeric field: the digits of v, right-justified, zero-filled, the last nvLen kept.</summary>
-    Private Function N(ByVal v As Object, ByVal nvLen As Integer) As String
+    Private Function NumericField(ByVal v As Object, ByVal nvLen As Integer) As String
         Return Right(New String("0"c, nvLen) & Text.RegularExpressions.Regex.Replace(CStr(v), "\D", ""), nvLen)
     End Function
 
     ''' <summary>Amount in whole dollars (cents dropped), nine digits; below zero gives zero.</summary>
-    Private Function Amt(ByVal v As Object) As String
-        Return N(Fix(Math.Max(0, CDbl(v))), 9)
+    Private Function AmountField(ByVal v As Object) As String
+        Return NumericField(Fix(Math.Max(0, CDbl(v))), 9)
     End Function
 
     ''' <summary>Date as MMDDYYYY; no date gives zeros.</summary>
-    Private Function D(ByVal v As Object) As String
+    Private Function DateField(ByVal v As Object) As String
         If IsDate(v) AndAlso CDate(v).Year > 1900 Then Return Format(CDate(v), "MMddyyyy")
         Return "00000000"
     End Function
