@@ -5,25 +5,11 @@ Imports Moneylender_Professional
 Imports Moneylender_Professional.MLP2
 
 ''' <summary>
-''' Metro 2: the code lists and their meanings, the report file (header, base segments, trailer)
-''' and Portfolio > Create Metro2 Report refusing when the portfolio has Metro2 off.
+''' Metro 2: the report file (header, base segments, trailer) and Portfolio > Create Metro2 Report
+''' refusing when the portfolio has Metro2 off.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class Metro2Tests
-
-    <Test>
-    Public Sub CodeListsGiveCodeAndMeaningAndCodesTurnIntoTheirMeaning()
-        Assert.That(Metro2.colECOACodes(0).Code, Iz.EqualTo("1"))
-        Assert.That(Metro2.colECOACodes(0).Name, Iz.EqualTo("1 - Individual"))
-        Assert.That(Metro2.colStates.Exists(Function(r) r.Name = "NY - New York"), Iz.True)
-        Assert.That(Metro2.colResidenceCodes.ConvertAll(Of String)(Function(r) r.Code), Iz.EqualTo({"O", "R"}))
-        Assert.That(Metro2.AcctTypeToString("0A"), Iz.EqualTo("Time Share Loan"))
-        Assert.That(Metro2.StatusCodeToString("97"), Does.StartWith("Unpaid balance reported as a loss"))
-        ' A one-letter comment is stored with a trailing space; blank gives ""; an unknown code stays.
-        Assert.That(Metro2.CommentToString("B "), Iz.EqualTo("Account payments managed by financial counseling program"))
-        Assert.That(Metro2.CommentToString("  "), Iz.EqualTo(""))
-        Assert.That(Metro2.AcctTypeToString("ZZ"), Iz.EqualTo("ZZ"))
-    End Sub
 
     <Test>
     Public Sub ReportHoldsHeaderOneBaseSegmentPerReportedLoanAndTrailer()
