@@ -153,14 +153,16 @@ Public Class ReportTests
 
     ''' <summary>
     ''' The report's CSV as its Export button writes it, for loan ln (or the portfolio) from
-    ''' dtFirst to dtLast (dtFirst alone is the target date of the arrears report).
+    ''' dtFirst to dtLast (dtFirst alone is the target date of the arrears report); with bPreview
+    ''' after its pages are drawn as the Preview tab draws them.
     ''' </summary>
-    Public Shared Function ExportCsv(ByVal pf As FilePortfolio, ByVal ln As Loan, ByVal rt As ReportTypes, ByVal dtFirst As Date, ByVal dtLast As Date) As String()
+    Public Shared Function ExportCsv(ByVal pf As FilePortfolio, ByVal ln As Loan, ByVal rt As ReportTypes, ByVal dtFirst As Date, ByVal dtLast As Date, Optional ByVal bPreview As Boolean = False) As String()
         Dim svCsv As String = Path.Combine(TestSupport.NewFolder(), "r.csv")
         Dim r As New frmReport With {.ReportType = rt, .Portfolio = pf, .Text = "T"}
         If ln IsNot Nothing Then r.ReportObject = ln
         r.Show()
         r.FirstDate = dtFirst : r.LastDate = dtLast
+        If bPreview Then GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing) : Pages(r.pdReport)
         Dim svMsgs As List(Of String) = Answering(svCsv, Sub() r.btnExport.PerformClick())
         r.Close()
         Assert.That(svMsgs, Iz.EqualTo({"Export Successful!"}))
@@ -240,21 +242,23 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
-    ''' Payment detail (extended, exported): A1's two payments, the first fee paid from the
-    ''' second payment: 106.62 - 11.05 interest - 25 fee = 70.57 principal, balance 1,105.38 -
-    ''' 70.57 = 1,034.81; amounts written without grouping so each is one cell.
+    ''' Payment detail (extended, exported after the preview): A1's two payments, numbered 1 and 2
+    ''' as in the preview, the first fee paid from the second payment: 106.62 - 11.05 interest - 25
+    ''' fee = 70.57 principal, balance 1,105.38 - 70.57 = 1,034.81; amounts written without
+    ''' grouping so each is one cell.
     ''' </summary>
     <Test>
     Public Sub PaymentDetailListsEachPaymentsSplitAndTotals()
         Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
         Dim pf As FilePortfolio = Portfolio(ln1, ln2)
-        Dim svCsv() As String = ExportCsv(pf, ln1, ReportTypes.ExtendedPaymentDetail, #1/1/2025#, #12/31/2025#)
+        Dim svCsv() As String = ExportCsv(pf, ln1, ReportTypes.ExtendedPaymentDetail, #1/1/2025#, #12/31/2025#, True)
         Assert.That(svCsv, Has.Member("""Current Balance"",1034.81"))
         ' The regular payment in force at the report's end: 110 from 1 Apr.
         Assert.That(svCsv, Has.Member("""Regular Payment"",110.00"))
         Assert.That(svCsv.Where(Function(s) s.Contains("""OK""")).Select(Function(s) s.Substring(s.IndexOf("""OK""") + 5)),
                     Iz.EqualTo({"106.62,0,0,0,94.62,12,1105.38,""""", "106.62,25,0,0,70.57,11.05,1034.81,"""""}))
         Assert.That(svCsv, Has.Member(",""Totals"",,,213.24,25,0,0,165.19,23.05,,"))
+        Assert.That(svCsv.Where(Function(s) s.Contains("""OK""")).Select(Function(s) Split(s, ",")(0)), Iz.EqualTo({"1", "2"}))
     End Sub
 
     ''' <summary>

@@ -88,6 +88,7 @@ Partial Public Module Reporting
             'Initialize Totals array
             ReDim nvTotals(5)   '6 totals
             nvTotals.Initialize()
+            nvCurrentPaymentNum = 0
 
             ' The export has no page breaks and writes every remaining payment in one pass.
             For z As Integer = nvCurrentRecord To UBound(cs.ComprehensivePayments)
