@@ -5,14 +5,16 @@ Imports Moneylender_Professional
 Imports Moneylender_Professional.MLP2
 
 ''' <summary>
-''' Metro 2: the report file (header, base segments, trailer) and Portfolio > Create Metro2 Report
-''' refusing when the portfolio has Metro2 off.
+''' Metro 2: the report file (header, base and J1 segments, trailer) and Portfolio > Create Metro2
+''' Report refusing when the portfolio has Metro2 off.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class Metro2Tests
 
-    <Test>
-    Public Sub ReportHoldsHeaderOneBaseSegmentPerReportedLoanAndTrailer()
+    ''' <summary>
+    ''' A portfolio whose lender and borrower Doe carry Metro 2 data, with Doe's loans A1, B2 and C3.
+    ''' </summary>
+    Private Shared Function ReportPortfolio() As FilePortfolio
         Dim lnd As Lender = Nothing
         Dim pf As FilePortfolio = ModelTests.NewPortfolioWithLender(lnd)
         lnd("M2IDNumber") = "ID1" : lnd("M2CycleCode") = "C1" : lnd("EquifaxID") = "EQ1" : lnd("ServicePhone") = "555"
@@ -31,6 +33,12 @@ Public Class Metro2Tests
             ln("NextPayment") = Today.AddDays(If(svAcct = "B2", -45, 10))
             pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
         Next
+        Return pf
+    End Function
+
+    <Test>
+    Public Sub ReportHoldsHeaderOneBaseSegmentPerReportedLoanAndTrailer()
+        Dim pf As FilePortfolio = ReportPortfolio()
         Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "m2.txt")
         Metro2.WriteReport(pf, svFile)
         pf.Close()
@@ -62,6 +70,36 @@ Public Class Metro2Tests
         Assert.That(F(3, 1, 20), Iz.EqualTo("0426TRAILER000000002"))
         Assert.That(F(3, 84, 9) & F(3, 147, 9), Iz.EqualTo("000000001000000001"))    ' status 11 and 71 counts
         Assert.That(F(3, 336, 9) & F(3, 372, 9) & F(3, 399, 9), Iz.EqualTo("000000002000000002000000002"))
+    End Sub
+
+    ''' <summary>
+    ''' A1's second borrower: left out while the portfolio's "Include secondary borrowers in credit
+    ''' report" is off; with it on, in a J1 segment (100 characters) after A1's base segment, the
+    ''' record descriptor word giving the longer length and the trailer counting the J1 segment, its
+    ''' SSN and its date of birth (in J1 segments and in all segments).
+    ''' </summary>
+    <Test>
+    Public Sub SecondaryBorrowerGoesInAJ1SegmentWhenThePortfolioReportsThem()
+        Dim pf As FilePortfolio = ReportPortfolio()
+        Dim bw2 As New Borrower(0, 0)
+        bw2("LastName") = "Roe" : bw2("FirstName") = "Al" : bw2("SSN") = "456" : bw2("DOB") = #1/2/1985# : bw2("M2ECOACode") = "2"
+        pf.LoanObject(0, MLP2ObjectTypes.Borrower, True) = bw2
+        Dim ln As Loan = pf.SortRecords(MLP2ObjectTypes.Loan).First(Function(l) l("AccountNumber") = "A1")
+        ln("Borrower2") = bw2.ObjectID
+        pf.LoanObject(ln.ObjectID, MLP2ObjectTypes.Loan, True) = ln
+        Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "m2.txt")
+        Metro2.WriteReport(pf, svFile)
+        Assert.That(File.ReadAllLines(svFile), Has.All.Length.EqualTo(426))
+        pf.phHeader.ReportSecondaryBorrowers = True
+        Metro2.WriteReport(pf, svFile)
+        pf.Close()
+
+        Dim svRec() As String = File.ReadAllLines(svFile)
+        Assert.That(Array.ConvertAll(svRec, Function(s) Left(s, 5)), Iz.EqualTo({"0426H", "05261", "04261", "0426T"}))
+        Assert.That(Mid(svRec(1), 427), Iz.EqualTo("J1 ROE" & Space(22) & "AL" & Space(39) & "000000456" & "01021985" & "0000000000" & "2" & Space(3)))
+        ' J1 segments, then SSNs in all segments and in J1 segments, then dates of birth likewise.
+        Assert.That(Mid(svRec(3), 39, 9) & Mid(svRec(3), 327, 9) & Mid(svRec(3), 345, 9) & Mid(svRec(3), 363, 9) & Mid(svRec(3), 381, 9),
+                    Iz.EqualTo("000000001" & "000000003" & "000000001" & "000000003" & "000000001"))
     End Sub
 
     <Test>

@@ -98,10 +98,12 @@ Public Module Metro2
     End Function
 
     ''' <summary>
-    ''' Writes the portfolio's Metro 2 file: 426-character fixed-length records, each starting with
-    ''' its record descriptor word "0426" and ending a line. First a header record (from the first
-    ''' reported loan's lender), then one base segment per loan that has its Metro 2 portfolio and
-    ''' account types, a lender and a first borrower, then a trailer record with the counts.
+    ''' Writes the portfolio's Metro 2 file: records of 426 characters, each starting with its
+    ''' record descriptor word (its length, "0426") and ending a line. First a header record (from
+    ''' the first reported loan's lender), then one base segment per loan that has its Metro 2
+    ''' portfolio and account types, a lender and a first borrower, followed, when the portfolio
+    ''' reports secondary borrowers, by a 100-character J1 segment for each of the loan's other
+    ''' borrowers (making that record 526, 626 or 726 long), then a trailer record with the counts.
     ''' Alphanumeric fields are upper case, left-justified and blank-filled; numeric fields are
     ''' right-justified and zero-filled, amounts in whole dollars and dates as MMDDYYYY. Fields the
     ''' program does not store are blank or zero.
@@ -116,14 +118,10 @@ Public Module Metro2
             If Len(Trim(ln("M2AccountType"))) < 2 Or Len(Trim(ln("M2PortfolioType"))) < 1 Or IsNothing(bw) Or IsNothing(lnd) Then Continue For
             If IsNothing(lndr) Then lndr = lnd
             Dim svStatus As String = AccountStatus(ln)
-            Dim svSSN As String = NumericField(bw("SSN"), 9), svPhone As String = NumericField(bw("DayPhone"), 10)
-            Dim svDOB As String = IIf(CDate(bw("DOB")) < Today, DateField(bw("DOB")), DateField(Nothing))
-            ' The name is the company's when the portfolio prefers borrower companies and one is given.
-            Dim bCo As Boolean = MLP2.Config.CompanyPreference And Len(Trim(bw("Company"))) > 0
             ' The mailing address, or the physical one when no mailing address is given.
             Dim svAddr As String = IIf(Len(Trim(bw("MailingAddress"))) > 0, "Mailing", "Physical")
             Dim bDelinquent As Boolean = svStatus <> "11" And svStatus <> "13"
-            colRecs.Add("0426" & "1" & Format(Now, "MMddyyyyHHmmss") & "0" & AlphanumericField(lnd("M2IDNumber"), 20) &
+            Dim svRec As String = "1" & Format(Now, "MMddyyyyHHmmss") & "0" & AlphanumericField(lnd("M2IDNumber"), 20) &
                 AlphanumericField(IIf(Len(Trim(ln("Cycle"))) > 0, ln("Cycle"), lnd("M2CycleCode")), 2) & AlphanumericField(ln("AccountNumber"), 30) &
                 AlphanumericField(ln("M2PortfolioType"), 1) & AlphanumericField(ln("M2AccountType"), 2) & DateField(ln("OpenDate")) &
                 AmountField(IIf(ln("LoanType") = MLP2.LoanTypes.Variable, ln("Principal"), 0)) & AmountField(ln("Principal")) &
@@ -135,15 +133,19 @@ Public Module Metro2
                 IIf(bDelinquent, DateField(ln("M2FirstDelinquency")), DateField(Nothing)) &
                 IIf(ln("Closed") <> MLP2.LoanClosedStatuses.Open, DateField(ln("CloseDate")), DateField(Nothing)) &
                 IIf(ln("M2PaymentReceived") > 0, DateField(ln("MostRecentPayment")), DateField(Nothing)) & Space(17) &
-                AlphanumericField(bw("M2ConsumerTransactionType"), 1) & AlphanumericField(IIf(bCo, bw("Company"), bw("LastName")), 25) &
-                AlphanumericField(IIf(bCo, "", bw("FirstName")), 20) & AlphanumericField(IIf(bCo, "", bw("MiddleName")), 20) & " " & svSSN & svDOB & svPhone &
-                AlphanumericField(bw("M2ECOACode"), 1) & AlphanumericField(bw("M2ConsumerInformationIndicator"), 2) & AlphanumericField(bw("M2CountryCode"), 2) &
+                AlphanumericField(bw("M2ConsumerTransactionType"), 1) & ConsumerFields(bw, "B", colCount) & AlphanumericField(bw("M2CountryCode"), 2) &
                 AlphanumericField(bw(svAddr & "Address"), 32) & AlphanumericField(bw(svAddr & "Address2"), 32) & AlphanumericField(bw(svAddr & "City"), 20) &
                 AlphanumericField(bw("M2StateCode"), 2) & AlphanumericField(Replace(bw(svAddr & "PostalCode"), "-", ""), 9) &
-                AlphanumericField(bw("M2AddressIndicator"), 1) & AlphanumericField(bw("M2ResidenceCode"), 1))
-            For Each svKey As String In New String() {"S" & svStatus, "E" & Trim(bw("M2ECOACode")), IIf(Val(svSSN) > 0, "SSN", ""), IIf(Val(svDOB) > 0, "DOB", ""), IIf(Val(svPhone) > 0, "TEL", "")}
-                colCount(svKey) = If(colCount.ContainsKey(svKey), colCount(svKey), 0) + 1
-            Next
+                AlphanumericField(bw("M2AddressIndicator"), 1) & AlphanumericField(bw("M2ResidenceCode"), 1)
+            colCount("S" & svStatus) = If(colCount.ContainsKey("S" & svStatus), colCount("S" & svStatus), 0) + 1
+            ' Secondary borrowers, when the portfolio reports them, follow in J1 segments (same address).
+            If TypeOf pfl Is MLP2.FilePortfolio AndAlso CType(pfl, MLP2.FilePortfolio).ReportSecondaryBorrowers Then
+                For Each svField As String In New String() {"Borrower2", "Borrower3", "Borrower4"}
+                    Dim bj As MLP2.Borrower = pfl.LoanObject(CLng(ln(svField)), MLP2.MLP2ObjectTypes.Borrower, True)
+                    If Not IsNothing(bj) Then svRec &= "J1" & " " & ConsumerFields(bj, "J1", colCount) & " "
+                Next
+            End If
+            colRecs.Add(NumericField(Len(svRec) + 4, 4) & svRec)
         Next
         If IsNothing(lndr) Then lndr = New MLP2.Lender
         colRecs.Insert(0, "0426" & "HEADER" & AlphanumericField(lndr("M2CycleCode"), 2) & AlphanumericField(lndr("InnovisID"), 10) & AlphanumericField(lndr("EquifaxID"), 10) &
@@ -152,12 +154,31 @@ Public Module Metro2
             NumericField(lndr("ServicePhone"), 10) & Space(40 + 5 + 10 + 146))
         ' Trailer counts in the format's order; keys never counted here (other segments, block count) give zeros.
         Dim svTrailer As String = "0426" & "TRAILER" & NumericField(colRecs.Count - 1, 9) & Space(9)
-        For Each svKey As String In Split("SDF J1 J2 BLK SDA S05 S11 S13 S61 S62 S63 S64 S65 S71 S78 S80 S82 S83 S84 S88 S89 S93 S94 S95 S96 S97 EZ N1 K1 K2 K3 K4 L1 SSN SSN J1 J2 DOB DOB J1 J2 TEL")
+        For Each svKey As String In Split("SDF J1 J2 BLK SDA S05 S11 S13 S61 S62 S63 S64 S65 S71 S78 S80 S82 S83 S84 S88 S89 S93 S94 S95 S96 S97 EZ N1 K1 K2 K3 K4 L1 SSN BSSN J1SSN J2SSN DOB BDOB J1DOB J2DOB TEL")
             svTrailer &= NumericField(If(colCount.ContainsKey(svKey), colCount(svKey), 0), 9)
         Next
         colRecs.Add(svTrailer & Space(19))
         IO.File.WriteAllText(svFile, Join(colRecs.ToArray, vbCrLf) & vbCrLf, Text.Encoding.ASCII)
     End Sub
+
+    ''' <summary>
+    ''' The consumer part of a base or J1 segment, surname to consumer information indicator (96
+    ''' characters), counted for the trailer: the segment (svSegment, "B" or "J1"), the ECOA code,
+    ''' and the SSN, date of birth and telephone where given, SSN and date of birth also by segment.
+    ''' </summary>
+    Private Function ConsumerFields(ByVal bw As MLP2.Borrower, ByVal svSegment As String, ByVal colCount As Dictionary(Of String, Integer)) As String
+        Dim svSSN As String = NumericField(bw("SSN"), 9), svPhone As String = NumericField(bw("DayPhone"), 10)
+        Dim svDOB As String = IIf(CDate(bw("DOB")) < Today, DateField(bw("DOB")), DateField(Nothing))
+        ' The name is the company's when the portfolio prefers borrower companies and one is given.
+        Dim bCo As Boolean = MLP2.Config.CompanyPreference And Len(Trim(bw("Company"))) > 0
+        For Each svKey As String In New String() {svSegment, "E" & Trim(bw("M2ECOACode")), IIf(Val(svSSN) > 0, "SSN", ""), IIf(Val(svSSN) > 0, svSegment & "SSN", ""),
+                IIf(Val(svDOB) > 0, "DOB", ""), IIf(Val(svDOB) > 0, svSegment & "DOB", ""), IIf(Val(svPhone) > 0, "TEL", "")}
+            colCount(svKey) = If(colCount.ContainsKey(svKey), colCount(svKey), 0) + 1
+        Next
+        Return AlphanumericField(IIf(bCo, bw("Company"), bw("LastName")), 25) & AlphanumericField(IIf(bCo, "", bw("FirstName")), 20) &
+            AlphanumericField(IIf(bCo, "", bw("MiddleName")), 20) & " " & svSSN & svDOB & svPhone &
+            AlphanumericField(bw("M2ECOACode"), 1) & AlphanumericField(bw("M2ConsumerInformationIndicator"), 2)
+    End Function
 
     ''' <summary>The loan's stored status code, else 13 once satisfied, else 11 or the delinquency code of its status.</summary>
     Private Function AccountStatus(ByVal ln As MLP2.Loan) As String
