@@ -177,6 +177,43 @@ Public Class LoanJobsTests
         Assert.That(pf.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, Saved("A1").ObjectID).Length, Iz.EqualTo(3))
     End Sub
 
+    ''' <summary>Manage Payments' Delete with no payment chosen does nothing, as Edit.</summary>
+    <Test>
+    Public Sub ManagePaymentsDeleteWithNothingChosenDeletesNothing()
+        SelectLoan("A1")
+        TestSupport.AnswerDialogs(Of frmManagePayments)(
+            Sub(m)
+                m.btnDelete.PerformClick()
+                m.Close()
+            End Sub, Sub() Run("mnuManagePayments_Click"))
+        Assert.That(pf.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, Saved("A1").ObjectID).Length, Iz.EqualTo(2))
+        Assert.That(Cell("A1", 4), Iz.EqualTo(Money(1009.81)))
+    End Sub
+
+    ''' <summary>After a loan job (here Manage Rates) the row shows the loan unlocked again.</summary>
+    <Test>
+    Public Sub ManageRatesLeavesTheRowUnlocked()
+        SelectLoan("A1")
+        TestSupport.AnswerDialogs(Of frmManageRates)(Sub(m) m.Close(), Sub() Run("mnuManageRates_Click"))
+        Assert.That(Cell("A1", 1), Iz.EqualTo("U"))
+    End Sub
+
+    ''' <summary>
+    ''' A loan whose first payment falls on its interest start, as with the wizard's default dates
+    ''' (all today), is listed with its principal as balance and its first payment due.
+    ''' </summary>
+    <Test>
+    Public Sub LoanDueOnItsInterestStartListsItsBalance()
+        Dim ln As Loan = ModelTests.SmallLoan("T1")
+        ln("OpenDate") = Today : ln("FirstInterest") = Today : ln("FirstPayment") = Today : ln("MaturationDate") = Today.AddMonths(11)
+        NewLoan(ln)
+        Run("RefreshView", False)
+        SelectLoan("T1")
+        Run("mnuRecalculateLoan_Click")
+        Assert.That(Cell("T1", 4), Iz.EqualTo(Money(1200)))
+        Assert.That(Cell("T1", 11), Iz.EqualTo(Money(106.62)))
+    End Sub
+
     ''' <summary>
     ''' Loan > Rates > Change Rate: 24 % from 1 Mar. The row shows today's rate at once, and the
     ''' payoff on 1 Apr charges March at the new rate: 1,009.81 * 24 % * 31 / 365 = 20.58.

@@ -254,6 +254,43 @@ Public Class RecordsAndToolsTests
     End Sub
 
     ''' <summary>
+    ''' Payment Calculator > Create Loan: 24 monthly payments from 1 Apr 2026 end on 1 Mar 2028,
+    ''' the maturity Loan > New Loan offers for them.
+    ''' </summary>
+    <Test>
+    Public Sub PaymentCalculatorCreateLoanOffersTheMaturityOfItsPayments()
+        Dim f As frmMain = StartOnPortfolio()
+        Try
+            Dim dtOffered As Date
+            TestSupport.AnswerDialogs(Of frmWizard)(
+                Sub(w)
+                    If TypeOf w Is frmLoanWiz1Account Then DirectCast(w, frmLoanWiz1Account).txtAccountNumber.Text = "C1"
+                    If TypeOf w Is frmLoanWiz4Type Then DirectCast(w, frmLoanWiz4Type).rbFixedTerm.Checked = True
+                    If TypeOf w Is frmLoanWiz3Dates Then
+                        With DirectCast(w, frmLoanWiz3Dates)
+                            .dtOpen.Value = #3/1/2026# : .dtInterest.Value = #3/1/2026# : .dtPayment.Value = #4/1/2026#
+                        End With
+                    End If
+                    If TypeOf w Is frmLoanWiz5bMaturation Then
+                        dtOffered = DirectCast(w, frmLoanWiz5bMaturation).dtMature.Value.Date
+                        w.DialogResult = DialogResult.Cancel
+                    Else
+                        w.btnNext.PerformClick()
+                    End If
+                End Sub,
+                Sub() TestSupport.AnswerDialogs(Of frmCalculator)(
+                    Sub(c)
+                        c.nmPrincipal.Value = 1200
+                        c.nmPayments.Value = 24
+                        c.btnCreateLoan.PerformClick()
+                    End Sub, Sub() Run(f, "mnuPaymentCalculator_Click")))
+            Assert.That(dtOffered, Iz.EqualTo(#3/1/2028#))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Per diem interest on 1,200 at 12 % is 0.39 (rounded as a payment); 31 days to the first
     ''' payment make 12.09, which New Payment records as an interest-only payment.
     ''' </summary>

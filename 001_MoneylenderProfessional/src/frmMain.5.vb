@@ -6,7 +6,7 @@ Partial Public Class frmMain
 #Region "Loan options"
 
     Private Sub mnuManagePayments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuManagePayments.Click, mnuC_ManagePayments.Click
-        ' A loan is locked from the check until the last line of this handler. Every path that
+        ' A loan is locked from the check until just before its row is redrawn. Every path that
         ' sets the lock must clear it with the same ID and type pair.
         If pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) Then
             MsgBox("This loan is locked by another user.")
@@ -27,11 +27,11 @@ Partial Public Class frmMain
         'Recompute current loan
         MLP2.LoanCalculator.ComputeBalance(MP.Loan, pfl, True)
 
-        'Refresh loan object
-        RedrawSelectedLoan()
-
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+
+        'Refresh loan object
+        RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuNewRate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewRate.Click, mnuC_ChangeRate.Click
@@ -66,12 +66,12 @@ Partial Public Class frmMain
 
                 'Recompute current loan
                 MLP2.LoanCalculator.ComputeBalance(CurrentLoan, pfl, True)
-                RedrawSelectedLoan()
             End If
         End With
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+        If FR.DialogResult = DialogResult.OK Then RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuManageRates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuManageRates.Click
@@ -90,11 +90,11 @@ Partial Public Class frmMain
         'Recompute current loan
         MLP2.LoanCalculator.ComputeBalance(FMR.Loan, pfl, True)
 
-        'Refresh loan object
-        RedrawSelectedLoan()
-
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+
+        'Refresh loan object
+        RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuThirdPartyFee_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuThirdPartyFee.Click
@@ -112,11 +112,11 @@ Partial Public Class frmMain
         ' Recalculate and redraw only on OK. A cancelled dialog just releases the lock.
         If CAF.ShowDialog = DialogResult.OK Then
             pfl.CalculateLoan(CAF.Loan.ObjectID)
-            RedrawSelectedLoan()
         End If
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+        If CAF.DialogResult = DialogResult.OK Then RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuOneTimeFee_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOneTimeFee.Click
@@ -136,11 +136,11 @@ Partial Public Class frmMain
             ' on OK.
             pfl.LoanObject(FAF.AdditionalFee.ObjectID, MLP2.MLP2ObjectTypes.AdditionalFee, True) = FAF.AdditionalFee
             pfl.CalculateLoan(CurrentLoan.ObjectID)
-            RedrawSelectedLoan()
         End If
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+        If FAF.DialogResult = DialogResult.OK Then RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuManageFees_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuManageFees.Click
@@ -158,10 +158,10 @@ Partial Public Class frmMain
 
         'Recompute current loan
         pfl.CalculateLoan(CurrentLoan.ObjectID)
-        RedrawSelectedLoan()
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+        RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuChangeRegularPayment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuChangeRegularPayment.Click, mnuC_ChangePayment.Click
@@ -183,11 +183,11 @@ Partial Public Class frmMain
             ' loan is recalculated.
             pfl.LoanObject(0, MLP2.MLP2ObjectTypes.RegularPayment, True) = CRP.RegularPayment
             pfl.CalculateLoan(CRP.Loan.ObjectID)
-            RedrawSelectedLoan()
         End If
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+        If CRP.DialogResult = DialogResult.OK Then RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuManageRegularPayments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuManageRegularPayments.Click
@@ -206,11 +206,11 @@ Partial Public Class frmMain
         'Recompute current loan
         pfl.CalculateLoan(CurrentLoan.ObjectID)
 
-        'Refresh the grid
-        RedrawSelectedLoan()
-
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+
+        'Refresh the grid
+        RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuChangeBorrowers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuChangeBorrowers.Click, mnuC_ChangeBorrower.Click
@@ -238,12 +238,12 @@ Partial Public Class frmMain
         If r = DialogResult.OK Or r = DialogResult.Yes Then
             'Signals to save the current borrower
             pfl.LoanObject(CurrentLoan.ObjectID, CurrentLoan.ObjectType, True) = CurrentLoan
-            'Updates changes
-            RedrawSelectedLoan()
         End If
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, CurrentLoan.ObjectType) = False
+        'Updates changes
+        If r = DialogResult.OK Or r = DialogResult.Yes Then RedrawSelectedLoan()
     End Sub
 
     Private Sub mnuChangeLender_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuChangeLender.Click, mnuC_ChangeLender.Click
@@ -264,12 +264,12 @@ Partial Public Class frmMain
             'New lender was selected to replace the current lender
             CurrentLoan("LenderID") = frmSLND.SelectedLender.ObjectID
             pfl.LoanObject(CurrentLoan.ObjectID, CurrentLoan.ObjectType, True) = CurrentLoan
-            'Refresh the grid
-            RedrawSelectedLoan()
         End If
 
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, CurrentLoan.ObjectType) = False
+        'Refresh the grid
+        If r = DialogResult.OK Or r = DialogResult.Yes Then RedrawSelectedLoan()
     End Sub
 
     ''' <summary>
@@ -540,11 +540,11 @@ Partial Public Class frmMain
         'Recompute current loan
         MLP2.LoanCalculator.ComputeBalance(FLF.Loan, pfl, True)
 
-        'Refresh loan object
-        RedrawSelectedLoan()
-
         'Unlock loan
         pfl.Locked(CurrentLoan.ObjectID, MLP2.MLP2ObjectTypes.Loan) = False
+
+        'Refresh loan object
+        RedrawSelectedLoan()
     End Sub
 
 #End Region

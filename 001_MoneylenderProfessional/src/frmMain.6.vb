@@ -115,6 +115,9 @@ Partial Public Class frmMain
         ' value. For example, monthly payments with monthly compounding give True, and monthly
         ' payments with daily compounding give False.
         tmpLoan("CompoundWithPayment") = (tmpLoan("PaymentFrequency") = tmpLoan("CompoundFrequency"))
+        ' With the count and frequency preset, the term page works the maturity out from the first
+        ' payment only when the maturity is on or before it, so it starts at the earliest date.
+        tmpLoan("MaturationDate") = DateTimePicker.MinimumDateTime
         ' The list is refreshed only when the wizard returns 0.
         If Wizards.LoanWizard(tmpLoan, pfl, 0) = 0 Then Me.RefreshView(False)
     End Sub

@@ -179,6 +179,7 @@ Public Class frmManagePayments
     End Sub
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         'this subroutine is used to delete a payment from the portfolio
+        If IsNothing(Me.CurrentPayment) Then Exit Sub
         If Me.lvPayments.SelectedItems.Count > 1 Then
             If MsgBox("Are you sure you want to delete these " & lvPayments.SelectedItems.Count & " payments?", MsgBoxStyle.YesNo, "Confirm Delete") = MsgBoxResult.Yes Then
                 Dim pmt As Payment

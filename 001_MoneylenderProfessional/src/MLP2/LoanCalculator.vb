@@ -1130,6 +1130,8 @@ Public Module LoanCalculator
     ''' (dtFirst, dtLast], snapshots the loan fields. A period ending before dtTarget records the
     ''' past-due amount, and each such period overwrites the last. Returns True when the period
     ''' reaches the target.
+    ''' A period of no days on dtTarget (an interest start that is also the first due date or the
+    ''' open date) snapshots them too, as no other period contains that date.
     ''' </summary>
     Private Function ManageDueAmounts(dtFirst As Date, dtLast As Object, dtTarget As Date, pkg As ComputePackage) As Boolean
 
@@ -1143,7 +1145,7 @@ Public Module LoanCalculator
 
             End If
 
-        ElseIf dtFirst < dtTarget And dtLast >= dtTarget Then
+        ElseIf dtFirst < dtTarget And dtLast >= dtTarget Or dtFirst = dtTarget And dtLast = dtTarget Then
 
             If pkg.bIntOnlyMode = LoanModes.Interest_Is_Amount_Due Then
 
