@@ -190,4 +190,36 @@ Public Class NetworkTests
             pf.Close()
         End Try
     End Sub
+
+    ''' <summary>Configure Portfolio Users > New: a user saved with only login and password is kept, read-only.</summary>
+    <Test>
+    Public Sub NewUserSavedWithoutPickingAPermissionIsReadOnly()
+        Dim pf As FilePortfolio = ModelTests.NewPortfolio()
+        Dim f As New frmMain With {.pfl = pf}
+        Try
+            f.Show()
+            TestSupport.AnswerDialogs(Of frmUser)(
+                Sub(u)
+                    u.txtLoginID.Text = "al"
+                    u.txtPassword.Text = "pw"
+                    u.btnOK.PerformClick()
+                End Sub, Sub() TestSupport.AnswerDialogs(Of frmManageUsers)(
+                    Sub(m)
+                        m.btnNew.PerformClick()
+                        m.btnClose.PerformClick()
+                    End Sub, Sub() Click(f, "mnuManageUsers_Click")))
+            Assert.That(CType(pf.SortRecords(MLP2ObjectTypes.User).Single()("AuthorizationLevel"), UserAuthorityTypes), Iz.EqualTo(UserAuthorityTypes.ReadOnlyNormal))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>The tray icon's "Open Moneylender Pro" brings the minimized window back.</summary>
+    <Test>
+    Public Sub TrayOpenItemRestoresTheMinimizedWindow()
+        Using f As New frmMain With {.WindowState = FormWindowState.Minimized}
+            f.mnuOpenMPL.PerformClick()
+            Assert.That(f.WindowState, Iz.Not.EqualTo(FormWindowState.Minimized))
+        End Using
+    End Sub
 End Class

@@ -234,6 +234,35 @@ Public Class RecordsAndToolsTests
         End Try
     End Sub
 
+    ''' <summary>Editing the note from the scheduled notice saves it, as Manage Records' own edit does.</summary>
+    <Test>
+    Public Sub QuickNoteEditedFromTheNoticeIsSaved()
+        Dim f As frmMain = StartOnPortfolio(
+            Sub(pf, lnd)
+                Dim tmp As New Template(0, 0)
+                tmp("VoucherType") = VoucherTypes.QuickNote_Letterhead
+                pf.LoanObject(0, MLP2ObjectTypes.Template, True) = tmp
+                Dim qn As New QuickNote
+                qn("LoanID") = pf.SortRecords(MLP2ObjectTypes.Loan)(0).ObjectID
+                qn("TemplateID") = tmp.ObjectID
+                qn("NoteDate") = Now.AddMinutes(-1)
+                pf.LoanObject(0, MLP2ObjectTypes.QuickNote, True) = qn
+            End Sub)
+        Try
+            Config.LastNoticeTime = Now.AddHours(-1)
+            Run(f, "tmrSchedule_Tick")
+            Dim fn As frmQuickNotice = Application.OpenForms.OfType(Of frmQuickNotice).Single
+            TestSupport.AnswerDialogs(Of frmQuickNote)(
+                Sub(n)
+                    n.txtField1.Text = "ed"
+                    n.btnSave.PerformClick()
+                End Sub, Sub() GetType(frmQuickNotice).GetMethod("lnkDesc_LinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(fn, {Nothing, Nothing}))
+            Assert.That(Records(f, MLP2ObjectTypes.QuickNote).Single()("Field1"), Iz.EqualTo("ed"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Test>
     Public Sub PaymentCalculatorShowsTheRegularPaymentAndTotals()
         Dim f As frmMain = StartOnPortfolio()
@@ -405,6 +434,30 @@ Public Class RecordsAndToolsTests
             End Sub)
         Try
             Assert.That(f.lvLoans.Items.Count, Iz.EqualTo(2))
+            Run(f, "mnuToolShowBrokenMultilender_Click")
+            Assert.That(ItemTexts(f.lvLoans), Iz.EqualTo({"A1"}))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>A lender deleted in Manage Lenders after the tool has looked it up counts as missing.</summary>
+    <Test>
+    Public Sub ShowBrokenMultilenderListsALoanWhoseLenderWasJustDeleted()
+        Dim lndNew As New Lender(0, 0)
+        Dim f As frmMain = StartOnPortfolio(
+            Sub(pf, lnd)
+                pf.LoanObject(0, MLP2ObjectTypes.Lender, True) = lndNew
+                Dim la As New LenderAssociation2(0, 0)
+                la("LoanID") = pf.SortRecords(MLP2ObjectTypes.Loan)(0).ObjectID
+                la("LenderID") = lndNew.ObjectID
+                pf.LoanObject(0, MLP2ObjectTypes.LenderAssociation2, True) = la
+            End Sub)
+        Try
+            Run(f, "mnuToolShowBrokenMultilender_Click")
+            Assert.That(f.lvLoans.Items.Count, Iz.EqualTo(0))
+            ' As Manage Lenders' Delete does.
+            f.pfl.DeleteObject(lndNew.ObjectID, MLP2ObjectTypes.Lender)
             Run(f, "mnuToolShowBrokenMultilender_Click")
             Assert.That(ItemTexts(f.lvLoans), Iz.EqualTo({"A1"}))
         Finally

@@ -21,6 +21,7 @@ Public Class frmUser
             With usr
                 txtName.Text = !UserName
                 cmbPermission.SelectedItem = MLP2.Config.EnumToName(CType(!AuthorizationLevel, MLP2.UserAuthorityTypes))
+                If cmbPermission.SelectedIndex < 0 Then cmbPermission.SelectedIndex = 0
                 txtLoginID.Text = !LoginID
                 txtPassword.Text = !Password
                 txtCustom1.Text = !Custom1

@@ -547,7 +547,7 @@ Partial Public Class frmMain
         strThread.Start()
     End Sub
 
-    Private Sub mnuDisconnectPortfolio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisconnectPortfolio.Click
+    Private Sub mnuDisconnectPortfolio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisconnectPortfolio.Click, mnuOpenMPL.Click
         If Me.WindowState = FormWindowState.Minimized Then Me.WindowState = Config.LastWindowState
     End Sub
 

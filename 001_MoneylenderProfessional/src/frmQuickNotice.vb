@@ -58,6 +58,7 @@ Public Class frmQuickNotice
         f1.QuickNote = qn
         ' The pop-up closes only on OK. On cancel it stays open with the values set by SetNote.
         If f1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            pfl.LoanObject(qn.ObjectID, MLP2.MLP2ObjectTypes.QuickNote, True) = f1.QuickNote
             Me.Close()
         End If
     End Sub

@@ -486,6 +486,7 @@ Namespace MLP2
                     bw.Write(True)
                 End If
                 Indexes(ObjectType).RemoveItem(ObjectID)
+                SetObj(ObjectID, ObjectType, Nothing)
             End SyncLock
         End Sub
 

@@ -42,6 +42,7 @@ Public Class NetworkPortfolio
             Me.NetErr()
             Return
         End If
+        Me.SetObj(ObjectID, ObjectType, Nothing)
         If Config.PlaySounds Then SoundClass.SaveBeep()
     End Sub
 

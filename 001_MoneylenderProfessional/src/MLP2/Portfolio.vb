@@ -396,7 +396,7 @@ Public MustInherit Class Portfolio
         Return GetObj
     End Function
 
-    Private Sub SetObj(ObjectID As Long, objType As MLP2ObjectTypes, Value As LoanObject)
+    Protected Sub SetObj(ObjectID As Long, objType As MLP2ObjectTypes, Value As LoanObject)
         Dim index As Integer
         index = Array.IndexOf(cacheID, ObjectID)
         While index >= 0
