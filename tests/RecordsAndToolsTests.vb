@@ -455,7 +455,10 @@ Public Class RecordsAndToolsTests
         End Try
     End Sub
 
-    ''' <summary>Only a loan with a lender share pointing at a lender that is gone is listed.</summary>
+    ''' <summary>
+    ''' Only a loan with a lender share pointing at a lender that is gone is listed, also when the
+    ''' lender was deleted (as Manage Lenders' Delete does) after the tool had looked it up.
+    ''' </summary>
     <Test>
     Public Sub ShowBrokenMultilenderListsOnlyLoansWithAMissingLender()
         Dim f As frmMain = StartOnPortfolio(
@@ -473,30 +476,9 @@ Public Class RecordsAndToolsTests
             Assert.That(f.lvLoans.Items.Count, Iz.EqualTo(2))
             Run(f, "mnuToolShowBrokenMultilender_Click")
             Assert.That(ItemTexts(f.lvLoans), Iz.EqualTo({"A1"}))
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    ''' <summary>A lender deleted in Manage Lenders after the tool has looked it up counts as missing.</summary>
-    <Test>
-    Public Sub ShowBrokenMultilenderListsALoanWhoseLenderWasJustDeleted()
-        Dim lndNew As New Lender(0, 0)
-        Dim f As frmMain = StartOnPortfolio(
-            Sub(pf, lnd)
-                pf.LoanObject(0, MLP2ObjectTypes.Lender, True) = lndNew
-                Dim la As New LenderAssociation2(0, 0)
-                la("LoanID") = pf.SortRecords(MLP2ObjectTypes.Loan)(0).ObjectID
-                la("LenderID") = lndNew.ObjectID
-                pf.LoanObject(0, MLP2ObjectTypes.LenderAssociation2, True) = la
-            End Sub)
-        Try
+            f.pfl.DeleteObject(f.pfl.SortRecords(MLP2ObjectTypes.Lender)(0).ObjectID, MLP2ObjectTypes.Lender)
             Run(f, "mnuToolShowBrokenMultilender_Click")
-            Assert.That(f.lvLoans.Items.Count, Iz.EqualTo(0))
-            ' As Manage Lenders' Delete does.
-            f.pfl.DeleteObject(lndNew.ObjectID, MLP2ObjectTypes.Lender)
-            Run(f, "mnuToolShowBrokenMultilender_Click")
-            Assert.That(ItemTexts(f.lvLoans), Iz.EqualTo({"A1"}))
+            Assert.That(ItemTexts(f.lvLoans), Iz.EqualTo({"A1", "B1"}))
         Finally
             f.Close()
         End Try
