@@ -8,8 +8,8 @@ Friend Class ListViewItemComparer
 	Public Sub New(column As Integer, frm As frmMain)
 		col = column
 		fm = frm
-		' -1 means the column type is not yet known; the first Compare call detects it once
-		' and reuses it for the whole sort.
+		' -1 means the column type is not yet known; the first Compare call that meets a
+		' cell neither blank nor "- - -" detects it once and reuses it for the whole sort.
 		nvType = -1
 	End Sub
 
@@ -20,11 +20,14 @@ Friend Class ListViewItemComparer
 		Dim itemY As String = CType(y, ListViewItem).SubItems(col).Text
 
 		If nvType < 0 Then
-			If InStr(itemX, MLP2.Config.CurrencyChar) = 1 Then
+			Dim probe As String = itemX
+			If Len(Trim(probe)) = 0 Or probe = "- - -" Then probe = itemY
+			If Len(Trim(probe)) = 0 Or probe = "- - -" Then Return 0
+			If InStr(probe, MLP2.Config.CurrencyChar) = 1 Then
 				nvType = 0 ' Currency
-			ElseIf InStr(itemX, "%") > 1 Then
+			ElseIf InStr(probe, "%") > 1 Then
 				nvType = 1 ' Percent
-			ElseIf IsDate(itemX) Then
+			ElseIf IsDate(probe) Then
 				nvType = 2 ' Datum
 			Else
 				nvType = 3 ' String
