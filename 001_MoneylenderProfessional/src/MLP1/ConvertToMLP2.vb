@@ -105,7 +105,7 @@ Public Module ConvertToMLP2
                             oMLP2Borrower("CCExpiration") = oBorrower.CCExpiration
                             oMLP2Borrower("CCName") = oBorrower.CCName
                             oMLP2Borrower("CCNumber") = oBorrower.CCNumber
-                            oMLP2Borrower("CCExpiration") = oBorrower.CCSecurity
+                            oMLP2Borrower("CCSecurity") = oBorrower.CCSecurity
                             oMLP2Borrower("Company") = oBorrower.Company
                             oMLP2Borrower("CreditScore") = oBorrower.CreditScore
                             oMLP2Borrower("DayPhone") = oBorrower.DayPhone
