@@ -16,7 +16,7 @@ Class Portfolio
 
     Friend Sub Save()
         If Not IsNothing(prc) Then
-            prc.Abort()
+            prc.Join()
         End If
         prc = New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Write))
         prc.Start()
@@ -26,34 +26,37 @@ Class Portfolio
             Exit Sub
         End If
         Dim fs As New FileStream(File, FileMode.Create, FileAccess.Write, FileShare.None)
-        'make sure file size is set to 0
-        fs.SetLength(0)
+        Try
+            'make sure file size is set to 0
+            fs.SetLength(0)
 
-        Dim s As Stream
-        Dim enc As New RijndaelManaged
-        If Len(Password) > 0 Then
-            Dim key(15) As Byte
-            For lp As Integer = 0 To 15
-                key(lp) = Asc(Mid(Password, lp Mod Len(Password) + 1, 1))
-            Next
-            s = New CryptoStream(fs, enc.CreateEncryptor(key, key), CryptoStreamMode.Write)
-        Else
-            'default password
-            Dim key(15) As Byte
-            For lp As Integer = 0 To 15
-                key(lp) = Asc(Mid("45fFvrpF8W4sKtDy", lp Mod Len("45fFvrpF8W4sKtDy") + 1, 1))
-            Next
-            s = New CryptoStream(fs, enc.CreateEncryptor(key, key), CryptoStreamMode.Write)
-        End If
-        Dim bw As New BinaryWriter(s)
-        'write file header
-        bw.Write("Moneylender Professional from DranoVio")
-        bw.Write(MLP2.Config.ActivationVersion)
+            Dim s As Stream
+            Dim enc As New RijndaelManaged
+            If Len(Password) > 0 Then
+                Dim key(15) As Byte
+                For lp As Integer = 0 To 15
+                    key(lp) = Asc(Mid(Password, lp Mod Len(Password) + 1, 1))
+                Next
+                s = New CryptoStream(fs, enc.CreateEncryptor(key, key), CryptoStreamMode.Write)
+            Else
+                'default password
+                Dim key(15) As Byte
+                For lp As Integer = 0 To 15
+                    key(lp) = Asc(Mid("45fFvrpF8W4sKtDy", lp Mod Len("45fFvrpF8W4sKtDy") + 1, 1))
+                Next
+                s = New CryptoStream(fs, enc.CreateEncryptor(key, key), CryptoStreamMode.Write)
+            End If
+            Dim bw As New BinaryWriter(s)
+            'write file header
+            bw.Write("Moneylender Professional from DranoVio")
+            bw.Write(MLP2.Config.ActivationVersion)
 
-        Lenders.Write(bw)
-        bw.Close()
-        s.Close()
-        fs.Close()
+            Lenders.Write(bw)
+            bw.Close()
+            s.Close()
+        Finally
+            fs.Close()
+        End Try
     End Sub
     Friend Overloads Function Read() As Boolean
         PortfolioFile.Read(Me, File)
