@@ -33,8 +33,10 @@ Friend Module PortfolioFile
                     For intKeyIndex = 0 To 15
                         btKey(intKeyIndex) = Asc(Mid(frmPassword.Password, intKeyIndex Mod Len(frmPassword.Password) + 1, 1))
                     Next
+                    frmPassword.Dispose()
                     swEncryptor = New System.Security.Cryptography.CryptoStream(fsFileStream, rmEncryptor.CreateDecryptor(btKey, btKey), System.Security.Cryptography.CryptoStreamMode.Read)
                 Else
+                    frmPassword.Dispose()
                     brReader.Close()
                     swEncryptor.Close()
                     fsFileStream.Close()
@@ -62,12 +64,23 @@ Friend Module PortfolioFile
             Else
                 fv = TW_MLPFileVersions.UnrecognizedVersion
             End If
-            pfl.Lenders.Read(brReader)
+            ReadLenders(pfl, brReader, swEncryptor, fsFileStream)
             'close the file
             brReader.Close()
             swEncryptor.Close()
             fsFileStream.Close()
         End If
+    End Sub
+
+    Private Sub ReadLenders(ByRef pfl As Portfolio, ByVal brReader As IO.BinaryReader, ByVal swEncryptor As IO.Stream, ByVal fsFileStream As IO.FileStream)
+        Try
+            pfl.Lenders.Read(brReader)
+        Catch
+            brReader.Close()
+            swEncryptor.Close()
+            fsFileStream.Close()
+            Throw
+        End Try
     End Sub
 
 End Module
