@@ -204,7 +204,7 @@ Friend Class Loan
 
   Default Friend Overrides ReadOnly Property Compare(ByVal SecondValue As SubObject) As TWComparisonResult
     Get
-      If UCase(CType(SecondValue, Loan).AccountID) < AccountID Then
+      If UCase(CType(SecondValue, Loan).AccountID) < UCase(AccountID) Then
         Return TWComparisonResult.Less
       Else
         Return TWComparisonResult.Greater
