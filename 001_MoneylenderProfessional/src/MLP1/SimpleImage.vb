@@ -52,7 +52,9 @@ Class SimpleImage
     End Sub
 
     Friend Sub FromFile(ByVal svFile As String)
-        Image = CType(Bitmap.FromFile(svFile), Bitmap)
+        Using loaded As Bitmap = CType(Bitmap.FromFile(svFile), Bitmap)
+            Image = New Bitmap(loaded)
+        End Using
         CreateByteArray()
     End Sub
 
