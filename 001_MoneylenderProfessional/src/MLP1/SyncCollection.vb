@@ -128,9 +128,9 @@ Friend Class SyncCollection
     ''' </summary>
     ''' <param name="bw">The binary writer that will store the collection</param>
     Friend Sub Write(ByVal bw As IO.BinaryWriter)
-        bw.Write(col.Count)
-        bw.Write(nvType)
         SyncLock col
+            bw.Write(col.Count)
+            bw.Write(nvType)
             Dim itmRef As IEnumerator
             itmRef = col.GetEnumerator
             itmRef.Reset()
@@ -153,7 +153,7 @@ Friend Class SyncCollection
             so(io).Read(br)
         Next
         SyncLock col
-            col = New Collection
+            col.Clear()
             AddRange(so)
             Sort()
         End SyncLock
@@ -189,7 +189,10 @@ Friend Class SyncCollection
                 col.Remove(ioRef)
                 scTemp.Add(soRef)
             End While
-            col = scTemp.col
+            Dim soItem As SubObject
+            For Each soItem In scTemp.col
+                col.Add(soItem)
+            Next
         End SyncLock
     End Sub
 
