@@ -189,9 +189,9 @@ Public Class Borrower
             Case "6"
                 If svField = "S"c Then Me.Item("M2ConsumerTransactionType") = "A"
             Case "8"
-                If svField = "N"c Then Me.Item("M2ConsumerTransactionType") = "A"
-            Case "9"
                 If svField = "A"c Then Me.Item("M2ConsumerTransactionType") = "A"
+            Case "9"
+                If svField = "N"c Then Me.Item("M2ConsumerTransactionType") = "A"
         End Select
     End Sub
 
