@@ -767,78 +767,96 @@ Namespace MLP2
 
             While 1
                 tc = tcp.AcceptTcpClient
-                net = tc.GetStream
-                tbr = New System.IO.BinaryReader(net)
-                bw = New System.IO.BinaryWriter(net)
+                Try
+                    net = tc.GetStream
+                    tbr = New System.IO.BinaryReader(net)
+                    bw = New System.IO.BinaryWriter(net)
 
-                Dim packet As Byte = tbr.ReadByte()
-                Dim addr As System.Net.IPAddress = System.Net.IPAddress.Parse(tbr.ReadString())
-                tc.ReceiveBufferSize = 8000
-                tc.SendBufferSize = 8000
-                tc.NoDelay = True
+                    Dim packet As Byte = tbr.ReadByte()
+                    Dim addr As System.Net.IPAddress = System.Net.IPAddress.Parse(tbr.ReadString())
+                    tc.ReceiveBufferSize = 8000
+                    tc.SendBufferSize = 8000
+                    tc.NoDelay = True
 
-                If packet = NetworkRequestType.ConfirmPresence Then
-                    bw.Write("MLP2_DranoVio")
-                End If
+                    If packet = NetworkRequestType.ConfirmPresence Then
+                        bw.Write("MLP2_DranoVio")
+                    End If
 
-                netuser = New NetworkUser
-                netuser.Address = addr
-                netuser.tcp = tc
+                    netuser = New NetworkUser
+                    netuser.Address = addr
+                    netuser.tcp = tc
 
-                Dim id As Byte = tbr.ReadByte()
-                addr = System.Net.IPAddress.Parse(tbr.ReadString())
+                    Dim id As Byte = tbr.ReadByte()
+                    addr = System.Net.IPAddress.Parse(tbr.ReadString())
 
-                If id = NetworkRequestType.Login Then 'if id = 0 then this tells us to register a new user
+                    If id = NetworkRequestType.Login Then 'if id = 0 then this tells us to register a new user
 
-                    svuser = tbr.ReadString()
-                    svpass = tbr.ReadString()
-                    If svuser = "ANONYMOUS" Then
-                        If Header.AllowAnonymousAccess Then
-                            'create a new user
-                            netuser.Usr = New User(0, 0)
-                            netuser.Address = addr
-                            Try
-                                colUsers.Add(netuser, netuser.Address.ToString)
-                            Catch ex As Exception
-                                netuser = colUsers(netuser.Address.ToString)
-                            End Try
-                            netuser.Usr("AuthorizationLevel") = Header.AnonymousPermission
-                            netuser.Usr("LoginID") = svuser
-                            netuser.Usr("Password") = ""
-                            netuser.Permission = netuser.Usr("AuthorizationLevel")
-                            bw.Write(True)
-                            netuser.Write(bw)
-                            Header.Write(bw)
+                        svuser = tbr.ReadString()
+                        svpass = tbr.ReadString()
+                        If svuser = "ANONYMOUS" Then
+                            If Header.AllowAnonymousAccess Then
+                                'create a new user
+                                netuser.Usr = New User(0, 0)
+                                netuser.Address = addr
+                                Try
+                                    colUsers.Add(netuser, netuser.Address.ToString)
+                                Catch ex As Exception
+                                    ReplaceUser(netuser)
+                                End Try
+                                netuser.Usr("AuthorizationLevel") = Header.AnonymousPermission
+                                netuser.Usr("LoginID") = svuser
+                                netuser.Usr("Password") = ""
+                                netuser.Permission = netuser.Usr("AuthorizationLevel")
+                                bw.Write(True)
+                                netuser.Write(bw)
+                                Header.Write(bw)
+                            Else
+                                bw.Write(False)
+                                tc.Close()
+                            End If
                         Else
-                            bw.Write(False)
-                        End If
-                    Else
-                        'Find user and his permission levels
-                        netuser.Usr = FindUser(svuser, svpass)
-                        If IsNothing(netuser.Usr) Then
-                            bw.Write(False)
-                        Else
-                            netuser.Permission = netuser.Usr("AuthorizationLevel")
-                            netuser.Address = addr
-                            Try
-                                colUsers.Add(netuser, netuser.Address.ToString)
-                            Catch ex As Exception
-                                netuser = colUsers(netuser.Address.ToString)
-                            End Try
-                            bw.Write(True)
-                            netuser.Write(bw)
-                            Header.Write(bw)
+                            'Find user and his permission levels
+                            netuser.Usr = FindUser(svuser, svpass)
+                            If IsNothing(netuser.Usr) Then
+                                bw.Write(False)
+                                tc.Close()
+                            Else
+                                netuser.Permission = netuser.Usr("AuthorizationLevel")
+                                netuser.Address = addr
+                                Try
+                                    colUsers.Add(netuser, netuser.Address.ToString)
+                                Catch ex As Exception
+                                    ReplaceUser(netuser)
+                                End Try
+                                bw.Write(True)
+                                netuser.Write(bw)
+                                Header.Write(bw)
+                            End If
                         End If
                     End If
-                End If
 
-                If netuser.Permission > 9 Then
-                    'Start Thread to read incoming write requests and add to collection
-                    netuser.Thd = New Threading.Thread(AddressOf netuser.HandleRequests)
-                    netuser.pfl = Me
-                    netuser.Thd.Start()
-                End If
+                    If netuser.Permission > 9 Then
+                        'Start Thread to read incoming write requests and add to collection
+                        netuser.Thd = New Threading.Thread(AddressOf netuser.HandleRequests)
+                        netuser.pfl = Me
+                        netuser.Thd.Start()
+                    End If
+                Catch ex As Exception
+                    tc.Close()
+                End Try
             End While
+        End Sub
+
+        Private Sub ReplaceUser(newUser As NetworkUser)
+            Dim key As String = newUser.Address.ToString
+            Dim oldUser As NetworkUser = colUsers(key)
+            colUsers.Remove(key)
+            Try
+                oldUser.HandleCloseConnection()
+            Catch ex As Exception
+
+            End Try
+            colUsers.Add(newUser, key)
         End Sub
 
         Private Sub ReadIndex()
@@ -861,6 +879,7 @@ Namespace MLP2
                     fsIndex = Nothing
 
                 Catch ex As Exception
+                    If Not IsNothing(fsIndex) Then fsIndex.Close()
                     'create the index
                     CreateIndex()
                 End Try
@@ -916,7 +935,7 @@ Namespace MLP2
                     End If
 
                     'test the validity of this record
-                    If ObjectType > maxvalue Or _
+                    If ObjectType >= maxvalue Or _
                         ObjectID < 1 Or _
                         (ObjectOrigin <> 0 And ObjectOrigin <> 1 And ObjectOrigin <> &HFF) Then
                         'we need to fix the index
@@ -1072,10 +1091,11 @@ Namespace MLP2
             End Get
         End Property
 
-        Public Sub CloseConnection(ip As String)
+        Public Sub CloseConnection(usr As NetworkUser)
+            Dim ip As String = usr.Address.ToString
             Console.WriteLine("Closing connection: " & ip)
             Try
-                colUsers.Remove(ip)
+                If colUsers(ip) Is usr Then colUsers.Remove(ip)
             Catch ex As Exception
 
             End Try

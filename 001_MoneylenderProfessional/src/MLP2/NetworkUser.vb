@@ -268,7 +268,7 @@ Public Class NetworkUser
 
 		End Try
 		ltcp = Nothing
-		pfl.CloseConnection(Address.ToString)
+		pfl.CloseConnection(Me)
 		Console.WriteLine("Connection Closed: " & Me.Address.ToString())
 	End Sub
 
