@@ -146,6 +146,11 @@ Public Class NetworkUser
 		SyncLock pfl
 			Dim nvID As Int64 = nbr.ReadInt64
 			Dim ln As Loan = DirectCast(pfl.LoanObject(nvID, MLP2ObjectTypes.Loan, True), Loan)
+			If IsNothing(ln) Then
+				nbw.Write(False)
+				nbw.Write("This loan could not be found.")
+				Exit Sub
+			End If
 			pfl.CalculateLoan(ln.ObjectID)
 			nbw.Write(True)
 			ln.Write(nbw, False)
