@@ -262,6 +262,7 @@ Public MustInherit Class Portfolio
             'Save header
             SaveHeader()
         End If
+        frmPortfolio.Dispose()
     End Sub
 
     Protected Sub SaveHeader()
