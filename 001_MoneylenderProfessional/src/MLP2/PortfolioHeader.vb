@@ -179,8 +179,8 @@ Public Class PortfolioHeader
     End Sub
 
     ''' <summary>
-    ''' Only the leading marker sets this flag. A later marker mismatch or a caught exception leaves
-    ''' it as it was.
+    ''' The leading marker sets this flag, and a caught exception clears it. A later marker mismatch
+    ''' leaves it as it was.
     ''' </summary>
     Public ReadOnly Property FileValid() As Boolean
         Get      'State variable possibly valuable for other parts of program
@@ -362,6 +362,7 @@ Public Class PortfolioHeader
             ' Fields that InitializeValues does not reset keep whatever was read before the
             ' failure.
             InitializeValues() 'If there is some more important crash upstream
+            bValid = False
         End Try
 
     End Sub
