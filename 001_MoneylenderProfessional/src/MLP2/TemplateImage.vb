@@ -26,6 +26,7 @@ Public Class TemplateImage
             pMyPen.DashPattern = New Single() {2.0F, 2.0F}
             ' draws the main rectangle.
             g.DrawRectangle(pMyPen, (iX - 1), (iY - 1), (iWidth + 2), (iHeight + 2))
+            pMyPen.Dispose()
             ' 8-pixel grip at the bottom-right corner. Max and Min keep it inside boxes smaller
             ' than 8; a width of 5 gives a 5-wide grip starting at iX.
             iX = Math.Max(iX + iWidth - 8, iX)
