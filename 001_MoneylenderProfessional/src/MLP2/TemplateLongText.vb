@@ -32,12 +32,14 @@ Public Class TemplateLongText
         If Me("DrawBackground") Then
             Dim nvBGBrush As SolidBrush = New System.Drawing.SolidBrush(Drawing.Color.FromArgb(255, CType(Me("BackgroundColorR"), Global.System.Int32), CType(Me("BackgroundColorG"), Global.System.Int32), CType(Me("BackgroundColorB"), Global.System.Int32)))
             g.FillRectangle(nvBGBrush, nvLeft, nvTop, nvWidth, nvHeight)
+            nvBGBrush.Dispose()
         End If
 
         If Me("DrawBorder") Then
             ' Border width follows zoom: 1 at zoom 100, 2 at zoom 200.
             Dim nvPen As Pen = New Pen(Drawing.Color.FromArgb(255, CInt(Me("BorderColorR")), CInt(Me("BorderColorG")), CInt(Me("BorderColorB"))), 1 * CurrentZoom / 100)
             g.DrawRectangle(nvPen, nvLeft, nvTop, nvWidth, nvHeight)
+            nvPen.Dispose()
         End If
 
         nvText = Me("Text")
@@ -48,11 +50,15 @@ Public Class TemplateLongText
         nvStringFormat.Alignment = CType(Me("TextAlign"), Drawing.StringAlignment)
 
         g.DrawString(nvText, nvFont, nvBrush, New System.Drawing.RectangleF(nvLeft, nvTop, nvWidth, nvHeight), nvStringFormat)
+        nvFont.Dispose()
+        nvStringFormat.Dispose()
+        nvBrush.Dispose()
 
         If bSelected Then
             Dim nvPen As Pen = New Pen(Drawing.Color.Green, 3)
             nvPen.DashPattern = New Single() {2, 2}
             g.DrawRectangle(nvPen, nvLeft - 1, nvTop - 1, nvWidth + 2, nvHeight + 2)
+            nvPen.Dispose()
 
             ' This draws an 8-pixel handle at the bottom-right corner. When the box is under 8
             ' wide or high, the handle starts at the box edge and shrinks to the box size.
