@@ -172,21 +172,21 @@ Public MustInherit Class TemplateObject
                 pnl.BorderStyle = BorderStyle.FixedSingle
                 pnl.Width = e.X
                 pnl.Height = e.Y
-                ' Stored size is panel size times zoom over 100. A 50 px panel at zoom 200 stores
-                ' 100.
-                Me("Height") = pnl.Height * CurrentZoom / 100
-                Me("Width") = pnl.Width * CurrentZoom / 100
+                ' Stored size is panel size times 100 over zoom. A 50 px panel at zoom 200 stores
+                ' 25.
+                Me("Height") = pnl.Height * 100 / CurrentZoom
+                Me("Width") = pnl.Width * 100 / CurrentZoom
             Else
                 pnl.BorderStyle = BorderStyle.None
             End If
             ' While dragging, the resize mode chosen earlier is kept.
             Exit Sub
         End If
-        ' Resize mode needs the pointer more than 3 px past both the width and height. It stays
+        ' Resize mode needs the pointer within 3 px of the corner marker on both axes. It stays
         ' set until the pointer leaves while not dragging.
-        If (e.X - (pnl.Width) > 3) And (e.Y - (pnl.Height) > 3) Then
+        If (e.X >= pnlCorner.Left - 3) And (e.Y >= pnlCorner.Top - 3) Then
             bResize = True
-            Cursor.Current = Cursors.SizeNESW
+            Cursor.Current = Cursors.SizeNWSE
         Else
             Cursor.Current = Cursors.SizeAll
         End If
@@ -198,8 +198,8 @@ Public MustInherit Class TemplateObject
             pnl.Left += e.X - refPoint.X
             pnl.Top += e.Y - refPoint.Y
 
-            Me("Top") = pnl.Top * CurrentZoom / 100
-            Me("Left") = pnl.Left * CurrentZoom / 100
+            Me("Top") = (pnl.Top - OffsetPoint.Y) * 100 / CurrentZoom
+            Me("Left") = (pnl.Left - OffsetPoint.X) * 100 / CurrentZoom
         End If
         bDragging = False
     End Sub
