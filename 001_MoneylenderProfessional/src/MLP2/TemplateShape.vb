@@ -51,15 +51,15 @@ Public Class TemplateShape
                     nvRedline(0) = New Drawing.PointF(nvLeft, nvTop + nvSize)
                     nvRedline(1) = New Drawing.PointF(nvLeft + nvSize / 3, nvTop + nvSize / 3)
                     nvRedline(2) = New Drawing.PointF(nvLeft + nvSize, nvTop)
-                    nvRedline(3) = New Drawing.PointF(nvLeft, nvTop + nvHeight - nvSize)
-                    nvRedline(4) = New Drawing.PointF(nvLeft + nvSize / 3, nvTop + nvHeight - nvSize / 3)
-                    nvRedline(5) = New Drawing.PointF(nvLeft + nvSize, nvTop + nvHeight)
-                    nvRedline(6) = New Drawing.PointF(nvLeft + nvWidth - nvSize, nvTop)
-                    nvRedline(7) = New Drawing.PointF(nvLeft + nvWidth - nvSize / 3, nvTop + nvSize / 3)
-                    nvRedline(8) = New Drawing.PointF(nvLeft + nvWidth, nvTop + nvSize)
-                    nvRedline(9) = New Drawing.PointF(nvLeft + nvWidth, nvTop + nvHeight - nvSize)
-                    nvRedline(10) = New Drawing.PointF(nvLeft + nvWidth - nvSize / 3, nvTop + nvHeight - nvSize / 3)
-                    nvRedline(11) = New Drawing.PointF(nvLeft + nvWidth - nvSize, nvTop + nvHeight)
+                    nvRedline(11) = New Drawing.PointF(nvLeft, nvTop + nvHeight - nvSize)
+                    nvRedline(10) = New Drawing.PointF(nvLeft + nvSize / 3, nvTop + nvHeight - nvSize / 3)
+                    nvRedline(9) = New Drawing.PointF(nvLeft + nvSize, nvTop + nvHeight)
+                    nvRedline(3) = New Drawing.PointF(nvLeft + nvWidth - nvSize, nvTop)
+                    nvRedline(4) = New Drawing.PointF(nvLeft + nvWidth - nvSize / 3, nvTop + nvSize / 3)
+                    nvRedline(5) = New Drawing.PointF(nvLeft + nvWidth, nvTop + nvSize)
+                    nvRedline(6) = New Drawing.PointF(nvLeft + nvWidth, nvTop + nvHeight - nvSize)
+                    nvRedline(7) = New Drawing.PointF(nvLeft + nvWidth - nvSize / 3, nvTop + nvHeight - nvSize / 3)
+                    nvRedline(8) = New Drawing.PointF(nvLeft + nvWidth - nvSize, nvTop + nvHeight)
 
                     ' A single closed spline through all twelve points fills the shape.
                     g.FillClosedCurve(nvBrush, nvRedline)
@@ -98,11 +98,14 @@ Public Class TemplateShape
                 End If
 
         End Select
+        nvPen.Dispose()
+        nvBrush.Dispose()
 
         If bSelected Then
             Dim nvSelectPen As Pen = New Pen(Drawing.Color.Green, 3)
             nvSelectPen.DashPattern = New Single() {2, 2}
             g.DrawRectangle(nvSelectPen, nvLeft - 1, nvTop - 1, nvWidth + 2, nvHeight + 2)
+            nvSelectPen.Dispose()
 
             ' Same handle as the text box: 8 pixels at the bottom-right, clamped to the box when
             ' the box is smaller.
