@@ -162,6 +162,7 @@ Partial Public Module TemplateText
                 If (frmAns.ShowDialog = Windows.Forms.DialogResult.OK) Then
                     Answer = frmAns.Answer
                 End If
+                frmAns.Dispose()
                 ' A cancelled dialog still caches an empty answer, so that question is not asked
                 ' again for this loan.
                 b = UBound(QandA, 2) + 1
