@@ -30,12 +30,14 @@ Public Class TemplateTextBox
         If Me("DrawBackground") Then
             Dim bRect As New SolidBrush(Color.FromArgb(255, Me("BackgroundColorR"), Me("BackgroundColorG"), Me("BackgroundColorB")))
             g.FillRectangle(bRect, x, y, w, h)
+            bRect.Dispose()
         End If
 
         If Me("DrawBorder") Then
             ' Border width follows the zoom: 1 at 100%, 2 at 200%.
             Dim pRect As New Pen(Color.FromArgb(255, Me("BorderColorR"), Me("BorderColorG"), Me("BorderColorB")), (1 * Me.CurrentZoom) / 100)
             g.DrawRectangle(pRect, x, y, w, h)
+            pRect.Dispose()
         End If
 
         Dim s As String = Me("Text")
@@ -47,6 +49,9 @@ Public Class TemplateTextBox
 
         ' The text wraps inside the box rectangle and is clipped to it.
         g.DrawString(s, f, sb, New RectangleF(x, y, w, h), sf)
+        sb.Dispose()
+        f.Dispose()
+        sf.Dispose()
 
         'render an area with black lines on the corners for selection indication.
         If bSelected Then
@@ -59,6 +64,7 @@ Public Class TemplateTextBox
             pMyPen.DashPattern = New Single() {2.0F, 2.0F}
             ' draws the main rectangle.
             g.DrawRectangle(pMyPen, (iX - 1), (iY - 1), (iWidth + 2), (iHeight + 2))
+            pMyPen.Dispose()
             ' Same 8-pixel grip as on images, shrunk to fit boxes narrower or shorter than 8.
             iX = Math.Max(iX + iWidth - 8, iX)
             iY = Math.Max(iY + iHeight - 8, iY)
