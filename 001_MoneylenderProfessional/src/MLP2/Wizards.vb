@@ -34,10 +34,6 @@ LoanWiz_Step_0:    'Step 1 of x: Account Number
             r = New frmLoanWiz1Account() With {.Loan = ex, .AutoNumberEnabled = Config.SupportsAutonumber, .AutoNumberValue = Format(Config.NextAccountNumber, Config.AccountNumberFormatString)}.ShowDialog
             If r = DialogResult.Cancel Then
                 q = True
-            Else
-                ' The counter advances every time this step ends without Cancel, including each
-                ' time it is reached again through Retry from step 2.
-                Config.NextAccountNumber += 1
             End If
         End If
 
@@ -122,7 +118,7 @@ LoanWiz_Step_6:    'Step 7 of x: Regular Payment
         End If
 
         ' Without a portfolio, every portfolio-dependent step is skipped. The completion block
-        ' then only copies the clone back and never assigns a WizardResponses result.
+        ' then only copies the clone back and reports the result.
         If IsNothing(pfl) Then GoTo LoanWiz_Step_13
 
 LoanWiz_Step_8:    'Step 8 of x: Borrower Assignment
@@ -206,8 +202,10 @@ LoanWiz_Step_11:
                 ' Going back must match which optional steps were shown on the way forward.
                 If Config.Metro2Enabled Then
                     GoTo LoanWiz_Step_10_6
-                Else
+                ElseIf ex("LoanType") = LoanTypes.Variable Then
                     GoTo LoanWiz_Step_9
+                Else
+                    GoTo LoanWiz_Step_10
                 End If
             End If
         End If
@@ -241,6 +239,8 @@ LoanWiz_Step_12:
 
 LoanWiz_Step_13:
         '12: Completed
+        ' The account counter advances once, when a completed loan uses the offered number.
+        If Not q AndAlso CStr(ex("AccountNumber")) = Format(Config.NextAccountNumber, Config.AccountNumberFormatString) Then Config.NextAccountNumber += 1
         If Not IsNothing(pfl) Then
             If Not q Then
                 ' The balance is computed on the clone before it is copied into ln, so the caller
@@ -262,6 +262,9 @@ LoanWiz_Step_13:
             If Not q Then
                 ex.Clone(ln)
                 ex = Nothing
+                LoanWizard = WizardResponses.Complete
+            Else
+                LoanWizard = WizardResponses.Cancelled
             End If
         End If
         Exit Function
@@ -627,11 +630,11 @@ TryAgainImportDocument:
         'Get a DataSet object from an Excel spreadsheet.
         cnn = Nothing
         Try
-            Using fs As New FileStream(filename, FileMode.Open)
+            Using fs As New FileStream(filename, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 Dim xl As Excel.IExcelDataReader
-                If filename.EndsWith(".xls") Then
+                If filename.EndsWith(".xls", StringComparison.OrdinalIgnoreCase) Then
                     xl = Excel.ExcelReaderFactory.CreateBinaryReader(fs)
-                ElseIf filename.EndsWith(".xlsx") Then
+                ElseIf filename.EndsWith(".xlsx", StringComparison.OrdinalIgnoreCase) Then
                     xl = Excel.ExcelReaderFactory.CreateOpenXmlReader(fs)
                 End If
                 cnn = xl.AsDataSet
@@ -800,14 +803,14 @@ redimPayments:
             If Config.IMPMT_Mapping = "Account Number" Then
                 ' In account-number mode IMPMT_Map1 is the column index holding the account
                 ' number. The comparison ignores case.
-                sCurrent = LCase(cnn.Rows(i)(Convert.ToInt32(Config.IMPMT_Map1)))
+                sCurrent = LCase(Convert.ToString(cnn.Rows(i)(Convert.ToInt32(Config.IMPMT_Map1))))
                 For k = 0 To LoanArray.Length - 1
                     'This if-break will require an exact match in the event a user wants to distinguish between a number without a prefix like "00000" from another number with a prefix like "003H0000".
                     If LCase(LoanArray(k)("AccountNumber")) = sCurrent Then
                         tpi.LoanID = LoanArray(k).ObjectID
                         tpi.LoanIndex = k
                         Exit For
-                    ElseIf CStr(LCase(LoanArray(k)("AccountNumber"))).IndexOf(sCurrent) >= 0 Then 'If the account number contains the current value (i.e. "a123456789012" contains "a")
+                    ElseIf sCurrent.Length > 0 AndAlso CStr(LCase(LoanArray(k)("AccountNumber"))).IndexOf(sCurrent) >= 0 Then 'If the account number contains the current value (i.e. "a123456789012" contains "a")
                         tpi.LoanID = LoanArray(k).ObjectID
                         tpi.LoanIndex = k
                     End If
@@ -816,7 +819,7 @@ redimPayments:
                 ' A negative IMPMT_Map2 means only one name column is mapped. When two are mapped,
                 ' they are joined with "|" so the first name can be located after it.
                 If Convert.ToInt32(Config.IMPMT_Map2) < 0 Then
-                    sCurrent = CStr(cnn.Rows(i)(Convert.ToInt32(Config.IMPMT_Map1)))
+                    sCurrent = Convert.ToString(cnn.Rows(i)(Convert.ToInt32(Config.IMPMT_Map1)))
                 Else
                     sCurrent = CStr(cnn.Rows(i)(Convert.ToInt32(Config.IMPMT_Map1)) & "|" & cnn.Rows(i)(Convert.ToInt32(Config.IMPMT_Map2)))
                 End If
@@ -849,8 +852,10 @@ redimPayments:
             Else    'If Config.IMPMT_Mapping = "Choose Loan..." or something else is entered, the system will assign records to the designated loan.
                 ' Here LoanID is the array index found under "Choose Loan...", so it is used both
                 ' to fetch the loan and as LoanIndex.
-                tpi.LoanID = LoanArray(CInt(LoanID)).ObjectID
-                tpi.LoanIndex = CInt(LoanID)
+                If LoanID >= 0 Then
+                    tpi.LoanID = LoanArray(CInt(LoanID)).ObjectID
+                    tpi.LoanIndex = CInt(LoanID)
+                End If
             End If
 
             ' TempPaymentInfo.LoanID starts at 0 and is only set on a match. Unmatched rows are
@@ -1015,7 +1020,7 @@ NextParamsExceptAppliedColAssignable:
                 pfl.LoanObject(0, MLP2ObjectTypes.Payment, True) = mPayment
 
                 If Statuses Then
-                    txt.Text = txt.Text & "Payment " & i & " of " & pay.GetUpperBound(0) & " added: " & mPayment.ToString & vbNewLine
+                    txt.Text = txt.Text & "Payment " & (i + 1) & " of " & pay.Length & " added: " & mPayment.ToString & vbNewLine
                     DoEvents()
                 End If
 
