@@ -34,13 +34,13 @@ Partial Public Module Reporting
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
         Else
             Dim s As String = ""
-            s &= """" & loanCreated.AccountNumber & """"
-            s &= ",""" & loanCreated.BorrowerName & """"
+            s &= """" & Replace(loanCreated.AccountNumber, """", """""") & """"
+            s &= ",""" & Replace(loanCreated.BorrowerName, """", """""") & """"
             s &= "," & loanCreated.DateFunded
             s &= ",""" & loanCreated.LoanType & """"
             ' The amount is written rounded and without the currency sign, so spreadsheets read it
             ' as a number. Text fields are quoted.
-            s &= "," & Round(loanCreated.OpeningBalance, MLP2.Config.CurrencyPrecision)
+            s &= "," & Round(loanCreated.OpeningBalance, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
             ExportFile.WriteLine(s)
 
@@ -212,6 +212,7 @@ Partial Public Module Reporting
 
             ' The header is drawn with a solid black pen. The pen is reset to gray dashes
             ' afterwards because the record rows draw with whatever pTick holds.
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
 
             DrawTick(g, MarginTop, nvCursor, s + l)
@@ -228,6 +229,7 @@ Partial Public Module Reporting
             nvCursor += (s + l)
 
             ' Record rows that follow rely on this gray dashed pen.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
             Dim s As String = ""
@@ -237,7 +239,7 @@ Partial Public Module Reporting
             s &= """Satisfied"","
             s &= """Charge Off"""
             ExportFile.WriteLine()
-            ExportFile.WriteLine("""" & lenderName & """")
+            ExportFile.WriteLine("""" & Replace(lenderName, """", """""") & """")
             ExportFile.WriteLine(s)
         End If
     End Sub
@@ -380,6 +382,7 @@ Partial Public Module Reporting
             l = Max(DrawString("Phone", g, f, b, 465, nvCursor + s, 85, ftCenter), l)
             l = Max(DrawString("Address", g, f, b, 550, nvCursor + s, 250, ftCenter), l)
 
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
 
             DrawTick(g, MarginTop, nvCursor, s + l)
@@ -396,6 +399,7 @@ Partial Public Module Reporting
 
             nvCursor += (s + l)
 
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
             Dim s As String = ""
@@ -450,11 +454,11 @@ Partial Public Module Reporting
         Else
 
             Dim s As String = ""
-            s &= """" & bw("EmployerCountryCode") & """"
+            s &= """" & bw("EmployerCountryCode").ToString.Replace("""", """""") & """"
             For i As Int32 = 1 To bw.FieldCount
                 ' Image fields are left out. Every other field is written in field order to match
                 ' the header.
-                If bw.Field(i).Name <> "EmployerCountryCode" And bw.Field(i).Type <> MLP2.MLP2BaseDataTypes.ImageType And bw.Field(i).Type <> MLP2.MLP2BaseDataTypes.GrayscaleImageType Then s &= ",""" & bw(i).ToString & """"
+                If bw.Field(i).Name <> "EmployerCountryCode" And bw.Field(i).Type <> MLP2.MLP2BaseDataTypes.ImageType And bw.Field(i).Type <> MLP2.MLP2BaseDataTypes.GrayscaleImageType Then s &= ",""" & bw(i).ToString.Replace("""", """""") & """"
             Next
 
             ExportFile.WriteLine(s)
