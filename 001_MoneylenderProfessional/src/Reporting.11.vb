@@ -156,6 +156,7 @@ Partial Public Module Reporting
         y = Math.Max(DrawString("Payments" & vbCrLf & "Due", g, f, b, 500, nvCursor + nHeight, 150, ftCenter), y)
         y = Math.Max(DrawString("Est. Monthly" & vbCrLf & "Receivable", g, f, b, 650, nvCursor + nHeight, 150, ftCenter), y)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New System.Drawing.Pen(System.Drawing.Color.Black)
         pTick.DashStyle = DashStyle.Solid
         DrawTick(g, MarginTop, nvCursor, nHeight + y)
@@ -172,6 +173,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, MarginTop, nvCursor + nHeight + y, 50 * 16, nvCursor + nHeight + y)
 
         nvCursor += nHeight + y
+        pTick.Dispose()
         pTick = New System.Drawing.Pen(System.Drawing.Color.Gray)
         pTick.DashStyle = DashStyle.Dash
     End Sub
@@ -210,7 +212,7 @@ Partial Public Module Reporting
             For i As Integer = 0 To UBound(lns)
                 Dim dtNext As Date = lns(i)("NextPayment").Date
                 ' Dates are compared without time of day, and both ends of the range are included.
-                If lns(i)("Closed") = LoanClosedStatuses.Open And dtNext >= dtStart And dtNext <= dtFinish Then
+                If lns(i)("Closed") = LoanClosedStatuses.Open And dtNext >= dtStart.Date And dtNext <= dtFinish.Date Then
                     Dim ii As Integer = UBound(lnsCollections) + 1
                     ReDim Preserve lnsCollections(ii)
                     lnsCollections(ii) = lns(i)
@@ -228,6 +230,7 @@ Partial Public Module Reporting
         End If
         nvCurrentPage += 1
         ReportHeader(g, svTitle, dtStart, dtFinish, Nothing)
+        CollectionsHeader(g, fMedium, fBMedium, Brushes.Black)
 
 
         For i As Integer = nvCollection To UBound(lnsCollections)
@@ -248,6 +251,7 @@ Partial Public Module Reporting
         nHeight = Math.Max(DrawString("Account Number", g, fb, b, MarginTop, nvCursor, 47 * 8, ftCenter), nHeight)
         nHeight = Math.Max(DrawString("Borrower's Name", g, fb, b, 53.125 * 8, nvCursor, 47 * 8, ftCenter), nHeight)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New System.Drawing.Pen(System.Drawing.Color.Black)
         pTick.DashStyle = DashStyle.Solid
         DrawTick(g, MarginTop, nvCursor, nHeight)
@@ -256,6 +260,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, MarginTop, nvCursor, 50 * 16, nvCursor)
         g.DrawLine(pTick, MarginTop, nvCursor + nHeight, 50 * 16, nvCursor + nHeight)
         nvCursor += nHeight
+        pTick.Dispose()
         pTick = New System.Drawing.Pen(System.Drawing.Color.Gray)
         pTick.DashStyle = DashStyle.Dash
         nHeight = 0
