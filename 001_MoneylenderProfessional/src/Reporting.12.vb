@@ -33,6 +33,7 @@ Partial Public Module Reporting
                                          nvCursor, 375, ftCenter), nvHeight)
 
         ' Draw left and right
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -49,6 +50,7 @@ Partial Public Module Reporting
         '-------------------------------------------------------------------------------------
         ' Add the next scheduled payment
         '------------------------------------------------------------------------------------
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Gray)
         ' pTick is module-level, and the row separators from here on are gray and dashed. The
         ' solid black pen is used only around the header row.
@@ -382,11 +384,15 @@ Partial Public Module Reporting
         Dim nvHeight As Single
 
         nvCursor += 35
-        g.DrawLine(New Pen(Color.Black, 1), MarginTop, nvCursor, MarginTop + 375 + 50 + 375, nvCursor)
+        Using pLine As New Pen(Color.Black, 1)
+            g.DrawLine(pLine, MarginTop, nvCursor, MarginTop + 375 + 50 + 375, nvCursor)
+        End Using
 
         nvHeight = DrawString(ld, g, f, b, MarginTop + 15, nvCursor, 720, ftLeft)
 
-        g.DrawLine(New Pen(Color.Black, 1), MarginTop, nvCursor + nvHeight, MarginTop + 375 + 50 + 375, nvCursor + nvHeight)
+        Using pLine As New Pen(Color.Black, 1)
+            g.DrawLine(pLine, MarginTop, nvCursor + nvHeight, MarginTop + 375 + 50 + 375, nvCursor + nvHeight)
+        End Using
 
         ' Caption cells start at 140 and step by 110. AgingRecord uses the same edges (MarginTop +
         ' 90, + 200, and so on), so both must change together.
@@ -401,6 +407,7 @@ Partial Public Module Reporting
         nvCellHeight = Math.Max(DrawString("120+ Days", g, f, b, 690, nvCursor + nvHeight, 110, ftCenter), nvCellHeight)
 
         ' Draw left and right
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -421,6 +428,7 @@ Partial Public Module Reporting
         ' Accumulate the height and reset the rectagle
         nvCursor += nvHeight + nvCellHeight
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = Drawing2D.DashStyle.Dash
     End Sub
