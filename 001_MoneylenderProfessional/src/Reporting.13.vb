@@ -71,6 +71,7 @@ Partial Public Module Reporting
 
         ' The header rules use a solid black pen. The gray dashed pen set at the end is the one
         ' the row separators draw with.
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New System.Drawing.Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
         DrawTick(g, MarginTop, nvCursor, hTab + nxRow)
         DrawTick(g, 200, nvCursor + hTab, nxRow)
@@ -83,6 +84,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, MarginTop, nvCursor + hTab + nxRow, 800, nvCursor + hTab + nxRow)
         nvCursor += hTab + nxRow
 
+        pTick.Dispose()
         pTick = New System.Drawing.Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
     End Sub
     ''' <summary>
@@ -343,6 +345,7 @@ Partial Public Module Reporting
             ht = Math.Max(DrawString("" & ControlChars.NewLine & "Interest MTD", g, f, b, 596, nvCursor + hTab, 102, ftCenter), ht)
             ht = Math.Max(DrawString("" & ControlChars.NewLine & "Interest YTD", g, f, b, 698, nvCursor + hTab, 102, ftCenter), ht)
 
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New System.Drawing.Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
             DrawTick(g, MarginTop, nvCursor, hTab + ht)
             DrawTick(g, 180, nvCursor + hTab, ht)
@@ -351,12 +354,13 @@ Partial Public Module Reporting
             DrawTick(g, 494, nvCursor + hTab, ht)
             DrawTick(g, 596, nvCursor + hTab, ht)
             DrawTick(g, 698, nvCursor + hTab, ht)
-            DrawTick(g, 800, nvCursor + hTab, ht)
+            DrawTick(g, 800, nvCursor, hTab + ht)
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
             g.DrawLine(pTick, MarginTop, nvCursor + hTab, 800, nvCursor + hTab)
             g.DrawLine(pTick, MarginTop, nvCursor + hTab + ht, 800, nvCursor + hTab + ht)
             nvCursor += (hTab + ht)
 
+            pTick.Dispose()
             pTick = New System.Drawing.Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
             exportFile.WriteLine()
