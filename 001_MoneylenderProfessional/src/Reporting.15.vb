@@ -33,7 +33,9 @@ Partial Public Module Reporting
     Private Sub DrawCompleteAccountingHeader(g As Graphics, f As Font, b As Brush)
         Dim vpMax As Single = 0
         ' The columns run 50–250–350–460–570–690–800, so each x is the previous x plus its width.
-        g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+        Using pFrame As New Pen(Color.Black)
+            g.DrawLine(pFrame, MarginTop, nvCursor, 800, nvCursor)
+        End Using
         vpMax = Math.Max(DrawString("Description", g, f, b, MarginTop, nvCursor, 200, ftCenter), vpMax)
         vpMax = Math.Max(DrawString("Date", g, f, b, 250, nvCursor, 100, ftCenter), vpMax)
         vpMax = Math.Max(DrawString("Charges", g, f, b, 350, nvCursor, 110, ftCenter), vpMax)
@@ -41,6 +43,7 @@ Partial Public Module Reporting
         vpMax = Math.Max(DrawString("Balance", g, f, b, 570, nvCursor, 120, ftCenter), vpMax)
         vpMax = Math.Max(DrawString("Amount Due", g, f, b, 690, nvCursor, 110, ftCenter), vpMax)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = DashStyle.Solid
         DrawTick(g, MarginTop, nvCursor, vpMax)
@@ -55,6 +58,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
         ' Row separators drawn after this header use this gray dashed pen, while the header itself
         ' is framed in solid black.
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = DashStyle.Dash
     End Sub
@@ -258,6 +262,7 @@ Partial Public Module Reporting
         ' The columns run 50–160–260–350–440–530–590–660–750–800.
         vpMax = Math.Max(DrawString("Loan" & vbCrLf & "Date", g, f, b, 750, nvCursor + vp, 50, ftCenter), vpMax)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = DashStyle.Solid
         ' The outer ticks cover both the name band and the column headings; the inner ones cover
@@ -277,6 +282,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, MarginTop, nvCursor + vp + vpMax, 800, nvCursor + vp + vpMax)
 
         nvCursor += vp + vpMax
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = DashStyle.Dash
     End Sub
