@@ -131,6 +131,7 @@ Partial Public Module Reporting
                             lt.Principal += ao(j)("Principal")
                             lt.TotalPaid += ao(j)("Amount")
                             lt.LateFees += ao(j)("FeesRepaid")
+                        End If
 
                             '-- stop keeping track of our total balance once the loan is closed
                             If lo(i)("Closed") <> LoanClosedStatuses.Open Then lt.Balance = 0.0#
@@ -144,6 +145,7 @@ Partial Public Module Reporting
                                 ' alid is its slot in lds.
                                 lid = Array.IndexOf(alid, adjLt(k).ID)
                                 j3 = Array.IndexOf(j4(lid), lo(i).ObjectID)
+                                If j3 < 0 AndAlso adjLt(k).Balance <= 0.0# AndAlso ao(j)(svDateField).Date < dtStart Then Continue For
                                 If j3 < 0 Then
                                     j3 = UBound(lds(lid).lt) + 1
                                     ReDim Preserve lds(lid).lt(j3)
@@ -173,7 +175,6 @@ Partial Public Module Reporting
                                 lds(lid).lt(j3).LateFees += adjLt(k).LateFees
                                 lds(lid).lt(j3).TotalPaid += adjLt(k).Amount
                             Next k
-                        End If
                     End If
                 Next j
             Next i
