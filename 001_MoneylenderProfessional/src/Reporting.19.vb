@@ -243,8 +243,8 @@ ErrorHandler:
 
         ErrorToString()
 
-        ' Any error still reports True, so the caller is asked for another page.
-        DrawComplexAccrual = True
+        ' Any error reports False, so the caller stops asking for pages.
+        DrawComplexAccrual = False
 
     End Function
 
@@ -274,6 +274,7 @@ ErrorHandler:
         fd = Math.Max(DrawString("Lowest" & vbCrLf & "Balance", g, f, b, 675.0!, nvCursor + nf, 80.0!, ftCenter), fd)
         fd = Math.Max(DrawString("Loan" & vbCrLf & "Status", g, f, b, 755.0!, nvCursor + nf, 45.0!, ftCenter), fd)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = DashStyle.Solid
         ' The outer ticks span the title band and the caption band. The inner ticks cover only the
@@ -298,6 +299,7 @@ ErrorHandler:
 
         ' This gray dashed pen is left in pTick for the row underlines drawn by CSOLRecord, so the
         ' header must be drawn first.
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = DashStyle.Dash
 
