@@ -218,7 +218,7 @@ Partial Public Module Reporting
         'Set up loop variables
         Dim nvLH As Single = 0
         'Print Header
-        g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+        g.DrawLine(Pens.Black, MarginTop, nvCursor, 800, nvCursor)
 
         'Print Column Headers
         nvLH = Math.Max(DrawString("Date" & vbCrLf & "Applied", g, fO, b, MarginTop, nvCursor, 65, ftCenter), nvLH)
@@ -231,8 +231,10 @@ Partial Public Module Reporting
         nvLH = Math.Max(DrawString(vbCrLf & "Interest", g, fO, b, 410, nvCursor, 97.5, ftCenter), nvLH)
         nvLH = Math.Max(DrawString("Loan" & vbCrLf & "Balance", g, fO, b, 507.5, nvCursor, 97.5, ftCenter), nvLH)
         nvLH = Math.Max(DrawString(vbCrLf & "Description", g, fO, b, 605, nvCursor, 195, ftCenter), nvLH)
+        fO.Dispose()
 
         'Prepare pen for ticks
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         ' A solid pen for the header borders.
         pTick.DashStyle = Drawing2D.DashStyle.Solid
@@ -252,6 +254,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
 
         'Prepare gray dashed pen for lines between records
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         ' Rows and the footer pick up this gray dashed pen as their bottom border.
         pTick.DashStyle = Drawing2D.DashStyle.Dash
