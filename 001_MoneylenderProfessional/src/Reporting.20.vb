@@ -366,6 +366,7 @@ Partial Public Module Reporting
             sb = Math.Max(DrawString("Discount" & vbCrLf & "Collected", g, f, b, 660, nvCursor + sa, 70, ftCenter), sb)
             sb = Math.Max(DrawString("Discount" & vbCrLf & "Remaining", g, f, b, 730, nvCursor + sa, 70, ftCenter), sb)
 
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = DashStyle.Solid
 
@@ -389,6 +390,7 @@ Partial Public Module Reporting
             nvCursor += sa + sb
 
             ' pTick is left as a gray dashed pen for drawing after the header.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray)
             pTick.DashStyle = DashStyle.Dash
 
