@@ -66,26 +66,26 @@ Partial Public Module Reporting
         Else
             Dim strLine As String = ""
 
-            strLine = strLine & Chr(34) & it.AccountNumber & Chr(34) & ","
-            strLine = strLine & Chr(34) & it.BorrowerName & Chr(34) & ","
+            strLine = strLine & Chr(34) & Replace(it.AccountNumber, Chr(34), Chr(34) & Chr(34)) & Chr(34) & ","
+            strLine = strLine & Chr(34) & Replace(it.BorrowerName, Chr(34), Chr(34) & Chr(34)) & Chr(34) & ","
 
             ' Amounts are written unquoted and without the currency symbol, rounded to the
             ' configured precision, so they stay numeric.
-            strLine = strLine & Math.Round(it.InvestmentAmount, MLP2.Config.CurrencyPrecision) & ","
-            strLine = strLine & Math.Round(it.InvestmentReceived, MLP2.Config.CurrencyPrecision) & ","
-            strLine = strLine & Math.Round(it.InvestmentOutstanding, MLP2.Config.CurrencyPrecision) & ","
+            strLine = strLine & Math.Round(it.InvestmentAmount, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strLine = strLine & Math.Round(it.InvestmentReceived, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strLine = strLine & Math.Round(it.InvestmentOutstanding, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 
-            strLine = strLine & Math.Round(it.ProfitReceived, MLP2.Config.CurrencyPrecision) & ","
+            strLine = strLine & Math.Round(it.ProfitReceived, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             If it.CanAmortize And (Not it.IsClosed) Then
-                strLine = strLine & Math.Round(it.ProfitRemaining, MLP2.Config.CurrencyPrecision) & ","
+                strLine = strLine & Math.Round(it.ProfitRemaining, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             Else
                 ' An empty field replaces "n/a" so every line keeps the same field count.
                 strLine = strLine & ","
             End If
 
-            strLine = strLine & Math.Round(it.DiscountReceived, MLP2.Config.CurrencyPrecision) & ","
+            strLine = strLine & Math.Round(it.DiscountReceived, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             If Not it.IsClosed Then
-                strLine = strLine & Math.Round(it.DiscountOutstanding, MLP2.Config.CurrencyPrecision) & ","
+                strLine = strLine & Math.Round(it.DiscountOutstanding, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             Else
                 strLine = strLine & ","
             End If
@@ -151,7 +151,7 @@ Partial Public Module Reporting
             nvCursor += DrawString(svTitle, g, fLarge, b, MarginTop, nvCursor, 750, ftCenter)
             nvRecordHeight = 0
 
-            g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+            g.DrawLine(Pens.Black, MarginTop, nvCursor, 800, nvCursor)
 
             'Account Information
             nvRecordHeight = Math.Max(DrawString(vbCrLf & "Account", g, f, b, MarginTop, nvCursor, 110, ftCenter), nvRecordHeight)
@@ -168,6 +168,7 @@ Partial Public Module Reporting
 
             ' The header rules are solid black. Rows drawn after the header use the gray dashed
             ' pen set below, so the header must run first on each page.
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -187,6 +188,7 @@ Partial Public Module Reporting
 
             nvCursor += nvRecordHeight
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
+            pTick.Dispose()
             pTick = New Pen(Color.Gray)
             pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
