@@ -114,9 +114,9 @@ Partial Public Module Reporting
             If ln("Closed") <> MLP2.LoanClosedStatuses.Open Then
                 svState = "CLOSED"
 
-                svCSVFile = svCSVFile & Chr(34) & ln("AccountNumber") & Chr(34) & ","
-                svCSVFile = svCSVFile & Chr(34) & svBorrower & Chr(34) & ","
-                svCSVFile = svCSVFile & Chr(34) & svLender & Chr(34) & ","
+                svCSVFile = svCSVFile & Chr(34) & csvCleanup(ln("AccountNumber")) & Chr(34) & ","
+                svCSVFile = svCSVFile & Chr(34) & csvCleanup(svBorrower) & Chr(34) & ","
+                svCSVFile = svCSVFile & Chr(34) & csvCleanup(svLender) & Chr(34) & ","
                 svCSVFile = svCSVFile & Chr(34) & FormatDateTime(ln("OpenDate"), vbShortDate) & Chr(34) & ","
                 svCSVFile = svCSVFile & Chr(34) & FormatDateTime(ln("MaturationDate"), vbShortDate) & Chr(34) & ","
                 svCSVFile = svCSVFile & Chr(34) & "- - -" & Chr(34) & ","
@@ -137,9 +137,9 @@ Partial Public Module Reporting
                     Case MLP2.LoanStatuses.Severely_Late : svState = "SVR"
                 End Select
 
-                svCSVFile = svCSVFile & Chr(34) & ln("AccountNumber") & Chr(34) & ","
-                svCSVFile = svCSVFile & Chr(34) & svBorrower & Chr(34) & ","
-                svCSVFile = svCSVFile & Chr(34) & svLender & Chr(34) & ","
+                svCSVFile = svCSVFile & Chr(34) & csvCleanup(ln("AccountNumber")) & Chr(34) & ","
+                svCSVFile = svCSVFile & Chr(34) & csvCleanup(svBorrower) & Chr(34) & ","
+                svCSVFile = svCSVFile & Chr(34) & csvCleanup(svLender) & Chr(34) & ","
                 svCSVFile = svCSVFile & Chr(34) & FormatDateTime(ln("OpenDate"), vbShortDate) & Chr(34) & ","
                 svCSVFile = svCSVFile & Chr(34) & FormatDateTime(ln("MaturationDate"), vbShortDate) & Chr(34) & ","
                 ' CSV amounts carry no currency character, unlike the printed columns, so they
