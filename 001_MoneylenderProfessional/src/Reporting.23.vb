@@ -99,6 +99,7 @@ Partial Public Module Reporting
         ''' </summary>
         Public Shared Sub DrawHeader(g As Graphics, f As Font, b As Brush)
             Dim fb As New Font(f, FontStyle.Bold)
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
 
             Dim colX As Single = MarginTop
@@ -122,7 +123,9 @@ Partial Public Module Reporting
                 rm = Math.Max(DrawString(s, g, fb, b, colX, nvCursor, Convert.ToSingle(nvColWidths(i)), ftCenter), rm)
                 colX += Convert.ToSingle(nvColWidths(i))
             Next
+            fb.Dispose()
 
+            pTick.Dispose()
             pTick = New Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
             colX = MarginTop
             ' Horizontal rules always end at x 800, whatever the column widths add up to.
@@ -136,6 +139,7 @@ Partial Public Module Reporting
             DrawTick(g, colX, nvCursor, rm)
             nvCursor += rm
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
         End Sub
 
@@ -246,17 +250,17 @@ Partial Public Module Reporting
             Dim line As String = ""
             line &= """" & RecordDate.ToShortDateString() & ""","
             If Amount < 0 Then
-                line &= Amount.ToString() & ","
+                line &= Amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             Else
                 line &= ","
             End If
             If Amount > 0 Then
-                line &= Amount.ToString() & ","
+                line &= Amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             Else
                 line &= ","
             End If
-            line &= Balance.ToString() & ","
-            line &= """" & Description & """"
+            line &= Balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            line &= """" & Replace(Description, """", """""") & """"
             sw.WriteLine(line)
         End Sub
 
@@ -427,6 +431,7 @@ Partial Public Module Reporting
             rm = Math.Max(DrawString("Average Daily" & vbCrLf & "Interest", g, f, b, 560, nvCursor + lh, 160, ftCenter), rm)
             rm = Math.Max(DrawString("Actual" & vbCrLf & "Yield", g, f, b, 720, nvCursor + lh, 80, ftCenter), rm)
 
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
             ' The outer ticks span both the label and the caption rows, and the inner ticks span
             ' only the captions.
@@ -445,6 +450,7 @@ Partial Public Module Reporting
             nvCursor += lh + rm
             ' LoanYieldsRecord draws its row separators with this gray dashed pen, so the header
             ' must come first.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
             ExportFile.WriteLine(ld)
@@ -497,18 +503,18 @@ Partial Public Module Reporting
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
         Else
             Dim line As String = ""
-            line &= """" & yd.AccountNumber & ""","
-            line &= """" & yd.BorrowerName & ""","
+            line &= """" & Replace(yd.AccountNumber, """", """""") & ""","
+            line &= """" & Replace(yd.BorrowerName, """", """""") & ""","
             If yd.DaysElapsed > 1 Then
                 line &= CStr(yd.DaysElapsed) & ","
-                line &= CStr(Math.Round(yd.AveragePrincipal, MLP2.Config.CurrencyPrecision)) & ","
-                line &= CStr(Math.Round(yd.AverageInterest, MLP2.Config.CurrencyPrecision)) & ","
-                line &= CStr(Math.Round(yd.Yield, MLP2.Config.RatePrecision))
+                line &= Math.Round(yd.AveragePrincipal, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                line &= Math.Round(yd.AverageInterest, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                line &= Math.Round(yd.Yield, MLP2.Config.RatePrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
             ElseIf yd.AccountNumber = "Lender Total" Or yd.AccountNumber = "Portfolio Total" Then
                 line &= "n/a,"
-                line &= CStr(Math.Round(yd.AveragePrincipal, MLP2.Config.CurrencyPrecision)) & ","
-                line &= CStr(Math.Round(yd.AverageInterest, MLP2.Config.CurrencyPrecision)) & ","
-                line &= CStr(Math.Round(yd.Yield, MLP2.Config.RatePrecision))
+                line &= Math.Round(yd.AveragePrincipal, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                line &= Math.Round(yd.AverageInterest, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                line &= Math.Round(yd.Yield, MLP2.Config.RatePrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
             Else
                 ' Still six fields, matching the header: n/a, the message and two empty trailing
                 ' fields.
@@ -569,6 +575,7 @@ Partial Public Module Reporting
             rh = DrawString("Total Due", g, f, b, 720, nvCursor + lh, 80, ftCenter) : rm = Math.Max(rh, rm)
 
 
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black) : pTick.DashStyle = Drawing2D.DashStyle.Solid
             DrawTick(g, MarginTop, nvCursor, lh + rm)
             DrawTick(g, 150, nvCursor + lh, rm)
@@ -588,6 +595,7 @@ Partial Public Module Reporting
 
             nvCursor = nvCursor + lh + rm
             ' Leaves the gray dashed pen for row separators drawn after this header.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
 
         End Sub
