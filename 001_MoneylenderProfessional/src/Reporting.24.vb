@@ -54,6 +54,7 @@ Partial Public Module Reporting
             ' for every column.
             nvCursor += maxheight
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
+            If Bold Then f.Dispose()
         End Sub
 
         Public Sub Add(ByVal att As ArrearsTotal)
@@ -68,9 +69,9 @@ Partial Public Module Reporting
         End Sub
 
         Public Sub Write(ByVal sw As System.IO.StreamWriter)
-            ' Commas are stripped from the formatted numbers so thousands separators cannot split
-            ' one amount into two CSV fields.
-            sw.WriteLine("""" & Account & """,""" & Borrower & """,""" & Status & """," & FormatNumber(Balance, Config.CurrencyPrecision).Replace(",", "") & "," & FormatNumber(OtherFees, Config.CurrencyPrecision).Replace(",", "") & "," & FormatNumber(LateFees, Config.CurrencyPrecision).Replace(",", "") & "," & FormatNumber(Interest, Config.CurrencyPrecision).Replace(",", "") & "," & FormatNumber(Principal, Config.CurrencyPrecision).Replace(",", "") & "," & FormatNumber(TotalDue, Config.CurrencyPrecision).Replace(",", ""))
+            ' Amounts are written without thousands separators and with a point before the
+            ' decimals, so no amount splits into two CSV fields.
+            sw.WriteLine("""" & Account & """,""" & Replace(Borrower, """", """""") & """,""" & Status & """," & Balance.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture) & "," & OtherFees.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture) & "," & LateFees.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture) & "," & Interest.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture) & "," & Principal.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture) & "," & TotalDue.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture))
         End Sub
 
         Public ReadOnly Property Principal() As Double
@@ -376,7 +377,7 @@ Partial Public Module Reporting
             If NoNumbers Then
                 sr.WriteLine("""" & Title & """, ""MTD"", ""YTD"", ""All Time""")
             Else
-                sr.WriteLine("""" & Title & """," & MTDVal & "," & YTDVal & "," & AllTime)
+                sr.WriteLine("""" & Title & """," & MTDVal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & YTDVal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & AllTime.ToString(System.Globalization.CultureInfo.InvariantCulture))
             End If
         End Sub
 
@@ -384,6 +385,7 @@ Partial Public Module Reporting
             Dim SizeOfLine As Single
             Dim maxheight As Single = 0
             Dim stf As StringFormat
+            Dim baseFont As System.Drawing.Font = f
             If CenterLabel Then
                 f = New Font(f.FontFamily, CType(f.Size * 1.2, Single), FontStyle.Bold)
             ElseIf Bold Then
@@ -430,7 +432,9 @@ Partial Public Module Reporting
                 ElseIf Title <> "" And Bold And Not NoNumbers Then
                     ' A 3-pixel black line with a 1-pixel white line over its middle leaves two
                     ' thin rules, marking a bold total.
-                    g.DrawLine(New Pen(Color.Black, 3), 320, top, 800, top)
+                    Using thickPen As New Pen(Color.Black, 3)
+                        g.DrawLine(thickPen, 320, top, 800, top)
+                    End Using
                     g.DrawLine(Pens.White, 320, top, 800, top)
                 Else
                     ' Plain rows get a light separator unless a blank line already separates them.
@@ -443,6 +447,7 @@ Partial Public Module Reporting
             ' The returned height includes the blank line, so the caller can advance by this value
             ' alone.
             If SpaceBefore Then maxheight += SizeOfLine
+            If f IsNot baseFont Then f.Dispose()
             Return maxheight
         End Function
 
