@@ -123,7 +123,9 @@ Partial Public Module Reporting
             Dim h As Single = 0
 
             'draw top line
-            g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+            Using pTop As New Pen(Color.Black)
+                g.DrawLine(pTop, MarginTop, nvCursor, 800, nvCursor)
+            End Using
 
             'column headers
             h = Math.Max(DrawString(vbCrLf & "No.", g, fh, b, MarginTop, nvCursor, 30, ftCenter), h)
@@ -141,6 +143,7 @@ Partial Public Module Reporting
 
             ' The solid pen draws the line under the headings. pTick is then left gray and dashed
             ' for the row separators, so DrawExtendedPayment relies on this method running first.
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = DashStyle.Solid
 
@@ -161,6 +164,8 @@ Partial Public Module Reporting
             nvCursor += h
             g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
 
+            pTick.Dispose()
+            fh.Dispose()
             pTick = New Pen(Color.Gray)
             pTick.DashStyle = DashStyle.Dash
         Else
@@ -256,14 +261,14 @@ Partial Public Module Reporting
             s &= """" & FormatDateTime(pmt.Payment("DateApplied"), DateFormat.ShortDate) & ""","
             s &= """" & FormatDateTime(pmt.Payment("DateReceived"), DateFormat.ShortDate) & ""","
             s &= """" & StatusString(pmt.Payment, ln) & ""","
-            s &= Math.Round(pmt.Payment("Amount"), Config.CurrencyPrecision) & ","
-            s &= Math.Round(pmt.Payment("ThirdParty"), Config.CurrencyPrecision) & ","
-            s &= Math.Round(pmt.Payment("LateFeeAmount"), Config.CurrencyPrecision) & ","
-            s &= Math.Round(pmt.Payment("FeesRepaid"), Config.CurrencyPrecision) & ","
-            s &= Math.Round(pmt.Payment("Principal"), Config.CurrencyPrecision) & ","
-            s &= Math.Round(pmt.Payment("Interest"), Config.CurrencyPrecision) & ","
-            s &= Math.Round(pmt.Payment("Balance"), Config.CurrencyPrecision) & ","
-            s &= """" & pmt.Payment("Description") & """"
+            s &= Convert.ToString(Math.Round(pmt.Payment("Amount"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= Convert.ToString(Math.Round(pmt.Payment("ThirdParty"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= Convert.ToString(Math.Round(pmt.Payment("LateFeeAmount"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= Convert.ToString(Math.Round(pmt.Payment("FeesRepaid"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= Convert.ToString(Math.Round(pmt.Payment("Principal"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= Convert.ToString(Math.Round(pmt.Payment("Interest"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= Convert.ToString(Math.Round(pmt.Payment("Balance"), Config.CurrencyPrecision), System.Globalization.CultureInfo.InvariantCulture) & ","
+            s &= """" & Convert.ToString(pmt.Payment("Description")).Replace("""", """""") & """"
 
             ExportFile.WriteLine(s)
         End If
