@@ -47,12 +47,12 @@ Partial Public Module Reporting
 
             ' Values are rounded but not currency-formatted, so the file holds plain numbers.
             ExportLine = ExportLine + ",""Totals"",,,"
-            ExportLine = ExportLine & Math.Round(nvTotals(0), Config.CurrencyPrecision) & ","
-            ExportLine = ExportLine & Math.Round(nvTotals(4), Config.CurrencyPrecision) & ","
-            ExportLine = ExportLine & Math.Round(nvTotals(5), Config.CurrencyPrecision) & ","
-            ExportLine = ExportLine & Math.Round(nvTotals(3), Config.CurrencyPrecision) & ","
-            ExportLine = ExportLine & Math.Round(nvTotals(1), Config.CurrencyPrecision) & ","
-            ExportLine = ExportLine & Math.Round(nvTotals(2), Config.CurrencyPrecision) & ",,"
+            ExportLine = ExportLine & Math.Round(nvTotals(0), Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            ExportLine = ExportLine & Math.Round(nvTotals(4), Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            ExportLine = ExportLine & Math.Round(nvTotals(5), Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            ExportLine = ExportLine & Math.Round(nvTotals(3), Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            ExportLine = ExportLine & Math.Round(nvTotals(1), Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            ExportLine = ExportLine & Math.Round(nvTotals(2), Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ",,"
             ExportFile.WriteLine(ExportLine)
         End If
     End Sub
@@ -143,7 +143,7 @@ Partial Public Module Reporting
                     nvStop = True
                     ' The next page starts its loop from nvCurrentRecord. Returning True tells the
                     ' caller that another page is needed.
-                    nvCurrentRecord = i - 1
+                    nvCurrentRecord = i
                     Exit For
                 End If
 
@@ -158,7 +158,9 @@ Partial Public Module Reporting
         Dim fBold As New Font(f, FontStyle.Bold)
         Dim tpHeight As Single = 0
 
-        g.DrawLine(New Pen(Color.Black), 75, nvCursor, 775, nvCursor)
+        Using pLine As New Pen(Color.Black)
+            g.DrawLine(pLine, 75, nvCursor, 775, nvCursor)
+        End Using
 
         ' Each cell's x plus its width equals the next column's x, e.g. 75 + 50 = 125. DrawStatus
         ' uses the same positions, so both must change together.
@@ -167,6 +169,7 @@ Partial Public Module Reporting
         tpHeight = Math.Max(DrawString("Amount Paid" & vbCrLf & "This Period", g, fBold, b, 275, nvCursor, 150, ftCenter), tpHeight)
         tpHeight = Math.Max(DrawString("Loan" & vbCrLf & "Status", g, fBold, b, 425, nvCursor, 350, ftCenter), tpHeight)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = DashStyle.Solid
 
@@ -183,8 +186,10 @@ Partial Public Module Reporting
         ' The solid black pen is only for the header. Rows drawn after this use the gray dashed
         ' pen for separators, and ExtendedPaymentFooter draws its closing rule with whatever pen
         ' the last header left.
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = DashStyle.Dash
+        fBold.Dispose()
     End Sub
 
     Private Sub DrawStatus(ByVal g As Graphics, ByVal f As Font, ByVal b As Brush, ByVal nvNo As Integer, ByVal dtDue As Date, ByVal st As LoanStatuses)
@@ -420,7 +425,9 @@ Partial Public Module Reporting
         Dim fBold As New Font(f, FontStyle.Bold)
         Dim tpHeight As Single = 0
 
-        g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+        Using pLine As New Pen(Color.Black)
+            g.DrawLine(pLine, MarginTop, nvCursor, 800, nvCursor)
+        End Using
 
         tpHeight = Math.Max(DrawString("Third" & vbCrLf & "Party", g, fBold, b, MarginTop, nvCursor, 160, ftCenter), tpHeight)
         tpHeight = Math.Max(DrawString("Account" & vbCrLf & "Number", g, fBold, b, 210, nvCursor, 140, ftCenter), tpHeight)
@@ -429,6 +436,7 @@ Partial Public Module Reporting
         tpHeight = Math.Max(DrawString("Loan" & vbCrLf & "Number", g, fBold, b, 540, nvCursor, 120, ftCenter), tpHeight)
         tpHeight = Math.Max(DrawString("Split" & vbCrLf & "Detail", g, fBold, b, 660, nvCursor, 140, ftCenter), tpHeight)
 
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = DashStyle.Solid
 
@@ -446,8 +454,10 @@ Partial Public Module Reporting
 
         ' Switching after the header rule keeps it solid while fee rows get gray dashed
         ' separators.
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = DashStyle.Dash
+        fBold.Dispose()
     End Sub
 
 End Module
