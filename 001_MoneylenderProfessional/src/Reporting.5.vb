@@ -98,7 +98,9 @@ Partial Public Module Reporting
         Dim h As Single = 0
         ' This top rule uses a new solid black pen, not pTick, whose previous style is unknown
         ' here.
-        g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+        Using pTop As New Pen(Color.Black)
+            g.DrawLine(pTop, MarginTop, nvCursor, 800, nvCursor)
+        End Using
         h = Math.Max(DrawString("Date" & vbCrLf & "Applied", g, fB, b, MarginTop, nvCursor, 100 + 0, ftCenter), h)
         h = Math.Max(DrawString("Date" & vbCrLf & "Received", g, fB, b, 150, nvCursor, 100, ftCenter), h)
         h = Math.Max(DrawString("Pmt" & vbCrLf & "Stat", g, fB, b, 250, nvCursor, MarginTop, ftCenter), h)
@@ -109,8 +111,10 @@ Partial Public Module Reporting
         h = Math.Max(DrawString(vbCrLf & "Interest", g, fB, b, 300 + 108.75 + 108.75, nvCursor, 100 + 8.75, ftCenter), h)
         h = Math.Max(DrawString("Loan" & vbCrLf & "Balance", g, fB, b, 300 + 217.5 + 108.75, nvCursor, 100 + 8.75, ftCenter), h)
         h = Math.Max(DrawString("Annual" & vbCrLf & "Rate", g, fB, b, 735, nvCursor, 65, ftCenter), h)
+        fB.Dispose()
 
         ' The header's bottom rule is solid black. Row separators after it switch to gray dashes.
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -128,6 +132,7 @@ Partial Public Module Reporting
         nvCursor += h
         g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
 
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = Drawing2D.DashStyle.Dash
     End Sub
