@@ -170,9 +170,11 @@ lblDrawPrincipalBalanceLedger:
                     Dim pmts As MLP2.LoanObject() = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, ln.ObjectID), rfs As MLP2.LoanObject() = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LateFee, 1, ln.ObjectID)
                     For m As Integer = 0 To nvMonths
                         ' Bucket m runs from dtStart plus m months up to, but not including,
-                        ' dtStart plus m + 1 months. The label ends on the day before. Times are
+                        ' dtStart plus m + 1 months or the day after dtFinish, whichever is
+                        ' earlier. The label ends on the day before. Times are
                         ' dropped, so the general format prints only the date.
                         Dim dtbegin As Date = DateAdd(DateInterval.Month, m, dtStart).Date, dtend As Date = DateAdd(DateInterval.Month, m + 1, dtStart).Date
+                        If dtend > dtFinish.Date.AddDays(1) Then dtend = dtFinish.Date.AddDays(1)
                         lds(k).lt(m).MonthString = FormatDateTime(dtbegin, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Day, -1, dtend), DateFormat.GeneralDate)
                         For n As Integer = 0 To pmts.GetUpperBound(0)
                             If pmts(n)(svDateField).Date >= dtbegin And pmts(n)(svDateField).Date < dtend And PaymentCounts(pmts(n)) Then
@@ -205,10 +207,10 @@ lblDrawPrincipalBalanceLedger:
                     lds(UBound(lds)).lt(m).Principal += lds(k).lt(m).Principal
                     lds(UBound(lds)).lt(m).TotalPaid += lds(k).lt(m).TotalPaid
                 Next
-                ' The total label runs from dtStart to the start of the last bucket, not its end.
-                lds(k).lt(nvMonths + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, nvMonths, dtStart).Date, DateFormat.ShortDate)
+                ' The total label runs from dtStart to dtFinish.
+                lds(k).lt(nvMonths + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(dtFinish.Date, DateFormat.ShortDate)
             Next
-            lds(UBound(lds)).lt(nvMonths + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, nvMonths, dtStart).Date, DateFormat.ShortDate)
+            lds(UBound(lds)).lt(nvMonths + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(dtFinish.Date, DateFormat.ShortDate)
             For k As Integer = 0 To nvMonths
                 ' Month labels are copied from the first lender. With no lenders, lds(0) is this
                 ' total entry, so the labels are not filled in.
@@ -279,6 +281,7 @@ lblDrawPrincipalBalanceLedger:
             lineOffset = Math.Max(DrawString("Other" & ControlChars.CrLf & "Fees", g, f, b, 690, nvCursor + cursorOffset, 110, ftCenter), lineOffset)
 
             'Drawing a border to show each column
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = Drawing2D.DashStyle.Solid
             'Vertical lines
@@ -296,6 +299,7 @@ lblDrawPrincipalBalanceLedger:
             'Set nvCursor to current position and change cursor tick style
             nvCursor += cursorOffset + lineOffset
             ' pTick is module-wide, so whatever draws after this header gets the gray dashed pen.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray)
             pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
