@@ -189,10 +189,10 @@ SkipIt:
 
             For c = x To z
                 Dim MyS As Single = g.MeasureString("W", fMedium).Height
-                ' A new lender starts only if its header and a line fit. For a page 1100 high with
-                ' a 14-high line, it starts only while the cursor is at most 1100 - 100 - 28 =
-                ' 972.
-                If nvCursor > nvPageSize.Height - 2 * MarginTop - 2 * MyS Then
+                ' A new lender starts only if its header and a line fit: the 20 spacing, the lender
+                ' name, the two-line captions and one line.
+                Dim HeaderS As Single = 20 + g.MeasureString(lds(c).LenderName, fBLarge, 720).Height + g.MeasureString("W" & vbNewLine & "W", fBSmall).Height
+                If nvCursor > nvPageSize.Height - 2 * MarginTop - HeaderS - MyS Then
                     x = c
                     y = 0
                     Return True
@@ -257,6 +257,7 @@ SkipIt:
             mx = Math.Max(DrawString(svSOLBalanceField, g, f, b, 660, nvCursor + MyS, 90, ftCenter), mx)
             mx = Math.Max(DrawString("Loan" & vbNewLine & "Status", g, f, b, 750, nvCursor + MyS, MarginTop, ftCenter), mx)
 
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = Drawing2D.DashStyle.Solid
             ' The outer ticks span the lender name and the captions; the inner ones span only the
@@ -278,6 +279,7 @@ SkipIt:
 
             ' Record rows drawn after this header use this gray dashed pen for their separator
             ' lines.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray)
             pTick.DashStyle = Drawing2D.DashStyle.Dash
 
@@ -333,16 +335,16 @@ SkipIt:
 
         Else 'start of create file code.
             Dim swriteline As String = ""
-            swriteline = swriteline & """" & lt.MonthString & """"
-            swriteline = swriteline & ",""" & lt.BorrowerName & """"
+            swriteline = swriteline & """" & Replace(lt.MonthString, """", """""") & """"
+            swriteline = swriteline & ",""" & Replace(lt.BorrowerName, """", """""") & """"
             ' Amounts are rounded, not formatted, so no currency sign or digit grouping adds
             ' commas to the line.
-            swriteline = swriteline & "," & Math.Round(lt.TotalPaid, MLP2.Config.CurrencyPrecision)
-            swriteline = swriteline & "," & Math.Round(lt.Principal, MLP2.Config.CurrencyPrecision)
-            swriteline = swriteline & "," & Math.Round(lt.Interest, MLP2.Config.CurrencyPrecision)
-            swriteline = swriteline & "," & Math.Round(lt.LateFees, MLP2.Config.CurrencyPrecision)
-            swriteline = swriteline & "," & Math.Round(lt.Fees, MLP2.Config.CurrencyPrecision)
-            swriteline = swriteline & "," & Math.Round(lt.Balance, MLP2.Config.CurrencyPrecision)
+            swriteline = swriteline & "," & Math.Round(lt.TotalPaid, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            swriteline = swriteline & "," & Math.Round(lt.Principal, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            swriteline = swriteline & "," & Math.Round(lt.Interest, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            swriteline = swriteline & "," & Math.Round(lt.LateFees, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            swriteline = swriteline & "," & Math.Round(lt.Fees, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            swriteline = swriteline & "," & Math.Round(lt.Balance, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
             swriteline = swriteline & ",""" & lt.Status & """"
             ExportFile.WriteLine(swriteline)
 
