@@ -218,12 +218,12 @@ Partial Public Module Reporting
                     For v = 0 To lst.GetUpperBound(0) - 1
                         lst(v) = lds(u).lt(v).BorrowerName
                     Next
-                    ' The lender total is read back from the last index of lt. The marker key
-                    ' given to that row must therefore sort after every borrower name.
+                    ' The lender total is read back from the last index of lt, so the sort
+                    ' below leaves that row in place.
                     lst(lst.GetUpperBound(0)) = "¦"
                     ' This sorts lt in step with the names in lst, so each row moves with its
                     ' borrower name.
-                    Array.Sort(lst, lds(u).lt)
+                    Array.Sort(lst, lds(u).lt, 0, lst.GetUpperBound(0))
 
                 Next
             End If
@@ -453,7 +453,7 @@ exit_sub:
                         lst(v) = lds(u).lt(v).BorrowerName
                     Next
                     lst(lst.GetUpperBound(0)) = "¦"
-                    Array.Sort(lst, lds(u).lt)
+                    Array.Sort(lst, lds(u).lt, 0, lst.GetUpperBound(0))
 
                 Next
             End If
