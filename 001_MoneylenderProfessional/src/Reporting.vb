@@ -73,6 +73,14 @@ Partial Public Module Reporting
     Private Sub Initialize(ByVal svFamilyName As String)
         bMore = False
         nvCursor = MarginTop
+        If fMicro IsNot Nothing Then
+            For Each fOld As Font In New Font() {fMicro, fTiny, fSmall, fMedium, fLarge, fBMicro, fBTiny, fBSmall, fBMedium, fBLarge}
+                If fOld IsNot Nothing Then fOld.Dispose()
+            Next
+        End If
+        If ftLeft IsNot Nothing Then ftLeft.Dispose()
+        If ftCenter IsNot Nothing Then ftCenter.Dispose()
+        If ftRight IsNot Nothing Then ftRight.Dispose()
         fMicro = New Font(svFamilyName, MicroSize, FontStyle.Regular, GraphicsUnit.Point)
         fTiny = New Font(svFamilyName, TinySize, FontStyle.Regular, GraphicsUnit.Point)
         fSmall = New Font(svFamilyName, SmallSize, FontStyle.Regular, GraphicsUnit.Point)
@@ -288,9 +296,9 @@ Partial Public Module Reporting
                         svStatus = "Severely Late"
                 End Select
                 ExportFile.WriteLine("""Status"",""" & svStatus & """")
-                ExportFile.WriteLine("""Amount Due""," & FormatNumber(ln("AmountDue"), Config.CurrencyPrecision, , , TriState.False))
-                ExportFile.WriteLine("""Regular Payment""," & FormatNumber(nvRegPmt, Config.CurrencyPrecision, , , TriState.False))
-                ExportFile.WriteLine("""Current Balance""," & FormatNumber(ln("Balance"), Config.CurrencyPrecision, , , TriState.False))
+                ExportFile.WriteLine("""Amount Due""," & CDbl(ln("AmountDue")).ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture))
+                ExportFile.WriteLine("""Regular Payment""," & nvRegPmt.ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture))
+                ExportFile.WriteLine("""Current Balance""," & CDbl(ln("Balance")).ToString("F" & Config.CurrencyPrecision, System.Globalization.CultureInfo.InvariantCulture))
             End If
             ExportFile.WriteLine("""Report Date"",""" & FormatDateTime(Today, DateFormat.ShortDate) & """")
             ExportFile.WriteLine("""Beginning"",""" & FormatDateTime(dtStart, DateFormat.ShortDate) & """")
@@ -301,8 +309,8 @@ Partial Public Module Reporting
                 If Len(svStatus) > 0 Then svStatus &= ", "
                 svStatus += bwr("FirstName")
             End If
-            ExportFile.WriteLine("""Borrower"",""" & svStatus & """")
-            ExportFile.WriteLine("""Company"",""" & bwr("Company") & """")
+            ExportFile.WriteLine("""Borrower"",""" & Replace(svStatus, """", """""") & """")
+            ExportFile.WriteLine("""Company"",""" & Replace(bwr("Company"), """", """""") & """")
             ExportFile.WriteLine()
         End If
     End Sub
@@ -398,7 +406,7 @@ Partial Public Module Reporting
         Dim fIB As New Font(f, FontStyle.Bold)
 
         ' Print the top line.
-        g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 750 + MarginTop, nvCursor)
+        g.DrawLine(Pens.Black, MarginTop, nvCursor, 750 + MarginTop, nvCursor)
         ' The header height is that of the tallest label cell.
         nvMaxHgt = Math.Max(DrawString("Date" & vbCrLf & "Applied", g, fIB, b, MarginTop, nvCursor, 65, ftCenter), nvMaxHgt)
         nvMaxHgt = Math.Max(DrawString("Date" & vbCrLf & "Received", g, fIB, b, MarginTop + 65, nvCursor, 65, ftCenter), nvMaxHgt)
@@ -413,6 +421,7 @@ Partial Public Module Reporting
         nvMaxHgt = Math.Max(DrawString(vbCrLf & "Description", g, fIB, b, MarginTop + 620, nvCursor, 130, ftCenter), nvMaxHgt)
 
         ' The header lines use a solid black pen.
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = Drawing2D.DashStyle.Solid
         DrawTick(g, MarginTop, nvCursor, nvMaxHgt)
@@ -430,8 +439,10 @@ Partial Public Module Reporting
         'Print the bottom line of the header
         g.DrawLine(pTick, MarginTop, nvCursor, 750 + MarginTop, nvCursor)
         ' pTick is left as a gray dashed pen for whatever draws after the header.
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = Drawing2D.DashStyle.Dash
+        fIB.Dispose()
     End Sub
 
 
