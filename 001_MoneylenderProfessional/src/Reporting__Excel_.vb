@@ -47,6 +47,7 @@ Partial Public Module Reporting
 
             ' The heading grid uses a solid black pen. The pen is then swapped back at the
             ' end, because the row separators drawn later reuse pTick.
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -73,6 +74,7 @@ Partial Public Module Reporting
             nvCursor = nvCursor + heightHeader + heightAddress
             ' The row lines drawn after this heading take this gray dashed pen. If the heading
             ' were skipped, rows would draw with whatever pen was set last.
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
             Dim q As String = ""
@@ -130,18 +132,18 @@ Partial Public Module Reporting
 
             ' Exporting the lender totals
             sText += """" & lt.MonthString & """"
-            sText += ",""" & lt.BorrowerName & """"
+            sText += ",""" & Replace(lt.BorrowerName, """", """""") & """"
             ' Amounts are written without the currency symbol or grouping so a spreadsheet
             ' reads them as numbers. Math.Round rounds midpoints to even by default: 2.125 at
             ' precision 2 becomes 2.12.
-            sText += "," & Math.Round(lt.CreditLimit, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.AvailableCredit, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.PrincipalDisbursed, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.TotalPaid, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.Principal, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.Interest, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.Fees, MLP2.Config.CurrencyPrecision)
-            sText += "," & Math.Round(lt.Balance, MLP2.Config.CurrencyPrecision)
+            sText += "," & Math.Round(lt.CreditLimit, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.AvailableCredit, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.PrincipalDisbursed, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.TotalPaid, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.Principal, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.Interest, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.Fees, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            sText += "," & Math.Round(lt.Balance, MLP2.Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
             ExportFile.WriteLine(sText)
         End If
     End Sub
@@ -444,6 +446,7 @@ Partial Public Module Reporting
 
             ' As in the other heading, a solid black pen is used for the grid, then gray
             ' dashed for the rows that follow.
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = Drawing2D.DashStyle.Solid
             DrawTick(g, MarginTop, nvCursor, heightHeader + heightAddress)
@@ -461,6 +464,7 @@ Partial Public Module Reporting
 
 
             nvCursor = nvCursor + heightHeader + heightAddress
+            pTick.Dispose()
             pTick = New Pen(Color.Gray) : pTick.DashStyle = Drawing2D.DashStyle.Dash
 
         Else
