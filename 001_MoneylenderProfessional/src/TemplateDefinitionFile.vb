@@ -279,71 +279,80 @@ Public Class TemplateDefinitionFile
 
             'Open the stream, intializing in the process
             es = New TWData.EncryptedStream(svFullPath, svCrypto, svCrypto2)
+            Try
 
-            ' A new or empty file skips the scan and only gets a header.
-            If es.SourceLength > 0 Then
-                'Get the header values
+                ' A new or empty file skips the scan and only gets a header.
+                If es.SourceLength > 0 Then
+                    'Get the header values
 
-                ReadHeader()
+                    ReadHeader()
 
-                'load the template index
-                'Index Variables
-                Dim lID As Long
+                    'load the template index
+                    'Index Variables
+                    Dim lID As Long
 
-                'Get the position where the object info will go.
-                Dim lMaxLength As Long
-                lMaxLength = es.SourceLength
+                    'Get the position where the object info will go.
+                    Dim lMaxLength As Long
+                    lMaxLength = es.SourceLength
 
-                Do While NextObjectLocation < lMaxLength
+                    Do While NextObjectLocation < lMaxLength
 
-                    Dim nvIndex As Byte
-                    'Read the current objects meta data
-                    Dim flPointer As New TWData.FileLocation(NextObjectLocation, 0)
-                    ' Each record is expected to start with an Int64 ID, a type byte and a
-                    ' deleted flag, then one Int64 per sub-index.
-                    Dim brRead As System.IO.BinaryReader = es.CollectData(flPointer)
+                        Dim nvIndex As Byte
+                        'Read the current objects meta data
+                        Dim flPointer As New TWData.FileLocation(NextObjectLocation, 0)
+                        ' Each record is expected to start with an Int64 ID, a type byte and a
+                        ' deleted flag, then one Int64 per sub-index.
+                        Try
+                            Dim brRead As System.IO.BinaryReader = es.CollectData(flPointer)
 
-                    'Read the Object ID
-                    lID = brRead.ReadInt64
+                            'Read the Object ID
+                            lID = brRead.ReadInt64
 
-                    'Read the object type
-                    nvIndex = ObjToIndex(brRead.ReadByte)
+                            'Read the object type
+                            nvIndex = ObjToIndex(brRead.ReadByte)
 
-                    'Read the Deleted Flag
-                    If Not brRead.ReadBoolean Then
-                        'Read the sub index values
-                        Dim aSubIndex(Indexes(nvIndex).SubIndexCount - 1) As Long
+                            'Read the Deleted Flag
+                            If Not brRead.ReadBoolean Then
+                                'Read the sub index values
+                                Dim aSubIndex(Indexes(nvIndex).SubIndexCount - 1) As Long
 
-                        For i As Integer = 0 To UBound(aSubIndex)
-                            aSubIndex(i) = brRead.ReadInt64
-                        Next
+                                For i As Integer = 0 To UBound(aSubIndex)
+                                    aSubIndex(i) = brRead.ReadInt64
+                                Next
 
-                        Indexes(nvIndex).AddItem(lID, NextObjectLocation, aSubIndex)
-                    Else
-                        ' Deleted records stay on disk and still raise MaxID, so their IDs are
-                        ' not handed out again. Their slots are stepped over like any other.
-                        Indexes(nvIndex).MaxID = Math.Max(Indexes(nvIndex).MaxID, lID)
-                    End If
+                                Indexes(nvIndex).AddItem(lID, NextObjectLocation, aSubIndex)
+                            Else
+                                ' Deleted records stay on disk and still raise MaxID, so their IDs are
+                                ' not handed out again. Their slots are stepped over like any other.
+                                Indexes(nvIndex).MaxID = Math.Max(Indexes(nvIndex).MaxID, lID)
+                            End If
+                        Catch ex As Exception
+                            Exit Do
+                        End Try
 
-                    Try
-                        NextObjectLocation += ObjectLengths(nvIndex)
+                        Try
+                            NextObjectLocation += ObjectLengths(nvIndex)
 
 
-                        'Assume a corrupt file if we couldn't read past the if statement
-                    Catch ex As Exception
-                        Indexes(nvIndex).RemoveItem(lID)
-                        Exit Do
+                            'Assume a corrupt file if we couldn't read past the if statement
+                        Catch ex As Exception
+                            Indexes(nvIndex).RemoveItem(lID)
+                            Exit Do
 
-                    End Try
+                        End Try
 
-                Loop
+                    Loop
 
-                'Reconcile the file version with the software version.
-                verTemplateFile.CompareTo(MLP2.Config.AssemblyVersion)
-            End If
+                    'Reconcile the file version with the software version.
+                    verTemplateFile.CompareTo(MLP2.Config.AssemblyVersion)
+                End If
 
-            'Write back the header
-            WriteHeader()
+                'Write back the header
+                WriteHeader()
+            Catch
+                es.Close()
+                Throw
+            End Try
         End SyncLock
 
     End Sub
