@@ -165,15 +165,15 @@ Namespace VersionAlpha1
                 Case "6"
                     If svField = "S" Then Me("M2ConsumerTransactionType") = "A" : Exit Sub
                 Case "8"
-                    If svField = "N" Then Me("M2ConsumerTransactionType") = "A" : Exit Sub
-                Case "9"
                     If svField = "A" Then Me("M2ConsumerTransactionType") = "A" : Exit Sub
+                Case "9"
+                    If svField = "N" Then Me("M2ConsumerTransactionType") = "A" : Exit Sub
                 ' Any other value, including empty and "4", takes the first note: N gives "2", A
-                ' gives "3" and S gives "4". An unrecognised svField changes nothing.
+                ' gives "3" and S gives "5". An unrecognised svField changes nothing.
                 Case Else
                     If svField = "N" Then Me("M2ConsumerTransactionType") = "2" : Exit Sub
                     If svField = "A" Then Me("M2ConsumerTransactionType") = "3" : Exit Sub
-                    If svField = "S" Then Me("M2ConsumerTransactionType") = "4" : Exit Sub
+                    If svField = "S" Then Me("M2ConsumerTransactionType") = "5" : Exit Sub
 
             End Select
         End Sub
