@@ -233,6 +233,7 @@ Public Class FilePortfolio
         Set(ByVal value As String)
             SyncLock Me
                 svFileName = value
+                If InStrRev(svFileName, ".") = 0 Then svFileName = svFileName & "."
                 svIndexName = Left(svFileName, InStrRev(svFileName, ".")) & "mlx"
                 svRuntimeName = Left(svFileName, InStrRev(svFileName, ".")) & "mlr"
                 svFileName = Left(svFileName, InStrRev(svFileName, ".")) & "mlp"
@@ -250,6 +251,7 @@ Public Class FilePortfolio
         End Get
         Set(ByVal Value As String)
             svPassword = Value
+            If Len(svPassword) < 1 Then svPassword = "DefaultPortfolioKey"
         End Set
     End Property
 
@@ -354,11 +356,14 @@ Public Class FilePortfolio
             Dim br As New IO.BinaryReader(fs)
             Dim objLCV As Byte
 
-            For objLCV = 0 To 14
-                Indexes(objLCV).Read(br)
-            Next
-            br.Close()
-            fs.Close()
+            Try
+                For objLCV = 0 To 14
+                    Indexes(objLCV).Read(br)
+                Next
+            Finally
+                br.Close()
+                fs.Close()
+            End Try
             br = Nothing
             fs = Nothing
         End SyncLock
