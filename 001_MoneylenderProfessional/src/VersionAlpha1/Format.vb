@@ -157,6 +157,7 @@ Namespace VersionAlpha1
             Dim ascii As New ASCIIEncoding
 
             If ascii.GetString(br.ReadBytes(Len("MLP2_DranoVio"))) = "MLP2_DranoVio" Then bValid = True
+            If Not bValid Then Exit Sub
 
             Try
                 RatePrecision = br.ReadInt32
@@ -172,54 +173,54 @@ Namespace VersionAlpha1
                 Moneylender_Professional.MLP2.Config.AutoBackupSchedule = br.ReadByte
                 Moneylender_Professional.MLP2.Config.AutoBackupFile = br.ReadString
 
-                CFBorrower1 = ascii.GetString(br.ReadBytes(25))
-                CFBorrower2 = ascii.GetString(br.ReadBytes(25))
-                CFBorrower3 = ascii.GetString(br.ReadBytes(25))
-                CFBorrower4 = ascii.GetString(br.ReadBytes(25))
+                CFBorrower1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFBorrower2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFBorrower3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFBorrower4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFLender1 = ascii.GetString(br.ReadBytes(25))
-                CFLender2 = ascii.GetString(br.ReadBytes(25))
-                CFLender3 = ascii.GetString(br.ReadBytes(25))
-                CFLender4 = ascii.GetString(br.ReadBytes(25))
+                CFLender1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLender2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLender3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLender4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFLoan1 = ascii.GetString(br.ReadBytes(25))
-                CFLoan2 = ascii.GetString(br.ReadBytes(25))
+                CFLoan1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLoan2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFPayment1 = ascii.GetString(br.ReadBytes(25))
-                CFPayment2 = ascii.GetString(br.ReadBytes(25))
+                CFPayment1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFPayment2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFRate1 = ascii.GetString(br.ReadBytes(25))
-                CFRate2 = ascii.GetString(br.ReadBytes(25))
+                CFRate1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFRate2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFAdditionalFee1 = ascii.GetString(br.ReadBytes(25))
-                CFAdditionalFee2 = ascii.GetString(br.ReadBytes(25))
-                CFAdditionalFee3 = ascii.GetString(br.ReadBytes(25))
-                CFAdditionalFee4 = ascii.GetString(br.ReadBytes(25))
+                CFAdditionalFee1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFAdditionalFee2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFAdditionalFee3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFAdditionalFee4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFThirdParty1 = ascii.GetString(br.ReadBytes(25))
-                CFThirdParty2 = ascii.GetString(br.ReadBytes(25))
-                CFThirdParty3 = ascii.GetString(br.ReadBytes(25))
-                CFThirdParty4 = ascii.GetString(br.ReadBytes(25))
+                CFThirdParty1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFThirdParty2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFThirdParty3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFThirdParty4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFUser1 = ascii.GetString(br.ReadBytes(25))
-                CFUser2 = ascii.GetString(br.ReadBytes(25))
-                CFUser3 = ascii.GetString(br.ReadBytes(25))
-                CFUser4 = ascii.GetString(br.ReadBytes(25))
+                CFUser1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFUser2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFUser3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFUser4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFCustomerContact1 = ascii.GetString(br.ReadBytes(25))
-                CFCustomerContact2 = ascii.GetString(br.ReadBytes(25))
-                CFCustomerContact3 = ascii.GetString(br.ReadBytes(25))
-                CFCustomerContact4 = ascii.GetString(br.ReadBytes(25))
+                CFCustomerContact1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFCustomerContact2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFCustomerContact3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFCustomerContact4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFLoanCategory1 = ascii.GetString(br.ReadBytes(25))
-                CFLoanCategory2 = ascii.GetString(br.ReadBytes(25))
-                CFLoanCategory3 = ascii.GetString(br.ReadBytes(25))
-                CFLoanCategory4 = ascii.GetString(br.ReadBytes(25))
+                CFLoanCategory1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLoanCategory2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLoanCategory3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFLoanCategory4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
-                CFTemplate1 = ascii.GetString(br.ReadBytes(25))
-                CFTemplate2 = ascii.GetString(br.ReadBytes(25))
-                CFTemplate3 = ascii.GetString(br.ReadBytes(25))
-                CFTemplate4 = ascii.GetString(br.ReadBytes(25))
+                CFTemplate1 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFTemplate2 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFTemplate3 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
+                CFTemplate4 = ascii.GetString(br.ReadBytes(25)).TrimEnd(ChrW(0))
 
                 EnableMetro2 = br.ReadBoolean
                 ReportSecondaryBorrowers = br.ReadBoolean
@@ -229,11 +230,21 @@ Namespace VersionAlpha1
                 InterestModifier = br.ReadByte
 
                 If Not ascii.GetString(br.ReadBytes(Len("MLP2_DranoVio"))) = "MLP2_DranoVio" Then
-                    InitializeValues()
+                    ResetAfterBadRead()
                 End If
             Catch ex As Exception
-                InitializeValues()
+                ResetAfterBadRead()
             End Try
+        End Sub
+
+        Private Sub ResetAfterBadRead()
+            bValid = False
+            InitializeValues()
+            AllowAnonymousAccess = False
+            AnonymousPermission = Nothing
+            NetworkAutoPublish = False
+            EnableMetro2 = False
+            ReportSecondaryBorrowers = False
         End Sub
 
         Public Sub Write(ByVal bw As System.IO.BinaryWriter)
