@@ -127,15 +127,15 @@ Public Class LoanField
                     ' A string with no "/" is parsed by its length. 12 characters are read as
                     ' MMDDYYYYHHmm and 8 characters as MMDDYYYY. Anything else goes to CDate.
                     If TypeOf (value) Is String And InStr(CType(value, String), "/") <= 0 And Len(value) = 12 Then
-                        objValue = CDate(Mid(CType(value, String), 1, 2) & "/" & _
-                                         Mid(CType(value, String), 3, 2) & "/" & _
-                                         Mid(CType(value, String), 5, 4) & " " & _
-                                         Mid(CType(value, String), 9, 2) & ":" & _
-                                         Mid(CType(value, String), 11, 2) & ":00")
+                        objValue = New Date(CInt(Mid(CType(value, String), 5, 4)), _
+                                            CInt(Mid(CType(value, String), 1, 2)), _
+                                            CInt(Mid(CType(value, String), 3, 2)), _
+                                            CInt(Mid(CType(value, String), 9, 2)), _
+                                            CInt(Mid(CType(value, String), 11, 2)), 0)
                     ElseIf TypeOf (value) Is String And InStr(CType(value, String), "/") <= 0 And Len(value) = 8 Then
-                        objValue = CDate(Mid(CType(value, String), 1, 2) & "/" & _
-                                         Mid(CType(value, String), 3, 2) & "/" & _
-                                         Mid(CType(value, String), 5, 4))
+                        objValue = New Date(CInt(Mid(CType(value, String), 5, 4)), _
+                                            CInt(Mid(CType(value, String), 1, 2)), _
+                                            CInt(Mid(CType(value, String), 3, 2)))
                     Else
                         objValue = CDate(value)
                     End If
