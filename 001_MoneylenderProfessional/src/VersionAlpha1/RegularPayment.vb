@@ -21,7 +21,7 @@ Public Class RegularPayment
             Return -1
         Else
             ' Equal dates fall back to comparing the two amounts.
-            Return Me("Amount").CompareWith(obj("Amount"))
+            Return CDbl(Me("Amount")).CompareTo(CDbl(obj("Amount")))
         End If
     End Function
 
