@@ -150,16 +150,16 @@ Public MustInherit Class TemplateObject : Inherits LoanObject
                 pnl.Width = e.X
                 pnl.Height = e.Y
                 ' The stored size is scaled by the zoom. For example, a 150-pixel panel at zoom
-                ' 200 stores (150 * 200) / 100 = 300.
-                Value("Height") = (pnl.Height * CurrentZoom) / 100
-                Value("Width") = (pnl.Width * CurrentZoom) / 100
+                ' 200 stores (150 * 100) / 200 = 75.
+                Value("Height") = (pnl.Height * 100) / CurrentZoom
+                Value("Width") = (pnl.Width * 100) / CurrentZoom
             Else
                 pnl.BorderStyle = BorderStyle.None
             End If
         Else
-            If e.X - pnl.Width > 3 And e.Y - pnl.Height > 3 Then
+            If e.X >= pnlCorner.Left - 3 And e.Y >= pnlCorner.Top - 3 Then
                 bResize = True
-                Cursor.Current = Cursors.SizeNESW
+                Cursor.Current = Cursors.SizeNWSE
             Else
                 Cursor.Current = Cursors.SizeAll
             End If
@@ -174,8 +174,8 @@ Public MustInherit Class TemplateObject : Inherits LoanObject
                 .Left += e.X - refPoint.X
                 .Top += e.Y - refPoint.Y
             End With
-            Value("Top") = (pnl.Top * CurrentZoom) / 100
-            Value("Left") = (pnl.Left * CurrentZoom) / 100
+            Value("Top") = (pnl.Top * 100) / CurrentZoom
+            Value("Left") = (pnl.Left * 100) / CurrentZoom
         End If
 
         bDragging = False
