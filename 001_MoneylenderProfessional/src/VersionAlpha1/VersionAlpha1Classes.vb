@@ -167,6 +167,7 @@ Public Class TemplateImage
         MyBase.New()
 
         otType = MLP2ObjectTypes.TemplateImage
+        MyBase.nvObjectID = ObjectID
     End Sub
 
     Public Overrides Sub Draw()
@@ -177,8 +178,8 @@ Public Class TemplateImage
         g.DrawImage(oImage.Picture, CSng(Me("Left") * CurrentZoom / 100) + OffsetPoint.X, CSng(Me("Top") * CurrentZoom / 100) + OffsetPoint.Y, CSng(Me("Width") * CurrentZoom / 100), CSng(Me("Height") * CurrentZoom / 100))
 
         If bSelected Then
-            Dim iX As Single = CSng(Me("Left") * CurrentZoom / 100)
-            Dim iY As Single = CSng(Me("Top") * CurrentZoom / 100)
+            Dim iX As Single = CSng(Me("Left") * CurrentZoom / 100) + OffsetPoint.X
+            Dim iY As Single = CSng(Me("Top") * CurrentZoom / 100) + OffsetPoint.Y
             Dim iW As Single = CSng(Me("Width") * CurrentZoom / 100)
             Dim iH As Single = CSng(Me("Height") * CurrentZoom / 100)
             Dim p As New Pen(Color.Green, 3)
@@ -189,6 +190,7 @@ Public Class TemplateImage
             ' The outline sits one unit outside the element on each side, so it does not cover the
             ' element's own edge.
             g.DrawRectangle(p, iX - 1, iY - 1, iW + 2, iH + 2)
+            p.Dispose()
             ' The resize handle is 8 by 8 in the bottom-right corner. On a box narrower or shorter
             ' than 8 it is pinned to the left or top edge and shrunk to fit: with width 5 it
             ' starts at iX and is 5 wide.
@@ -219,6 +221,7 @@ Public Class TemplateTextBox
         MyBase.New()
 
         otType = MLP2ObjectTypes.TemplateTextBox
+        MyBase.nvObjectID = ObjectID
     End Sub
 
     Public Overrides Sub Draw()
@@ -254,12 +257,14 @@ Public Class TemplateTextBox
             Dim bgb As New SolidBrush(Color.FromArgb(255, CInt(Me("BackgroundColorR")), CInt(Me("BackgroundColorG")), CInt(Me("BackgroundColorB"))))
 
             g.FillRectangle(bgb, iX, iY, iW, iH)
+            bgb.Dispose()
         End If
 
         If Me("DrawBorder") Then
             ' Border width follows zoom: 1 unit at 100%, 2 at 200%.
             Dim bgp As New Pen(Color.FromArgb(255, CInt(Me("BorderColorR")), CInt(Me("BorderColorG")), CInt(Me("BorderColorB"))), CSng(1 * CurrentZoom / 100))
             g.DrawRectangle(bgp, iX, iY, iW, iH)
+            bgp.Dispose()
         End If
 
         'set the font
@@ -274,12 +279,16 @@ Public Class TemplateTextBox
         ' The layout rectangle wraps text to the box width, and lines past its bottom are not
         ' shown.
         g.DrawString(Me("Text"), oFont, fg, New RectangleF(iX, iY, iW, iH), oSF)
+        fg.Dispose()
+        oFont.Dispose()
+        oSF.Dispose()
 
         'now draw the selected rectangle
         If Me.bSelected Then
             Dim p As New Pen(Color.Green, 3)
             p.DashPattern = New Single() {2, 2}
             g.DrawRectangle(p, iX - 1, iY - 1, iW + 2, iH + 2)
+            p.Dispose()
             iX = Math.Max(iX + iW - 8, iX)
             iY = Math.Max(iY + iH - 8, iY)
             iW = Math.Min(8, iW)
@@ -323,6 +332,7 @@ Public Class TemplateLongText
         MyBase.New()
 
         otType = MLP2ObjectTypes.TemplateLongText
+        MyBase.nvObjectID = ObjectID
     End Sub
 
     Public Overrides Sub Draw()
@@ -351,11 +361,13 @@ Public Class TemplateLongText
             Dim bgb As New SolidBrush(Color.FromArgb(255, CInt(Me("BackgroundColorR")), CInt(Me("BackgroundColorG")), CInt(Me("BackgroundColorB"))))
 
             g.FillRectangle(bgb, iX, iY, iW, iH)
+            bgb.Dispose()
         End If
 
         If Me("DrawBorder") Then
             Dim bgp As New Pen(Color.FromArgb(255, CInt(Me("BorderColorR")), CInt(Me("BorderColorG")), CInt(Me("BorderColorB"))), CSng(1 * CurrentZoom / 100))
             g.DrawRectangle(bgp, iX, iY, iW, iH)
+            bgp.Dispose()
         End If
 
         'set the font
@@ -366,12 +378,16 @@ Public Class TemplateLongText
         oSF.Alignment = CInt(Me("TextAlign"))
 
         g.DrawString(Me("Text"), oFont, fg, New RectangleF(iX, iY, iW, iH), oSF)
+        fg.Dispose()
+        oFont.Dispose()
+        oSF.Dispose()
 
         'now draw the selected rectangle
         If Me.bSelected Then
             Dim p As New Pen(Color.Green, 3)
             p.DashPattern = New Single() {2, 2}
             g.DrawRectangle(p, iX - 1, iY - 1, iW + 2, iH + 2)
+            p.Dispose()
             iX = Math.Max(iX + iW - 8, iX)
             iY = Math.Max(iY + iH - 8, iY)
             iW = Math.Min(8, iW)
@@ -414,6 +430,7 @@ Public Class TemplateShape
         MyBase.New()
 
         otType = MLP2ObjectTypes.TemplateShape
+        MyBase.nvObjectID = ObjectID
     End Sub
 
     Public Overrides Sub Draw()
@@ -467,15 +484,15 @@ Public Class TemplateShape
                     p(0) = New PointF(iX, iY + iEC)
                     p(1) = New PointF(iX + iEC / 3, iY + iEC / 3)
                     p(2) = New PointF(iX + iEC, iY)
-                    p(3) = New PointF(iX, iY + iH - iEC)
-                    p(4) = New PointF(iX + iEC / 3, iY + iH - iEC / 3)
-                    p(5) = New PointF(iX + iEC, iY + iH)
-                    p(6) = New PointF(iX + iW - iEC, iY)
-                    p(7) = New PointF(iX + iW - iEC / 3, iY + iEC / 3)
-                    p(8) = New PointF(iX + iW, iY + iEC)
-                    p(9) = New PointF(iX + iW, iY + iH - iEC)
-                    p(10) = New PointF(iX + iW - iEC / 3, iY + iH - iEC / 3)
-                    p(11) = New PointF(iX + iW - iEC, iY + iH)
+                    p(3) = New PointF(iX + iW - iEC, iY)
+                    p(4) = New PointF(iX + iW - iEC / 3, iY + iEC / 3)
+                    p(5) = New PointF(iX + iW, iY + iEC)
+                    p(6) = New PointF(iX + iW, iY + iH - iEC)
+                    p(7) = New PointF(iX + iW - iEC / 3, iY + iH - iEC / 3)
+                    p(8) = New PointF(iX + iW - iEC, iY + iH)
+                    p(9) = New PointF(iX + iEC, iY + iH)
+                    p(10) = New PointF(iX + iEC / 3, iY + iH - iEC / 3)
+                    p(11) = New PointF(iX, iY + iH - iEC)
 
                     g.FillClosedCurve(fg, p)
                 Else
@@ -520,12 +537,15 @@ Public Class TemplateShape
                 End If
 
         End Select
+        pp.Dispose()
+        fg.Dispose()
 
         'now draw the selected rectangle
         If Me.bSelected Then
             Dim p As New Pen(Color.Green, 3)
             p.DashPattern = New Single() {2, 2}
             g.DrawRectangle(p, iX - 1, iY - 1, iW + 2, iH + 2)
+            p.Dispose()
             iX = Math.Max(iX + iW - 8, iX)
             iY = Math.Max(iY + iH - 8, iY)
             iW = Math.Min(8, iW)
