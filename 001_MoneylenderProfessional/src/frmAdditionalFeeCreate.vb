@@ -144,7 +144,7 @@ Public Class frmAdditionalFeeCreate
 
             tempSplitRemainder += runningTotal - tempSplits(counter)
 
-            If tempSplitRemainder * 10 ^ MLP2.Config.CurrencyPrecision >= 1 Then
+            If Math.Round(tempSplitRemainder * 10 ^ MLP2.Config.CurrencyPrecision, 6) >= 1 Then
                 tempSplits(counter) += 1 / 10 ^ MLP2.Config.CurrencyPrecision
                 tempSplitRemainder -= 1 / 10 ^ MLP2.Config.CurrencyPrecision
             End If
