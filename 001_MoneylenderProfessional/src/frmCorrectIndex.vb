@@ -180,13 +180,12 @@ Public Class frmCorrectIndex
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
     Dim nvActive As Byte
-        Call fs.Seek(nvPos, SeekOrigin.Begin)
-        nvActive = br.ReadByte
         'Skip over any run of 215 bytes
-        Do While nvActive = 215
-            nvPos += 1
+        Do While nvPos < fs.Length
             Call fs.Seek(nvPos, SeekOrigin.Begin)
             nvActive = br.ReadByte
+            If nvActive <> 215 Then Exit Do
+            nvPos += 1
         Loop
 
         LoadItems()
