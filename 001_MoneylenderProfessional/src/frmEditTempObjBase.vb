@@ -65,8 +65,8 @@ Public Class frmEditTempObjBase
     Private Sub nmLeft_Leave(sender As Object, e As System.EventArgs) Handles nmLeft.Leave, nmTop.Leave, nmWidth.Leave, nmHeight.Leave, nmLeft.ValueChanged, nmTop.ValueChanged, nmWidth.ValueChanged, nmHeight.ValueChanged
         ' This keeps the item on the page, measured in whole inches. For a page width of 8 and a
         ' width of 3, a left of 6 becomes 5.
-        nmLeft.Value = Math.Min(ps.Width - nmWidth.Value, nmLeft.Value)
-        nmTop.Value = Math.Min(ps.Height - nmHeight.Value, nmTop.Value)
+        nmLeft.Value = Math.Max(nmLeft.Minimum, Math.Min(ps.Width - nmWidth.Value, nmLeft.Value))
+        nmTop.Value = Math.Max(nmTop.Minimum, Math.Min(ps.Height - nmHeight.Value, nmTop.Value))
         nmWidth.Value = Math.Min(ps.Width, nmWidth.Value)
         nmHeight.Value = Math.Min(ps.Height, nmHeight.Value)
     End Sub
