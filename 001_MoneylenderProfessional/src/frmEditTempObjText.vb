@@ -24,6 +24,7 @@ Public Class frmEditTempObjText
         If tob("Bold") Then fS = FontStyle.Bold
         If tob("Italic") Then fS = fS Or FontStyle.Italic
         fn = New Font("Verdana", 10, fS)
+        fn.Dispose()
         ' This font, built from the template's values, replaces the one above.
         fn = New Font(CStr(tob("FontFamily")), CSng(tob("FontSize")), fS)
         lblFont.Text = fn.FontFamily.Name & ", " & CStr(fn.SizeInPoints) & "pt"
@@ -55,6 +56,7 @@ Public Class frmEditTempObjText
             txtText.Text = Mid$(txtText.Text, 1, SelStart - 1) & frm.SelectedValue & Mid$(txtText.Text, SelStart + SelLength)
             txtText.SelectionStart = SelStart - 1 + Len(frm.SelectedValue)
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub btnChangeFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChangeFont.Click
