@@ -20,9 +20,9 @@ Public Class frmExternalTemplates
             If Not IsNothing(pfl) AndAlso pfl.ConnectionState = ConnectionState.Open Then pfl.Close()
             tf = Nothing
             pfl = Nothing
-            ' The extension test is case-sensitive, so only a lowercase "mlp" is opened as a
+            ' The extension test ignores case, so "mlp" in any case is opened as a
             ' portfolio. With no dot, the whole name is compared.
-            If Mid(Value, InStrRev(Value, ".") + 1) = "mlp" Then
+            If String.Equals(Mid(Value, InStrRev(Value, ".") + 1), "mlp", StringComparison.OrdinalIgnoreCase) Then
                 bPFL = True
                 lvTemplates.BeginUpdate()
                 lvTemplates.Items.Clear()
