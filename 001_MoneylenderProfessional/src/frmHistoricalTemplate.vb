@@ -17,10 +17,11 @@ Public Class frmHistoricalTemplate
         ' AndAlso skips building the page when no template is chosen, so InitializePage never
         ' casts a null selection.
         If cmbTemplate.SelectedItem IsNot Nothing AndAlso InitializePage() Then
-            Dim ppdForm As New PrintPreviewDialog
-            ppdForm.Document = TemplateText.Doc
-            ppdForm.Icon = New Icon(GetType(frmMain), "MLP.ico")
-            ppdForm.ShowDialog()
+            Using icoForm As New Icon(GetType(frmMain), "MLP.ico"), ppdForm As New PrintPreviewDialog
+                ppdForm.Document = TemplateText.Doc
+                ppdForm.Icon = icoForm
+                ppdForm.ShowDialog()
+            End Using
         End If
 
     End Sub
