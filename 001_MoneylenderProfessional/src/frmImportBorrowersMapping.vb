@@ -78,11 +78,12 @@ Public Class frmImportBorrowersMapping
                     sf.Position = col
                     ' Without a header row the label pairs the 1-based column number with the
                     ' first cell, e.g. column index 2 gives "Col3 (value)". Both branches read row
-                    ' 0, so the sheet needs at least one row.
+                    ' 0; a sheet with no rows gives an empty first cell.
+                    Dim firstVal As String = If(sheet.Rows.Count > 0, sheet.Rows(0)(col).ToString, "")
                     If chkHeaders.Checked = False Then
-                        sf.Label = "Col" & (col + 1).ToString & " (" & sheet.Rows(0)(col).ToString & ")"
+                        sf.Label = "Col" & (col + 1).ToString & " (" & firstVal & ")"
                     Else
-                        sf.Label = sheet.Rows(0)(col).ToString
+                        sf.Label = firstVal
                     End If
                     lstSource.Items.Add(sf)
                 End If
