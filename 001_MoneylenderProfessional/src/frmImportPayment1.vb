@@ -15,6 +15,7 @@ Public Class frmImportPayment1
             Label2.Text = svFileName
             EnableNext = ButtonEnableStates.Enabled
         End If
+        ofd.Dispose()
 
     End Sub
 
