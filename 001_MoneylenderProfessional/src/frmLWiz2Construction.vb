@@ -56,6 +56,7 @@ Public Class frmLWiz2Construction
             txtBorrower1.Text = frm.SelectedBorrower.ToString
             txtBorrower1.Tag = frm.SelectedBorrower
         End If
+        frm.Dispose()
 
         Me.VerifyDialog()
     End Sub
@@ -67,6 +68,7 @@ Public Class frmLWiz2Construction
         If wr = MLP2.WizardResponses.Cancelled Then
             ld = Nothing
             txtLender.Text = "None Selected..."
+            txtLender.Tag = Nothing
         Else
             txtLender.Text = ld.ToString
             txtLender.Tag = ld
@@ -83,6 +85,7 @@ Public Class frmLWiz2Construction
             txtLender.Text = frm.SelectedLender.ToString
             txtLender.Tag = frm.SelectedLender
         End If
+        frm.Dispose()
 
         Me.VerifyDialog()
     End Sub
@@ -133,7 +136,9 @@ Public Class frmLWiz2Construction
         ' Monthly and 24 payments, a first payment on 1 March gives a maturity 23 months later, on
         ' 1 February.
         Me.ln("MaturationDate") = DateAdd _
-        (i, (frq * ln("PaymentCount")) - 1, CDate(Me.ln("FirstPayment")))
+        (i, frq * (ln("PaymentCount") - 1), CDate(Me.ln("FirstPayment")))
+        ' DateAdd drops half months; DueDate puts even-numbered semimonthly payments 15 days on.
+        If Me.cmbFrequency.SelectedItem = "Semimonthly" And (ln("PaymentCount") - 1) Mod 2 = 1 Then Me.ln("MaturationDate") = DateAdd(DateInterval.Day, 15, Me.ln("MaturationDate"))
 
 
     End Sub
