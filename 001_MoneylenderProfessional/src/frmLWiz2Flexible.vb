@@ -51,6 +51,7 @@ Public Class frmLWiz2Flexible
             Me.txtBorrower1.Text = fm.SelectedBorrower.ToString
             Me.txtBorrower1.Tag = fm.SelectedBorrower
         End If
+        fm.Dispose()
         Me.VerifyDialog()
     End Sub
     Private Sub btnLenderNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLenderNew.Click
@@ -59,6 +60,7 @@ Public Class frmLWiz2Flexible
         If Wizards.LenderWizard(Lend, Me.pfl) = WizardResponses.Cancelled Then
             Lend = Nothing
             Me.txtLender.Text = "None Selected..."
+            Me.txtLender.Tag = Nothing
         Else
             Me.txtLender.Text = Lend.ToString
             Me.txtLender.Tag = Lend
@@ -74,6 +76,7 @@ Public Class frmLWiz2Flexible
             Me.txtLender.Text = fm.SelectedLender.ToString
             Me.txtLender.Tag = fm.SelectedLender
         End If
+        fm.Dispose()
         Me.VerifyDialog()
     End Sub
 
@@ -180,6 +183,8 @@ Public Class frmLWiz2Flexible
         ' loan of 60 payments whose first payment is 15 Jan ends 59 months later, on 15 Dec four
         ' years on.
         Me.ln("MaturationDate") = DateAdd(Interval, Multiplier * (Me.ln("PaymentCount") - 1), CDate(Me.ln("FirstPayment")))
+        ' DateAdd drops half months; DueDate puts even-numbered semimonthly payments 15 days on.
+        If Me.cmbFrequency.SelectedItem = "Semimonthly" And (Me.ln("PaymentCount") - 1) Mod 2 = 1 Then Me.ln("MaturationDate") = DateAdd(DateInterval.Day, 15, Me.ln("MaturationDate"))
     End Sub
 
     Private Sub dtCreated_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtCreated.Leave, dtCreated.ValueChanged, dtInterest.Leave, dtInterest.ValueChanged
