@@ -63,6 +63,7 @@ Public Class frmLWiz2Mortgage
             txtBorrower1.Text = frm.SelectedBorrower.ToString
             txtBorrower1.Tag = frm.SelectedBorrower
         End If
+        frm.Dispose()
 
         VerifyDialog()
 
@@ -75,6 +76,7 @@ Public Class frmLWiz2Mortgage
         If MLP2.Wizards.LenderWizard(l, pfl) = MLP2.WizardResponses.Cancelled Then
             l = Nothing
             txtLender.Text = "None Selected..."
+            txtLender.Tag = Nothing
         Else
             txtLender.Text = l.ToString
             txtLender.Tag = l
@@ -94,6 +96,7 @@ Public Class frmLWiz2Mortgage
             txtLender.Text = frm.SelectedLender.ToString
             txtLender.Tag = frm.SelectedLender
         End If
+        frm.Dispose()
 
         VerifyDialog()
     End Sub
@@ -245,7 +248,9 @@ Public Class frmLWiz2Mortgage
         ' The first payment is payment 1, so one interval is subtracted. For example, 360 monthly
         ' payments starting on the 1st of a month mature 359 months later. This reads PaymentCount
         ' and FirstPayment from ln, so it must run after WriteData stores them.
-        ln!MaturationDate = DateAdd(dInt, (mult * ln!PaymentCount) - 1, ln!FirstPayment)
+        ln!MaturationDate = DateAdd(dInt, mult * (ln!PaymentCount - 1), ln!FirstPayment)
+        ' DateAdd drops half months; DueDate puts even-numbered semimonthly payments 15 days on.
+        If cmbFrequency.SelectedItem = "Semimonthly" And (ln!PaymentCount - 1) Mod 2 = 1 Then ln!MaturationDate = DateAdd(DateInterval.Day, 15, ln!MaturationDate)
 
     End Sub
 
