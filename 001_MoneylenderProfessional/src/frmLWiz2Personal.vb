@@ -55,6 +55,7 @@ Public Class frmLWiz2Personal
             txtBorrower1.Text = bwrMgr.SelectedBorrower.ToString
             txtBorrower1.Tag = bwrMgr.SelectedBorrower
         End If
+        bwrMgr.Dispose()
 
         VerifyDialog()
     End Sub
@@ -67,6 +68,7 @@ Public Class frmLWiz2Personal
         If resp = WizardResponses.Cancelled Then
             newLndr = Nothing
             txtLender.Text = "None Selected..."
+            txtLender.Tag = Nothing
         Else
             txtLender.Text = newLndr.ToString
             txtLender.Tag = newLndr
@@ -84,6 +86,7 @@ Public Class frmLWiz2Personal
             txtLender.Text = lndrMgr.SelectedLender.ToString
             txtLender.Tag = lndrMgr.SelectedLender
         End If
+        lndrMgr.Dispose()
 
         VerifyDialog()
     End Sub
@@ -239,6 +242,8 @@ Public Class frmLWiz2Personal
         'Make sure that last payment equals due date, regardless of how
         '  many payments there are.
         ln("MaturationDate") = DateAdd(unit, factor * (nmPaymentCount.Value - 1), ln("FirstPayment"))
+        ' DateAdd drops half months; DueDate puts even-numbered semimonthly payments 15 days on.
+        If cmbFrequency.SelectedItem = "Semimonthly" And (nmPaymentCount.Value - 1) Mod 2 = 1 Then ln("MaturationDate") = DateAdd(DateInterval.Day, 15, ln("MaturationDate"))
     End Sub
 #End Region
 
