@@ -52,6 +52,7 @@ Public Class frmLateFeeAmount
                 rbFixed.Checked = True
                 rbPercent.Checked = False
             End If
+            nmAmount.Maximum = Decimal.MaxValue
             nmAmount.Value = fee("Amount")
             dtApplies.Value = fee("EffectiveDate")
 
