@@ -94,16 +94,17 @@ Public Class frmLateFees
     ''' </summary>
     Private Function ShowFee(ByVal fee As LateFee) As Boolean
         ShowFee = False
-        Dim dlg As New frmLateFeeAmount()
-        dlg.Loan = Me.ln
-        dlg.Portfolio = Me.pfl
-        dlg.LateFee = fee
-        dlg.MinDate = ln("OpenDate")
-        If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
-            pfl.LoanObject(fee.ObjectID, MLP2ObjectTypes.LateFee) = dlg.LateFee
-            LoadFees()
-            ShowFee = True
-        End If
+        Using dlg As New frmLateFeeAmount()
+            dlg.Loan = Me.ln
+            dlg.Portfolio = Me.pfl
+            dlg.LateFee = fee
+            dlg.MinDate = ln("OpenDate")
+            If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+                pfl.LoanObject(fee.ObjectID, MLP2ObjectTypes.LateFee) = dlg.LateFee
+                LoadFees()
+                ShowFee = True
+            End If
+        End Using
     End Function
 
     Private Sub btnNew_Click(sender As System.Object, e As System.EventArgs) Handles btnNew.Click
