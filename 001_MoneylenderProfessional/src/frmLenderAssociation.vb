@@ -70,6 +70,7 @@ Public Class frmLenderAssociation
             lblLender.Tag = frm.SelectedLender
             lblLender.Text = frm.SelectedLender.ToString
         End If
+        frm.Dispose()
         btnSave.Enabled = Not lblLender.Tag Is Nothing
     End Sub
 
@@ -104,7 +105,7 @@ Public Class frmLenderAssociation
             If (Not amt Is Nothing And chkAuto.Checked) Then
                 ' There is no early exit, so the last row dated on or before the start date sets
                 ' the price. For example, 25% of 40,000 gives 10,000, rounded to whole units.
-                For l = 0 To UBound(amt, 1)
+                For l = 0 To UBound(amt(0))
                     If amt(0)(l) <= dtBegins.Value Then
                         nmPaid.Value = Math.Round(nmPercent.Value / 100 * amt(1)(l))
                     End If
@@ -119,6 +120,6 @@ Public Class frmLenderAssociation
     End Sub
 
     Private Sub nmPercent_Enter(sender As Object, e As EventArgs) Handles nmPercent.Enter
-        nmPercent.Select(1, Len(sender.text))
+        nmPercent.Select(0, Len(sender.text))
     End Sub
 End Class
