@@ -94,7 +94,7 @@ Public Class frmLoanWiz5Term
     ''' before ValueChanged fires.
     ''' </summary>
     Private Sub nmPaymentCount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles nmPaymentCount.KeyUp
-        If (e.KeyCode >= Keys.D1 And e.KeyCode <= Keys.D9) Or ((e.KeyCode >= Keys.NumPad1 And e.KeyCode <= Keys.NumPad9)) And Len(cmbFrequency.Text) > 0 Then
+        If ((e.KeyCode >= Keys.D1 And e.KeyCode <= Keys.D9) Or (e.KeyCode >= Keys.NumPad1 And e.KeyCode <= Keys.NumPad9)) And Len(cmbFrequency.Text) > 0 Then
             EnableNext = ButtonEnableStates.Enabled
         End If
     End Sub
@@ -168,6 +168,10 @@ Public Class frmLoanWiz5Term
             ' monthly payments end 11 months after the first, and 10 biweekly payments end 18
             ' weeks after it.
             ln("MaturationDate") = DateAdd(Freq, inc * CSng(nmPaymentCount.Value - 1), ln("FirstPayment"))
+            ' DateAdd drops half months; DueDate puts even-numbered semimonthly payments 15 days on.
+            If mlpFreq = MLP2.PaymentSchedules.Semimonthly And (nmPaymentCount.Value - 1) Mod 2 = 1 Then
+                ln("MaturationDate") = DateAdd(DateInterval.Day, 15, ln("MaturationDate"))
+            End If
         End If
         If ln("LoanType") = MLP2.LoanTypes.Interest_Up_Front Then
             'set interest accural to same time as payments.
