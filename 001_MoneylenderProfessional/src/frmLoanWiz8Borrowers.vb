@@ -133,6 +133,7 @@ Blank4:
             txtBorrower2.Tag = brw
             btnBorrower3New.Enabled = True
             btnBorrower3Existing.Enabled = True
+            btnNone2.Enabled = True
         Else
             If IsNothing(txtBorrower2.Tag) Then
                 btnBorrower3New.Enabled = False
@@ -150,6 +151,7 @@ Blank4:
             txtBorrower3.Tag = brw
             btnBorrower4New.Enabled = True
             btnBorrower4Existing.Enabled = True
+            btnNone3.Enabled = True
         Else
             If IsNothing(txtBorrower3.Tag) Then
                 btnBorrower4New.Enabled = False
@@ -168,6 +170,7 @@ Blank4:
         If Wizards.BorrowerWizard(brw, pfl) = 0 Then
             txtBorrower4.Text = brw.ToString
             txtBorrower4.Tag = brw
+            btnNone4.Enabled = True
         Else
 
         End If
@@ -191,6 +194,7 @@ Blank4:
                 'No Action
             End If
         End If
+        f.Dispose()
 
         VerifyDialog()
 
@@ -205,6 +209,7 @@ Blank4:
             txtBorrower2.Tag = f.SelectedBorrower
             btnBorrower3New.Enabled = True
             btnBorrower3Existing.Enabled = True
+            btnNone2.Enabled = True
         Else
             If IsNothing(txtBorrower2.Tag) Then
                 btnBorrower3New.Enabled = False
@@ -213,6 +218,7 @@ Blank4:
                 'No Action
             End If
         End If
+        f.Dispose()
     End Sub
 
     Private Sub btnBorrower3Existing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrower3Existing.Click
@@ -224,6 +230,7 @@ Blank4:
             txtBorrower3.Tag = f.SelectedBorrower
             btnBorrower4New.Enabled = True
             btnBorrower4Existing.Enabled = True
+            btnNone3.Enabled = True
         Else
             If IsNothing(txtBorrower3.Tag) Then
                 btnBorrower4New.Enabled = False
@@ -232,6 +239,7 @@ Blank4:
                 'No Action
             End If
         End If
+        f.Dispose()
     End Sub
 
     Private Sub btnBorrower4Existing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrower4Existing.Click
@@ -241,9 +249,11 @@ Blank4:
         If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtBorrower4.Text = f.SelectedBorrower.ToString
             txtBorrower4.Tag = f.SelectedBorrower
+            btnNone4.Enabled = True
         Else
 
         End If
+        f.Dispose()
     End Sub
 
     Private Sub btnNone2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNone2.Click
