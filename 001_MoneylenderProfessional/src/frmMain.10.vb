@@ -68,6 +68,7 @@ Partial Public Class frmMain
                             fMortage.Dispose()
                             GoTo Again
                     End Select
+                    fMortage.Dispose()
                 Case "P"
                     Dim fPerson As New frmLWiz2Personal()
                     fPerson.Portfolio = pfl
@@ -84,6 +85,7 @@ Partial Public Class frmMain
                             fPerson.Dispose()
                             GoTo Again
                     End Select
+                    fPerson.Dispose()
                 Case "C"
                     Dim fC As New frmLWiz2Construction()
                     fC.Portfolio = pfl
@@ -100,6 +102,7 @@ Partial Public Class frmMain
                             fC.Dispose()
                             GoTo Again
                     End Select
+                    fC.Dispose()
                 ' Type "F" uses the same mortgage form as "M".
                 Case "F"
                     Dim fMortage As New frmLWiz2Mortgage()
@@ -117,6 +120,7 @@ Partial Public Class frmMain
                             fMortage.Dispose()
                             GoTo Again
                     End Select
+                    fMortage.Dispose()
                 ' Type "O" goes straight to the generic wizard. An unmatched type only refreshes
                 ' the view.
                 Case "O"
@@ -128,6 +132,7 @@ Partial Public Class frmMain
 ' The label sits just before End While so GoTo Again continues the loop instead of leaving it.
 Again:
         End While
+        lwiz.Dispose()
     End Sub
 
 #Region "File Menu"
@@ -149,9 +154,9 @@ Again:
             f.FileName = x.FileName
             f.Open()
 
-            ' Every ".mlp" in the path is replaced, e.g. C:\data\a.mlp becomes
+            ' The file's extension is replaced, e.g. C:\data\a.mlp becomes
             ' C:\data\a_restored.mlp.
-            f.Backup(f.FileName.Replace(".mlp", "_restored.mlp"))
+            f.Backup(IO.Path.ChangeExtension(f.FileName, Nothing) & "_restored.mlp")
             f.Close()
 
             MsgBox("Look for (filename)_resotred.mlp in the same folder as the source file.")
@@ -164,27 +169,32 @@ Again:
         fDialog.Filter = "Comma Separated Values (*.csv)|*.csv|All Files (*.*)|*.*"
         If fDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             If IO.File.Exists(fDialog.FileName) Then IO.File.Delete(fDialog.FileName)
-            Dim writer As System.IO.StreamWriter = System.IO.File.CreateText(fDialog.FileName)
-            ' Eleven columns. Each row below must keep this order.
-            writer.WriteLine("""Account Number"",""Borrower"",""Payment Type"",""Payment Amount"",""Date Received"",""Date Applied"",""Principal"",""Interest"",""Late Fees Paid"",""Other Fees Paid"",""Description""")
-            Dim loans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Loan)
-            For i As Integer = 0 To loans.GetUpperBound(0)
-                ' Payments are fetched by subindex 1 with the loan's ObjectID as key.
-                Dim payments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, loans(i).ObjectID)
-                ' Only the first borrower is exported.
-                Dim borrower As MLP2.Borrower = pfl.LoanObject(loans(i)("Borrower1"), MLP2.MLP2ObjectTypes.Borrower, True)
-                For j As Integer = 0 To payments.GetUpperBound(0)
-                    Dim payment As MLP2.LoanObject = payments(j)
-                    ' Text fields are quoted and amounts are not. Payment Type comes from the
-                    ' PrincipalOnly field cast to PaymentTypes. Dates use the system short-date
-                    ' format.
-                    writer.WriteLine("""" & loans(i)("AccountNumber") & """,""" & borrower.ToString & """,""" & MLP2.Config.EnumToName(CType(payment("PrincipalOnly"), MLP2.PaymentTypes)) & """," & payment("Amount") & ",""" & FormatDateTime(payment("DateReceived"), DateFormat.ShortDate) & """,""" & FormatDateTime(payment("DateApplied"), DateFormat.ShortDate) & """," & payment("Principal") & "," & payment("Interest") & "," & payment("FeesRepaid") & "," & payment("ThirdParty") & ",""" & payment("Description") & """")
+            Using writer As System.IO.StreamWriter = System.IO.File.CreateText(fDialog.FileName)
+                ' Eleven columns. Each row below must keep this order.
+                writer.WriteLine("""Account Number"",""Borrower"",""Payment Type"",""Payment Amount"",""Date Received"",""Date Applied"",""Principal"",""Interest"",""Late Fees Paid"",""Other Fees Paid"",""Description""")
+                Dim loans() As MLP2.LoanObject = pfl.SortRecords(MLP2.MLP2ObjectTypes.Loan)
+                For i As Integer = 0 To loans.GetUpperBound(0)
+                    ' Payments are fetched by subindex 1 with the loan's ObjectID as key.
+                    Dim payments() As MLP2.LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, loans(i).ObjectID)
+                    ' Only the first borrower is exported.
+                    Dim borrower As MLP2.Borrower = pfl.LoanObject(loans(i)("Borrower1"), MLP2.MLP2ObjectTypes.Borrower, True)
+                    For j As Integer = 0 To payments.GetUpperBound(0)
+                        Dim payment As MLP2.LoanObject = payments(j)
+                        ' Text fields are quoted and amounts are not. Payment Type comes from the
+                        ' PrincipalOnly field cast to PaymentTypes. Dates use the system short-date
+                        ' format.
+                        writer.WriteLine("""" & CsvText(loans(i)("AccountNumber")) & """,""" & CsvText(borrower.ToString) & """,""" & MLP2.Config.EnumToName(CType(payment("PrincipalOnly"), MLP2.PaymentTypes)) & """," & payment("Amount") & ",""" & FormatDateTime(payment("DateReceived"), DateFormat.ShortDate) & """,""" & FormatDateTime(payment("DateApplied"), DateFormat.ShortDate) & """," & payment("Principal") & "," & payment("Interest") & "," & payment("FeesRepaid") & "," & payment("ThirdParty") & ",""" & CsvText(payment("Description")) & """")
+                    Next
                 Next
-            Next
-            writer.Close()
+                writer.Close()
+            End Using
             MsgBox("Export Complete")
         End If
     End Sub
+
+    Private Function CsvText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("""", """""")
+    End Function
 #End Region
 
 #Region "Tools Menu"
