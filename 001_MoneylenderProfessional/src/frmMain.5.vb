@@ -313,9 +313,9 @@ Partial Public Class frmMain
                     ' Loans are exported in the order they appear in SelectedItems. ub + 1 is the
                     ' selection count used to scale progress.
                     For i As Integer = 0 To ub
-                        ' The fraction passed here is the step weight times the share of loans
-                        ' done, converted with CInt.
-                        ProgressUpdate("Copying Borrower1", CInt(0.1 * (i + 1) / (ub + 1)))
+                        ' The percentage passed here is 100 times the step weight times the share
+                        ' of loans done, converted with CInt.
+                        ProgressUpdate("Copying Borrower1", CInt(100 * 0.1 * (i + 1) / (ub + 1)))
                         Dim cl As Loan = CType(lvLoans.SelectedItems(i).Tag, Loan)
                         ' One borrower map serves all four borrower slots, so a person who is
                         ' Borrower1 on one loan and Borrower3 on another is copied only once.
@@ -341,7 +341,7 @@ Partial Public Class frmMain
                             'Decode existing value and update
                             cl("Borrower1") = b1b(Array.IndexOf(b1a, cl("Borrower1")))
                         End If
-                        ProgressUpdate("Copying Borrower1", CInt(0.12 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Borrower1", CInt(100 * 0.12 * (i + 1) / (ub + 1)))
                         ' Borrower2 to Borrower4 are copied only when greater than zero. Borrower1
                         ' and LenderID have no such check and are always looked up.
                         If cl("Borrower2") > 0 Then
@@ -358,7 +358,7 @@ Partial Public Class frmMain
                                 cl("Borrower2") = b1b(Array.IndexOf(b1a, cl("Borrower2")))
                             End If
                         End If
-                        ProgressUpdate("Copying Borrower1", CInt(0.14 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Borrower1", CInt(100 * 0.14 * (i + 1) / (ub + 1)))
                         If cl("Borrower3") > 0 Then
                             If Array.IndexOf(b1a, cl("Borrower3")) < 0 Then
                                 Dim b1 As LoanObject = pfl.LoanObject(CLng(cl("Borrower3")), MLP2.MLP2ObjectTypes.Borrower, True)
@@ -373,7 +373,7 @@ Partial Public Class frmMain
                                 cl("Borrower3") = b1b(Array.IndexOf(b1a, cl("Borrower3")))
                             End If
                         End If
-                        ProgressUpdate("Copying Borrower1", CInt(0.16 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Borrower1", CInt(100 * 0.16 * (i + 1) / (ub + 1)))
                         If cl("Borrower4") > 0 Then
                             If Array.IndexOf(b1a, cl("Borrower4")) < 0 Then
                                 Dim b1 As LoanObject = pfl.LoanObject(CLng(cl("Borrower4")), MLP2.MLP2ObjectTypes.Borrower, True)
@@ -388,7 +388,7 @@ Partial Public Class frmMain
                                 cl("Borrower4") = b1b(Array.IndexOf(b1a, cl("Borrower4")))
                             End If
                         End If
-                        ProgressUpdate("Copying Borrower1", CInt(0.18 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Borrower1", CInt(100 * 0.18 * (i + 1) / (ub + 1)))
                         ' l1/l1a map lender IDs from this portfolio to the exported ones. The same
                         ' map also serves the lender association records below, so a lender is
                         ' never written twice.
@@ -406,13 +406,13 @@ Partial Public Class frmMain
                         End If
                         ' The account number is shown so the current loan can be identified during
                         ' a long export.
-                        ProgressUpdate("Copying Loan: " & cl("AccountNumber"), CInt(0.2 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Loan: " & cl("AccountNumber"), CInt(100 * 0.2 * (i + 1) / (ub + 1)))
                         ' Keep the loan's ID from this portfolio before the insert, because the
                         ' child records below are looked up by it. Each child is then relinked to
                         ' cl.ObjectID as read after the insert.
                         Dim od As Long = cl.ObjectID
                         FPFL.LoanObject(0, MLP2.MLP2ObjectTypes.Loan, True) = cl
-                        ProgressUpdate("Copying Additional Fee Records", CInt(0.3 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Additional Fee Records", CInt(100 * 0.3 * (i + 1) / (ub + 1)))
                         'Fees
                         Dim o() As LoanObject = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.AdditionalFee, 2, od)
                         For k As Integer = 0 To UBound(o)
@@ -436,7 +436,7 @@ Partial Public Class frmMain
                             ' rather than written over an existing one.
                             FPFL.LoanObject(0, o(k).ObjectType, True) = o(k)
                         Next
-                        ProgressUpdate("Copying Extended Notes Records", CInt(0.4 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Extended Notes Records", CInt(100 * 0.4 * (i + 1) / (ub + 1)))
                         'Extended notes
                         o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.ExtendedLoanNotes, 1, od)
                         For k As Integer = 0 To UBound(o)
@@ -447,7 +447,7 @@ Partial Public Class frmMain
                             'Loan object reserved
                             FPFL.LoanObject(0, o(k).ObjectType, True) = o(k)
                         Next
-                        ProgressUpdate("Copying Lender Association Records", CInt(0.5 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Lender Association Records", CInt(100 * 0.5 * (i + 1) / (ub + 1)))
                         'Lender association
                         o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.LenderAssociation, 1, od)
                         For k As Integer = 0 To UBound(o)
@@ -470,7 +470,7 @@ Partial Public Class frmMain
                             'Loan object reserved
                             FPFL.LoanObject(0, o(k).ObjectType, True) = o(k)
                         Next
-                        ProgressUpdate("Copying Payments", CInt(0.6 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Payments", CInt(100 * 0.6 * (i + 1) / (ub + 1)))
                         'Payments
                         o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Payment, 1, od)
                         For k As Integer = 0 To UBound(o)
@@ -478,7 +478,7 @@ Partial Public Class frmMain
                             'Loan object reserved
                             FPFL.LoanObject(0, o(k).ObjectType, True) = o(k)
                         Next
-                        ProgressUpdate("Copying QuickNotes", CInt(0.7 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying QuickNotes", CInt(100 * 0.7 * (i + 1) / (ub + 1)))
                         'QuickNotes
                         o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.QuickNote, 1, od)
                         For k As Integer = 0 To UBound(o)
@@ -486,7 +486,7 @@ Partial Public Class frmMain
                             'Loan object reserved
                             FPFL.LoanObject(0, o(k).ObjectType, True) = o(k)
                         Next
-                        ProgressUpdate("Copying Rates", CInt(0.8 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Rates", CInt(100 * 0.8 * (i + 1) / (ub + 1)))
                         'Rates
                         o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Rate, 1, od)
                         For k As Integer = 0 To UBound(o)
@@ -494,7 +494,7 @@ Partial Public Class frmMain
                             'Loan object reserved
                             FPFL.LoanObject(0, o(k).ObjectType, True) = o(k)
                         Next
-                        ProgressUpdate("Copying Regular Payments", CInt(0.9 * (i + 1) / (ub + 1)))
+                        ProgressUpdate("Copying Regular Payments", CInt(100 * 0.9 * (i + 1) / (ub + 1)))
                         'Regular Payments
                         o = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.RegularPayment, 1, od)
                         For k As Integer = 0 To UBound(o)
