@@ -79,7 +79,7 @@ Partial Public Class frmMain
                         ' Slots 2 to 4 are optional and checked only when their ID is above zero.
                         If ln.Item("Borrower" & CStr(a)) > 0 Then
                             Dim bw2 As MLP2.Borrower = CType(pfl.LoanObject(CType(ln.Item("Borrower" & CStr(a)), Long), MLP2.MLP2ObjectTypes.Borrower, True), MLP2.Borrower)
-                            If Len(bw2("M2CountryCode")) < 2 Or Len(bw2("M2ECOACode")) < 1 Then
+                            If IsNothing(bw2) OrElse (Len(bw2("M2CountryCode")) < 2 Or Len(bw2("M2ECOACode")) < 1) Then
                                 li.Font = New Font(li.Font, FontStyle.Bold)
                                 str &= CStr(a)
                             End If
