@@ -113,8 +113,9 @@ Public Class frmManageLenders
             MLP2.Config.NetworkOptimizeOverride = False
 
             If MLP2.Wizards.LenderWizard(lnbTemp, pfl) = 0 Then
-                ' Only the caption is refreshed; the list is not reloaded.
+                ' Only the caption and Tag are refreshed; the list is not reloaded.
                 lvLender.SelectedItems(0).Text = lnbTemp.ToString
+                lvLender.SelectedItems(0).Tag = lnbTemp
             End If
 
             pfl.Locked(lnbTemp.ObjectID, lnbTemp.ObjectType) = False
