@@ -175,7 +175,9 @@ Public Class frmManagePayments
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, lvPayments.DoubleClick
 
         'this subroutine shows the edit payment dialog so that an existing payment can be edited
-        If Not IsNothing(Me.CurrentPayment) Then Me.ShowPayment(Me.CurrentPayment)
+        If Not IsNothing(Me.CurrentPayment) AndAlso Me.ShowPayment(Me.CurrentPayment) Then
+            pfl.CalculateLoan(ln.ObjectID)  'recalculate the loan's payment schedule only if the payment was saved
+        End If
     End Sub
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         'this subroutine is used to delete a payment from the portfolio
@@ -197,6 +199,7 @@ Public Class frmManagePayments
             End If
         ElseIf MsgBox("Are you sure you want to delete the " & FormatDateTime(CurrentPayment("DateApplied"), DateFormat.ShortDate) & " payment for " & Config.CurrencyChar & FormatNumber(CurrentPayment("Amount"), Config.CurrencyPrecision) & "?", MsgBoxStyle.YesNo, "Confirm Delete") = MsgBoxResult.Yes Then
             pfl.DeleteObject(Me.CurrentPayment.ObjectID, MLP2ObjectTypes.Payment)
+            pfl.CalculateLoan(ln.ObjectID)
             Me.LoadPayments()   're-adjust the list
             Me.lvPayments_selectedIndexChanged(sender, e)
         End If
