@@ -33,6 +33,7 @@ Public Class frmManageRates
             lv.Items.Clear()
             Dim lvi As New ListViewItem("Initial Rate: " & FormatNumber(ln("InitialRate"), MLP2.Config.RatePrecision, , , ) & "%")
             lvi.Tag = Nothing
+            lv.Items.Add(lvi)
             Dim rt As MLP2.LoanObject()
 
             rt = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.Rate, 1, ln.ObjectID)
@@ -96,5 +97,6 @@ Public Class frmManageRates
             Portfolio.LoanObject(rt.ObjectID, MLP2.MLP2ObjectTypes.Rate, True) = rt
             LoadRates()
         End If
+        frm.Dispose()
     End Sub
 End Class
