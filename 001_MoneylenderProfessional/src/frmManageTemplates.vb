@@ -85,7 +85,7 @@ Public Class frmManageTemplates
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If MsgBox("Are you sure you want to delete """ & CurrentTemplate.ToString & """ permanently?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, "Delete Template") = MsgBoxResult.Yes Then
+        If MsgBox("Are you sure you want to delete """ & CurrentTemplate.ToString & """ permanently?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Delete Template") = MsgBoxResult.Yes Then
             ' Child records go before the template itself. CurrentTemplate is re-read from the
             ' selection on every line here, so the list item must stay selected until the final
             ' step.
