@@ -102,6 +102,7 @@ Public Class frmManageUsers
             pfl.LoanObject(us.ObjectID, us.ObjectType, True) = us
             LoadUsers()
         End If
+        frm.Dispose()
     End Sub
 
 #End Region
