@@ -338,8 +338,8 @@ Public Class frmPayoffCalculator
         Dim pmt As MLP2.Payment = ln.NewPayment
 
         pmt.Item("Amount") = pkg.nvPayoff(0)
-        ' The payment is applied on the loan's next payment date, not on the chosen payoff date.
-        pmt.Item("DateApplied") = pkg.ln("NextPayment")
+        ' The payment is applied on the chosen payoff date that the amount was priced for.
+        pmt.Item("DateApplied") = pkg.dtPayoff(0)
 
         frmPayments.Payment = pmt
         frmPayments.RegularPayments = pfl.SortSubindexRecords(MLP2.MLP2ObjectTypes.RegularPayment, 1, ln.ObjectID)
