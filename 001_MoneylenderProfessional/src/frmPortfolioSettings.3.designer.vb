@@ -511,7 +511,7 @@ Partial Class frmPortfolioSettings
         'nmNetworkPortNumber
         '
         Me.nmNetworkPortNumber.Location = New System.Drawing.Point(283, 56)
-        Me.nmNetworkPortNumber.Maximum = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.nmNetworkPortNumber.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.nmNetworkPortNumber.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.nmNetworkPortNumber.Name = "nmNetworkPortNumber"
         Me.nmNetworkPortNumber.Size = New System.Drawing.Size(73, 22)
