@@ -136,10 +136,11 @@ Public Class frmPrintTemplate
             ' Preview leaves bSaved unchanged; only a confirmed print sets it.
             If Not bSaved And Config.AutoSaveStatements Then TemplateText.SaveRecord = TriState.UseDefault
 
-            Dim pd As New PrintPreviewDialog
-            pd.Document = TemplateText.Doc
-            pd.Icon = New Icon(GetType(frmMain), "MLP.ico")
-            pd.ShowDialog()
+            Using ico As New Icon(GetType(frmMain), "MLP.ico"), pd As New PrintPreviewDialog
+                pd.Document = TemplateText.Doc
+                pd.Icon = ico
+                pd.ShowDialog()
+            End Using
         End If
     End Sub
 
