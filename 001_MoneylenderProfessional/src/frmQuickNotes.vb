@@ -70,8 +70,13 @@ Public Class frmQuickNotes
                     ' it.
                     pfl.LoanObject(l(i).ObjectID, l(i).ObjectType, True) = l(i)
                     t = frm.SelectedTemplate
-                    li.ImageIndex = 1 'image #1 = note
+                    If t("VoucherType") = VoucherTypes.QuickNote_Letterhead Then
+                        li.ImageIndex = 0 'image #0 = letterhead
+                    Else
+                        li.ImageIndex = 1 'image #1 = note
+                    End If
                 End If
+                frm.Dispose()
 
             End If
             ' t stays Nothing when the replacement is cancelled. Such items keep image 2, so Edit
@@ -260,6 +265,9 @@ Public Class frmQuickNotes
                 prv.Document = Doc
                 prv.Icon = New System.Drawing.Icon(GetType(frmMain), "MLP.ico")
                 prv.ShowDialog()
+                Dim ic As System.Drawing.Icon = prv.Icon
+                prv.Dispose()
+                ic.Dispose()
             End If
         End If
     End Sub
