@@ -69,6 +69,13 @@ Public Class frmReplaceTemplate
         End Get
     End Property
 
+    Private Sub frmReplaceTemplate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Opening the dialog resets the result, so an empty list is cancelled again here.
+        If cmbTemplates.Items.Count = 0 Then
+            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        End If
+    End Sub
+
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
