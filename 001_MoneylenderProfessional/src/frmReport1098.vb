@@ -126,11 +126,10 @@ Public Class frmReport1098
                         If nvOpenDate >= l("AssociatedDate").Date And
                             nvOpenDate <= l("DissociatedDate").Date Then
                             nvTotal += l("PercentInterest")
-                            ApplyInterest(Math.Round(lns(ln)("PointsPaid") * (l("PercentInterest") / 100), Config.CurrencyPrecision), l("LenderID"), 0)
                             If cmbPoints.SelectedIndex = 0 Then
-                                ApplyInterest(0, lns(ln)("LenderID"), Math.Round(lns(ln)("PointsPaid") * (l("PercentInterest") / 100), Config.CurrencyPrecision))
+                                ApplyInterest(0, l("LenderID"), Math.Round(lns(ln)("PointsPaid") * (l("PercentInterest") / 100), Config.CurrencyPrecision))
                             Else
-                                ApplyInterest(Math.Round(lns(ln)("PointsPaid") * (l("PercentInterest") / 100), Config.CurrencyPrecision), lns(ln)("LenderID"), 0)
+                                ApplyInterest(Math.Round(lns(ln)("PointsPaid") * (l("PercentInterest") / 100), Config.CurrencyPrecision), l("LenderID"), 0)
                             End If
                         End If
                     Next
@@ -198,12 +197,12 @@ Public Class frmReport1098
                 lvLenders.Items.Add(ir.ListViewItem)
             End If
 
-            ' Adds one row per association whose lender still has interest after the reads above.
-            ' lndrs(ln)(i) pairs with la(ln)(i).
+            ' Adds one row per association whose lender still has interest or points after the
+            ' reads above. lndrs(ln)(i) pairs with la(ln)(i).
             For i As Integer = 0 To UBound(la(ln))
                 nvInterest = Math.Round(GetInterest(la(ln)(i)("LenderID")), Config.CurrencyPrecision)
                 nvPoints = Math.Round(GetPoints(la(ln)(i)("LenderID")), Config.CurrencyPrecision)
-                If nvInterest > 0 Then
+                If nvInterest > 0 Or nvPoints > 0 Then
                     Dim ir As New Form1098Record With {
                                         .Interest = Math.Round(nvInterest, Config.CurrencyPrecision),
                                         .Points = nvPoints,
@@ -674,7 +673,7 @@ Public Class frmReport1098
         g.DrawString(record.OriginationDate, fnt1099, brush, 570.0!, 215 + nvOffset)
         If record.InsurancePremiums >= 600 Then g.DrawString(FormatNumber(record.InsurancePremiums, Config.CurrencyPrecision, TriState.True, TriState.False, TriState.False), fnt1099, brush, 570.0!, 250 + nvOffset)
         If pfl.phHeader.Form1098AddressSource = Form1098AddressSources.BorrowerMailingAddress Then
-            g.DrawString("X", fnt1099, brush, 668.0!, 303 + nvOffset)
+            g.DrawString("X", fnt1099, brush, 668.0!, 330 + nvOffset)
         Else
             g.DrawString(record.PropertyAddress, fnt1098, brush, 420.0!, 395 + nvOffset)
         End If
@@ -1281,8 +1280,10 @@ Public Class frmReport1098
         Me.doc.DefaultPageSettings.Margins.Right = 0
         Me.doc.DefaultPageSettings.Margins.Bottom = 0
         Me.doc.OriginAtMargins = True
-        Dim o As New Windows.Forms.PrintPreviewDialog With {.Document = doc}
-        o.ShowDialog()
+        Using o As New Windows.Forms.PrintPreviewDialog With {.Document = doc}
+            o.ShowDialog()
+        End Using
+        Me.doc.Dispose()
     End Sub
 
     Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
