@@ -393,6 +393,8 @@ Public Class frmReport1099Misc
 
         End If
 
+        fNormal.Dispose()
+
     End Sub
 
     Private Sub PrintData2015(ByVal fNormal As Font, ByVal g As Graphics, ByVal nvOffset As Integer)
@@ -477,6 +479,7 @@ Public Class frmReport1099Misc
         Dim myPrintPreviewDlg As PrintPreviewDialog = New PrintPreviewDialog
         myPrintPreviewDlg.Document = doc
         myPrintPreviewDlg.ShowDialog()
+        myPrintPreviewDlg.Dispose()
 
     End Sub
 
