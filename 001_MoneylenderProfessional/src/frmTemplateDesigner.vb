@@ -27,6 +27,7 @@ Public Class frmTemplateDesigner
     Private pfl As MLP2.Portfolio
     Private tmp As MLP2.Template
     Private ptOffset As Point
+    Private curTool As System.Windows.Forms.Cursor
 
 #End Region
 
@@ -170,7 +171,7 @@ Public Class frmTemplateDesigner
                 Me.EditSelected(sender, Nothing)
             Case "Del"
                 If MsgBox("Are you sure you want to permanently delete this template object?", _
-                    MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, _
+                    MsgBoxStyle.YesNo + MsgBoxStyle.Question, _
                     "Confirm Delete") = MsgBoxResult.Yes Then
                     Me.DeleteSelected()
                 End If
@@ -240,23 +241,30 @@ Public Class frmTemplateDesigner
         ' reach the form's KeyDown handler.
         Me.Focus()
         If Me.tbTemplate.Buttons(1).Pushed = True Then
-            pnlPage.Cursor = New System.Windows.Forms.Cursor(Me.GetType(), "curText.cur")
+            SetToolCursor("curText.cur")
             ' The page's Tag is the gesture mode read by the mouse handlers. It is "NewObj" to
             ' draw a new item, "MoveObj" or "SizeObj" while dragging, and "" when idle.
             pnlPage.Tag = "NewObj"
         ElseIf Me.tbTemplate.Buttons(2).Pushed = True Then
-            pnlPage.Cursor = New System.Windows.Forms.Cursor(Me.GetType(), "curLongText.cur")
+            SetToolCursor("curLongText.cur")
             pnlPage.Tag = "NewObj"
         ElseIf Me.tbTemplate.Buttons(3).Pushed = True Then
-            pnlPage.Cursor = New System.Windows.Forms.Cursor(Me.GetType(), "curShape.cur")
+            SetToolCursor("curShape.cur")
             pnlPage.Tag = "NewObj"
         ElseIf Me.tbTemplate.Buttons(4).Pushed = True Then
-            pnlPage.Cursor = New System.Windows.Forms.Cursor(Me.GetType(), "curImage.cur")
+            SetToolCursor("curImage.cur")
             pnlPage.Tag = "NewObj"
         Else
             pnlPage.Cursor = Cursors.Default
             pnlPage.Tag = ""
         End If
+    End Sub
+
+    Private Sub SetToolCursor(ByVal name As String)
+        Dim old As System.Windows.Forms.Cursor = curTool
+        curTool = New System.Windows.Forms.Cursor(Me.GetType(), name)
+        pnlPage.Cursor = curTool
+        If Not old Is Nothing Then old.Dispose()
     End Sub
 
     Private Sub pnlPage_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnlPage.MouseDown
@@ -448,7 +456,7 @@ Public Class frmTemplateDesigner
 
     Private Sub pnlHighlight_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlHighlight.Paint
         Dim g As Graphics, p As System.Drawing.Pen, b As System.Drawing.SolidBrush
-        g = pnlHighlight.CreateGraphics
+        g = e.Graphics
         p = New Pen(Color.FromArgb(255, 128, 128, 128), 1)
         ' Alpha 55 gives a translucent fill, so items under the box stay visible.
         b = New SolidBrush(Color.FromArgb(55, 128, 128, 128))
@@ -460,6 +468,8 @@ Public Class frmTemplateDesigner
         r.Height -= 1
         g.FillRectangle(b, r)
         g.DrawRectangle(p, r)
+        p.Dispose()
+        b.Dispose()
     End Sub
 
     ' ****************************************************************************************************************
@@ -598,6 +608,7 @@ Public Class frmTemplateDesigner
             frm.IsLongBox = True
         End If
         Dim dlg As DialogResult = frm.ShowDialog
+        frm.Dispose()
         If dlg = DialogResult.OK Then
             ' The object is written to the portfolio only when the dialog returns OK.
             pfl.LoanObject(tbo.ObjectID, tbo.ObjectType, True) = tbo
@@ -612,6 +623,7 @@ Public Class frmTemplateDesigner
         frm.PageSize = PageSize
         frm.TemplateObject = toi
         Dim dlg As DialogResult = frm.ShowDialog
+        frm.Dispose()
         If dlg = DialogResult.OK Then
             pfl.LoanObject(toi.ObjectID, toi.ObjectType, True) = toi
         End If
@@ -625,6 +637,7 @@ Public Class frmTemplateDesigner
         frm.PageSize = PageSize
         frm.TemplateObject = toi
         Dim dlg As DialogResult = frm.ShowDialog
+        frm.Dispose()
         If dlg = DialogResult.OK Then
             pfl.LoanObject(toi.ObjectID, toi.ObjectType, True) = toi
         End If
