@@ -111,8 +111,8 @@ Public Class frmAccount
 
     Private Sub txtEmail_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEmail.TextChanged
         ' InStr is 1-based and returns 0 when the text is absent. The email is valid if "@" is at
-        ' position 2 or later, or "." is at position 4 or later. For example, "a@b" passes.
-        If InStr(txtEmail.Text, "@") >= 2 Or InStr(txtEmail.Text, ".") >= 4 Then
+        ' position 2 or later, and the last "." is at position 4 or later. For example, "a@b.c" passes.
+        If InStr(txtEmail.Text, "@") >= 2 And InStrRev(txtEmail.Text, ".") >= 4 Then
             bValid(3) = True
             lblEmail.ForeColor = Color.Black
             EnableNext()
