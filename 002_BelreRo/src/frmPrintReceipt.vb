@@ -175,6 +175,12 @@ Public Class frmPrintReceipt
         objGraphics.DrawString(word2, fontFinePrint, Brushes.Black, New RectangleF(180, ypos, 450, objGraphics.MeasureString(word2, fontLine).Height), sfRight)
         ypos += Math.Max(objGraphics.MeasureString(word1, fontLine).Height, objGraphics.MeasureString(word2, fontLine).Height)
 
+        fontTitle.Dispose()
+        fontLine.Dispose()
+        fontFinePrint.Dispose()
+        sfCenter.Dispose()
+        sfLeft.Dispose()
+        sfRight.Dispose()
     End Sub
 
 
