@@ -54,9 +54,9 @@ Public Class frmMain
 
                 ' Save the updated versions
                 For i = 0 To UBound(files)
-                    If InStr(files(i), ".new") > 0 Then
+                    If files(i).EndsWith(".new", StringComparison.Ordinal) Then
                         ' "mlp.exe.new" becomes "mlp.exe".
-                        Dim bakfile As String = Replace(files(i), ".new", "")
+                        Dim bakfile As String = files(i).Substring(0, files(i).Length - 4)
 
                         If File.Exists(bakfile) Then
                             ' File.Move fails if the target exists, so the old file goes first.
