@@ -184,4 +184,32 @@ Public Class ImportTests
         Assert.That(f.Cursor, Iz.EqualTo(Cursors.Default))
         f.Close()
     End Sub
+
+    ''' <summary>
+    ''' A v1 portfolio, written as the v1 reader reads it, whose borrower Lee carries card data:
+    ''' the expiration and the security code each land in their own field.
+    ''' </summary>
+    <Test>
+    Public Sub V1BorrowerKeepsItsCardExpirationAndSecurityCode()
+        Dim v1 As New MLP1.Lender With {.Company = "Len"}
+        v1.Borrowers.Add(New MLP1.Borrower With {.LastName = "Lee", .CCExpiration = "127", .CCSecurity = "321"})
+        Dim lenders As New MLP1.SyncCollection(Nothing, MLP1.TW_MLPClassTypes.Lender)
+        lenders.Add(v1)
+        Dim btKey(15) As Byte
+        For i As Integer = 0 To 15
+            btKey(i) = Asc(Mid("FILE_KEY_PLACEHOLDER", i Mod Len("FILE_KEY_PLACEHOLDER") + 1, 1))
+        Next
+        Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "Card.mlp")
+        Using bw As New BinaryWriter(New Security.Cryptography.CryptoStream(File.Create(svFile), New Security.Cryptography.RijndaelManaged().CreateEncryptor(btKey, btKey), Security.Cryptography.CryptoStreamMode.Write))
+            bw.Write("Moneylender Professional from DranoVio")
+            bw.Write(1.001D)
+            lenders.Write(bw)
+        End Using
+        Dim pf As FilePortfolio = ModelTests.NewPortfolio()
+        Dim f As frmMain = MainWith(pf)
+        Run(f, "mnuImportMLP1_Click", svFile)
+        Dim bwr As LoanObject = pf.SortRecords(MLP2ObjectTypes.Borrower).Single()
+        Assert.That(bwr("CCExpiration") & "/" & bwr("CCSecurity"), Iz.EqualTo("127/321"))
+        f.Close()
+    End Sub
 End Class

@@ -367,4 +367,17 @@ Public Class LoanJobsTests
         ' Next due 1 Apr 2025: every day from then on is late, so never Current.
         Assert.That(svStatus, Iz.EqualTo(Config.EnumToName(Loan.GetStatus(#4/1/2025#, Today, LoanTypes.Fixed_Term))))
     End Sub
+
+    ''' <summary>
+    ''' Sorting a money column by a click on its header orders the amounts by value, also when the
+    ''' first cell the sort compares is blank or the "- - -" of a closed loan.
+    ''' </summary>
+    <Test>
+    Public Sub SortingAMoneyColumnOrdersByValueWhateverCellComesFirst()
+        For Each svFirst As String In {"", "- - -"}
+            Dim cmp As New ListViewItemComparer(0, f)
+            cmp.Compare(New ListViewItem(svFirst), New ListViewItem(Money(300)))
+            Assert.That(cmp.Compare(New ListViewItem(Money(1250)), New ListViewItem(Money(300))), Iz.EqualTo(1), svFirst)
+        Next
+    End Sub
 End Class

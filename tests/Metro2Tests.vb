@@ -118,4 +118,21 @@ Public Class Metro2Tests
         Assert.That(colShown, Iz.EqualTo({"MessageBoxForm:Create Metro2 Report"}))
         pf.Close()
     End Sub
+
+    ''' <summary>
+    ''' The consumer transaction type follows the borrower's changes: name then SSN is 8, and a
+    ''' second name change keeps it 8; only an address change then makes it A. Address then SSN is
+    ''' 9, and a name change then makes it A.
+    ''' </summary>
+    <Test>
+    Public Sub TransactionTypeCombinesNameAddressAndSSNChanges()
+        Dim bw As New Borrower(0, 0)
+        bw.NoteChange("N"c) : bw.NoteChange("S"c) : bw.NoteChange("N"c)
+        Assert.That(bw("M2ConsumerTransactionType"), Iz.EqualTo("8"))
+        bw.NoteChange("A"c)
+        Assert.That(bw("M2ConsumerTransactionType"), Iz.EqualTo("A"))
+        Dim bw2 As New Borrower(0, 0)
+        bw2.NoteChange("A"c) : bw2.NoteChange("S"c) : bw2.NoteChange("N"c)
+        Assert.That(bw2("M2ConsumerTransactionType"), Iz.EqualTo("A"))
+    End Sub
 End Class
