@@ -634,4 +634,42 @@ Public Class ReportTests
         Assert.That({page.GetPixel(150, 150).ToArgb, page.GetPixel(250, 150).ToArgb, page.GetPixel(350, 150).ToArgb},
                     Iz.EqualTo({Color.Red.ToArgb, Color.Blue.ToArgb, Color.White.ToArgb}))
     End Sub
+
+    ''' <summary>
+    ''' Multi-lender summary of loans from April 2025, when nothing is paid: both loans still owe
+    ''' what their last payments left (A1 1,034.81; A2 2,210.76, half of it Len's), so the portfolio
+    ''' total balance is 3,245.57 with nothing received.
+    ''' </summary>
+    <Test>
+    Public Sub ComplexSummaryOfLoansKeepsTheBalanceOfLoansNotPaidInThePeriod()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim r As New frmReport With {.ReportType = ReportTypes.ComplexSummaryOfLoans, .Portfolio = pf, .Text = "T"}
+        r.Show()
+        r.FirstDate = #4/1/2025# : r.LastDate = #12/31/2025#
+        GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing)
+        Pages(r.pdReport)
+        r.Close()
+        Dim lds As Object = GetType(Reporting).GetField("lds", BF).GetValue(Nothing)
+        Assert.That(lds(UBound(lds)).lt(0).Balance, Iz.EqualTo(3245.57).Within(0.005))
+        Assert.That(lds(UBound(lds)).lt(0).TotalPaid, Iz.EqualTo(0))
+    End Sub
+
+    ''' <summary>
+    ''' Collections from 1 April 2025 at 9:00, a time of day as a date picker keeps it, to 30 April:
+    ''' A1, next due on 1 April, is listed.
+    ''' </summary>
+    <Test>
+    Public Sub CollectionsListLoansDueOnTheFirstDayWhateverItsTime()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim r As New frmReport With {.ReportType = ReportTypes.CollectionsReport, .Portfolio = pf, .Text = "T"}
+        r.Show()
+        r.FirstDate = #4/1/2025 9:00:00 AM# : r.LastDate = #4/30/2025#
+        GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing)
+        Pages(r.pdReport)
+        r.Close()
+        Dim lns() As LoanObject = GetType(Reporting).GetField("lnsCollections", BF).GetValue(Nothing)
+        Assert.That(lns.Select(Function(l) CStr(l("AccountNumber"))), Iz.EqualTo({"A1"}))
+    End Sub
 End Class
