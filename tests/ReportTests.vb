@@ -312,7 +312,7 @@ Public Class ReportTests
         Dim svCsv() As String = ExportCsv(pf, Nothing, ReportTypes.IncomeAnalysis, #1/1/2025#, #12/31/2025#)
         Assert.That(svCsv, Has.Member("""02/01/2025 to 02/28/2025"",319.86,283.86,36,0,0"))
         Assert.That(svCsv, Has.Member("""03/01/2025 to 03/31/2025"",106.62,70.57,11.05,0,25"))
-        Assert.That(svCsv.Last, Iz.EqualTo("""01/01/2025 to 12/01/2025"",426.48,354.43,47.05,0,25"))
+        Assert.That(svCsv.Last, Iz.EqualTo("""01/01/2025 to 12/31/2025"",426.48,354.43,47.05,0,25"))
         svCsv = ExportCsv(pf, Nothing, ReportTypes.Receipts, #1/1/2025#, #12/31/2025#)
         Assert.That(svCsv.Where(Function(s) s.StartsWith("""02/01/2025""")).Count, Iz.EqualTo(2))
         Assert.That(svCsv.Last, Iz.EqualTo("""Total Receipts"",426.48,,,"))
