@@ -672,4 +672,60 @@ Public Class ReportTests
         Dim lns() As LoanObject = GetType(Reporting).GetField("lnsCollections", BF).GetValue(Nothing)
         Assert.That(lns.Select(Function(l) CStr(l("AccountNumber"))), Iz.EqualTo({"A1"}))
     End Sub
+
+    ''' <summary>
+    ''' Income analysis from 15 January to 10 February 2025: its second month is cut at 10
+    ''' February, so only the payments of 1 February count (319.86) and A1's payment of 1 March
+    ''' stays out; the total row spans the period asked for.
+    ''' </summary>
+    <Test>
+    Public Sub IncomeAnalysisEndsWithTheLastDayOfThePeriod()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim svCsv() As String = ExportCsv(pf, Nothing, ReportTypes.IncomeAnalysis, #1/15/2025#, #2/10/2025#)
+        Assert.That(svCsv.Last, Iz.EqualTo("""01/15/2025 to 02/10/2025"",319.86,283.86,36,0,0"))
+    End Sub
+
+    ''' <summary>
+    ''' Payment detail exported where the decimal separator is a comma (de-DE, day-first dates):
+    ''' each amount stays one field, written with a point, as in
+    ''' PaymentDetailListsEachPaymentsSplitAndTotals.
+    ''' </summary>
+    <Test>
+    Public Sub PaymentDetailExportKeepsEachAmountOneFieldUnderADecimalComma()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim ciOld As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim bUSDates As Boolean = Config.USDates
+        Dim svCsv() As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Config.USDates = False
+        Try
+            svCsv = ExportCsv(pf, ln1, ReportTypes.ExtendedPaymentDetail, #1/1/2025#, #12/31/2025#)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = ciOld
+            Config.USDates = bUSDates
+        End Try
+        Assert.That(svCsv, Has.Member("""Current Balance"",1034.81"))
+        Assert.That(svCsv.Where(Function(s) s.Contains("""OK""")).Select(Function(s) s.Substring(s.IndexOf("""OK""") + 5)),
+                    Iz.EqualTo({"106.62,0,0,0,94.62,12,1105.38,""""", "106.62,25,0,0,70.57,11.05,1034.81,"""""}))
+        Assert.That(svCsv, Has.Member(",""Totals"",,,213.24,25,0,0,165.19,23.05,,"))
+    End Sub
+
+    ''' <summary>
+    ''' Summary of loans accumulated, sorted by borrower: each lender's rows end with its
+    ''' Lender Total, after its loan (L2: A2; Len: A1).
+    ''' </summary>
+    <Test>
+    Public Sub SummaryOfLoansSortedByBorrowerEndsEachLenderWithItsTotal()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim svCsv As String = Path.Combine(TestSupport.NewFolder(), "r.csv")
+        Dim sw As New StreamWriter(svCsv)
+        Reporting.ResetPage()
+        Reporting.DrawSOLAccumulated(Nothing, "T", pf, #1/1/2025#, #12/31/2025#, False, False, sw)
+        sw.Close()
+        Dim svRows() As String = File.ReadAllLines(svCsv).Where(Function(s) s.StartsWith("""A1""") OrElse s.StartsWith("""A2""") OrElse s.StartsWith("""Lender Total""")).ToArray
+        Assert.That(svRows.Select(Function(s) Split(s, ",")(0)), Iz.EqualTo({"""A2""", """Lender Total""", """A1""", """Lender Total"""}))
+    End Sub
 End Class
