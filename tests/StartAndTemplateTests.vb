@@ -53,4 +53,30 @@ Public Class StartAndTemplateTests
         tf2.Close()
         Assert.That(File.ReadAllText(svFile).Contains("BorrowerName"), Iz.False)
     End Sub
+
+    ''' <summary>
+    ''' A .mlt file whose last record was cut short (a copy broken off) still opens: the
+    ''' template before it reads back.
+    ''' </summary>
+    <Test>
+    Public Sub TemplateFileWithACutLastRecordStillOpens()
+        Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "t.mlt")
+        Dim tf As New TemplateDefinitionFile(svFile)
+        Dim tmp As New Template(0, 0)
+        tmp("Title") = "Inv"
+        tf(0, MLP2ObjectTypes.Template) = tmp
+        Dim tb As New TemplateTextBox(0)
+        tb("TemplateID") = tmp.ObjectID
+        tf(0, MLP2ObjectTypes.TemplateTextBox) = tb
+        tf.Close()
+        Using fs As New FileStream(svFile, FileMode.Open)
+            fs.SetLength(fs.Length - 10)
+        End Using
+
+        Dim tf2 As New TemplateDefinitionFile(svFile)
+        Dim aTemplates() As LoanObject = tf2.DataObjects(MLP2ObjectTypes.Template)
+        tf2.Close()
+        Assert.That(aTemplates.Length, Iz.EqualTo(1))
+        Assert.That(aTemplates(0)("Title"), Iz.EqualTo("Inv"))
+    End Sub
 End Class
