@@ -208,4 +208,42 @@ Public Class FileMenuTests
         Assert.That(aLines(1), Does.StartWith("""A1"",""Bee, Ann"",""Regular Payment"",106.62,"))
         Assert.That(aLines(2), Does.Contain("""" & FormatDateTime(#3/1/2025#, DateFormat.ShortDate) & """"))
     End Sub
+
+    ''' <summary>File > Export Payments doubles a quote inside a text field, so the row keeps its columns.</summary>
+    <Test>
+    Public Sub ExportPaymentsDoublesQuotesInText()
+        Dim svCsv As String = Path.Combine(TestSupport.NewFolder(), "pay.csv")
+        Run("mnuNewPortfolio_Click", Path.Combine(TestSupport.NewFolder(), "Quo.mlp"))
+        AddLoanWithPayments(f.pfl)
+        Dim pmt As LoanObject = f.pfl.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, f.pfl.SortRecords(MLP2ObjectTypes.Loan)(0).ObjectID)(0)
+        pmt("Description") = "2""x"
+        f.pfl.LoanObject(pmt.ObjectID, MLP2ObjectTypes.Payment, True) = pmt
+        Run("mnuExportPayments_Click", svCsv)
+
+        Dim aLines() As String = File.ReadAllLines(svCsv)
+        Assert.That(aLines.Where(Function(l) l.EndsWith(",""2""""x""")).Count, Iz.EqualTo(1))
+    End Sub
+
+    ''' <summary>
+    ''' File > Open and Undelete Payments on a portfolio in a folder whose name holds ".mlp" writes
+    ''' Shop_restored.mlp beside it and leaves the portfolio itself as it was.
+    ''' </summary>
+    <Test>
+    Public Sub OpenAndUndeleteWritesTheCopyBesideThePortfolio()
+        Dim svDir As String = Path.Combine(TestSupport.NewFolder(), "Old.mlp files")
+        Directory.CreateDirectory(svDir)
+        Dim pf As New FilePortfolio With {.FileName = Path.Combine(svDir, "Shop.mlp")}
+        Assert.That(pf.Open(), Iz.True)
+        AddLoanWithPayments(pf)
+        pf.Close()
+        Dim aBefore() As Byte = File.ReadAllBytes(pf.FileName)
+        Run("mnuOpenUndelete_Click", pf.FileName)
+
+        Assert.That(File.ReadAllBytes(pf.FileName), Iz.EqualTo(aBefore))
+        Dim pf2 As New FilePortfolio With {.FileName = Path.Combine(svDir, "Shop_restored.mlp")}
+        Assert.That(File.Exists(pf2.FileName), Iz.True)
+        Assert.That(pf2.Open(), Iz.True)
+        Assert.That(PaymentCount(pf2), Iz.EqualTo(2))
+        pf2.Close()
+    End Sub
 End Class

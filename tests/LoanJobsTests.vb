@@ -380,4 +380,31 @@ Public Class LoanJobsTests
             Assert.That(cmp.Compare(New ListViewItem(Money(1250)), New ListViewItem(Money(300))), Iz.EqualTo(1), svFirst)
         Next
     End Sub
+
+    ''' <summary>
+    ''' Payoff Calculator > Insufficient Payment: the payment priced for 15 Mar is offered and
+    ''' booked on 15 Mar, not on the loan's next due date (1 Apr).
+    ''' </summary>
+    <Test>
+    Public Sub InsufficientPayoffPaymentIsBookedOnThePayoffDate()
+        SelectLoan("A1")
+        Dim dtShown As Date
+        TestSupport.AnswerDialogs(Of frmPayoffCalculator)(
+            Sub(p)
+                p.dtPayoff.Value = #3/15/2025#
+                p.btnCalculate.PerformClick()
+                TestSupport.AnswerDialogs(Of frmPayments)(
+                    Sub(m)
+                        dtShown = m.dtApplied.Value
+                        m.nmPayment.Value = 500
+                        m.dtReceived.Value = #3/15/2025#
+                        m.btnOK.PerformClick()
+                    End Sub, Sub() p.btnInsufficient.PerformClick())
+                If p.Visible Then p.Close()
+            End Sub, Sub() Run("mnuPayoffCalculator_Click"))
+        Assert.That(dtShown, Iz.EqualTo(#3/15/2025#))
+        Dim aPaid = pf.SortSubindexRecords(MLP2ObjectTypes.Payment, 1, Saved("A1").ObjectID).Where(Function(p) p("Amount") = 500).ToArray
+        Assert.That(aPaid.Length, Iz.EqualTo(1))
+        Assert.That(CDate(aPaid(0)("DateApplied")), Iz.EqualTo(#3/15/2025#))
+    End Sub
 End Class

@@ -728,4 +728,31 @@ Public Class ReportTests
         Dim svRows() As String = File.ReadAllLines(svCsv).Where(Function(s) s.StartsWith("""A1""") OrElse s.StartsWith("""A2""") OrElse s.StartsWith("""Lender Total""")).ToArray
         Assert.That(svRows.Select(Function(s) Split(s, ",")(0)), Iz.EqualTo({"""A2""", """Lender Total""", """A1""", """Lender Total"""}))
     End Sub
+
+    ''' <summary>
+    ''' The 2017 1098 with 20.00 of points paid on A2, held half by Len: the points are split as
+    ''' the interest is, 10.00 to L2 and 10.00 to Len (A2 rows 12.00 + 10.00 each), not counted
+    ''' twice.
+    ''' </summary>
+    <Test>
+    Public Sub TaxForm1098SplitsThePointsAsTheInterest()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2, 0, -8)
+        ln2("PointsPaid") = 20
+        pf.LoanObject(ln2.ObjectID, MLP2ObjectTypes.Loan, True) = ln2
+        Dim f As frmMain = MainWindowOn(pf, ln1)
+        Dim svRows As New List(Of String)
+        TestSupport.AnswerDialogs(Of frmReport1098)(
+            Sub(t)
+                ' The form pumps messages while it loads; it is answered once its first list is built.
+                If Not CBool(t.GetType.GetField("bLoaded", BF).GetValue(t)) OrElse t.lvLenders.Cursor Is Cursors.WaitCursor Then Exit Sub
+                t.cmbYear.SelectedItem = "2017"
+                For Each it As ListViewItem In t.lvLenders.Items
+                    svRows.Add(it.SubItems(1).Text & " " & it.SubItems(2).Text & " " & it.SubItems(5).Text)
+                Next
+                t.DialogResult = DialogResult.Cancel
+            End Sub, Sub() GetType(frmMain).GetMethod("mnuPrint1098Forms_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        f.Close()
+        Assert.That(svRows, Iz.EquivalentTo({"A1 Len $23.05", "A2 L2 $22.00", "A2 Len $22.00"}))
+    End Sub
 End Class
