@@ -222,4 +222,58 @@ Public Class NetworkTests
             Assert.That(f.WindowState, Iz.Not.EqualTo(FormWindowState.Minimized))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A connection that sends a malformed address and drops leaves the server listening: the
+    ''' next client is still answered.
+    ''' </summary>
+    <Test>
+    Public Sub MalformedGreetingLeavesTheServerListening()
+        Dim ln As Loan = Nothing
+        Dim pf As FilePortfolio = Publish(ln)
+        Try
+            Using tcBad As New Sockets.TcpClient
+                tcBad.Connect(IPAddress.Loopback, pf.PortNumber)
+                Dim bwBad As New IO.BinaryWriter(tcBad.GetStream)
+                bwBad.Write(CByte(NetworkRequestType.ConfirmPresence))
+                bwBad.Write("not an address")
+            End Using
+            Using tc As New Sockets.TcpClient With {.ReceiveTimeout = 10000}
+                tc.Connect(IPAddress.Loopback, pf.PortNumber)
+                Dim bw As New IO.BinaryWriter(tc.GetStream)
+                bw.Write(CByte(NetworkRequestType.ConfirmPresence))
+                bw.Write(IPAddress.Loopback.ToString)
+                Assert.That(New IO.BinaryReader(tc.GetStream).ReadString(), Iz.EqualTo("MLP2_DranoVio"))
+            End Using
+        Finally
+            pf.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A client that logs in again from the same address, as after a crash without a proper
+    ''' close, is served on its new connection, and only it is listed.
+    ''' </summary>
+    <Test>
+    Public Sub SecondLoginFromTheSameAddressIsServed()
+        Dim ln As Loan = Nothing
+        Dim pf As FilePortfolio = Publish(ln)
+        Dim np1 As New NetworkPortfolio With {.IPAddress = IPAddress.Loopback, .Port = pf.PortNumber, .LoginID = "bob", .Password = "pw1"}
+        Dim np2 As New NetworkPortfolio With {.IPAddress = IPAddress.Loopback, .Port = pf.PortNumber, .LoginID = "bob", .Password = "pw1"}
+        Try
+            TestSupport.AnswerDialogs(Of Form)(Sub(dlg) dlg.DialogResult = DialogResult.OK,
+                Sub()
+                    Assert.That(np1.Open(), Iz.True)
+                    Assert.That(np2.Open(), Iz.True)
+                End Sub)
+            Dim tRead As Threading.Tasks.Task(Of LoanObject) = Threading.Tasks.Task.Run(Function() np2(ln.ObjectID, MLP2ObjectTypes.Loan))
+            Assert.That(tRead.Wait(10000), Iz.True)
+            Assert.That(tRead.Result("AccountNumber"), Iz.EqualTo("A1"))
+            Threading.Thread.Sleep(500)
+            Assert.That(pf.colUsers.Count, Iz.EqualTo(1))
+        Finally
+            np2.Close()
+            pf.Close()
+        End Try
+    End Sub
 End Class
