@@ -212,4 +212,27 @@ Public Class ImportTests
         Assert.That(bwr("CCExpiration") & "/" & bwr("CCSecurity"), Iz.EqualTo("127/321"))
         f.Close()
     End Sub
+
+    ''' <summary>
+    ''' A payment row whose account cell is empty is reported and skipped; the payment for A1 on
+    ''' the next row is still saved.
+    ''' </summary>
+    <Test>
+    Public Sub PaymentRowWithAnEmptyAccountIsSkippedAndTheRestImported()
+        Dim pf As FilePortfolio = PortfolioWithTwoLoans()
+        Config.IMPMT_Headers = True : Config.IMPMT_Mapping = "Account Number" : Config.IMPMT_Map1 = "0"
+        Config.IMPMT_Amount = 1 : Config.IMPMT_Recieved = 2 : Config.IMPMT_Applied = -1 : Config.IMPMT_Notes = -1
+        Dim tbl As New DataTable("Payments")
+        For i As Integer = 1 To 3
+            tbl.Columns.Add("Column" & i, GetType(Object))
+        Next
+        tbl.Rows.Add("Account", "Amount", "Received")
+        tbl.Rows.Add(DBNull.Value, 50.0, #2/1/2025#)
+        tbl.Rows.Add("A1", 106.62, #2/1/2025#)
+        Dim txt As New TextBox
+        Wizards.ImportPayments(pf, tbl, True, txt)
+        Assert.That(txt.Text, Does.Contain("Row 2 Failed - No Loan Match"))
+        Dim ln As Loan = DirectCast(pf.SortRecords(MLP2ObjectTypes.Loan).Single(Function(l) CStr(l("AccountNumber")) = "A1"), Loan)
+        Assert.That(Payments(pf, ln).Select(Function(p) CDbl(p("Amount"))), Iz.EqualTo({106.62}))
+    End Sub
 End Class
