@@ -24,6 +24,7 @@ Partial Public Module Reporting
 
             ' Header rules are solid black; the pen is switched to gray dashes at the end for the
             ' record separators drawn by the row routine.
+            If pTick IsNot Nothing Then pTick.Dispose()
             pTick = New Pen(Color.Black)
             pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -43,6 +44,7 @@ Partial Public Module Reporting
 
             ' The cursor moves past both the lender-name band and the caption band.
             nvCursor = nvCursor + h1 + h2
+            pTick.Dispose()
             pTick = New Pen(Color.Gray)
             pTick.DashStyle = Drawing2D.DashStyle.Dash
         Else
@@ -88,14 +90,14 @@ Partial Public Module Reporting
         Else
             Dim l As String = ""
             With lt
-                l += """" & .MonthString & """"
-                l += ",""" & .BorrowerName & """"
+                l += """" & Replace(.MonthString, """", """""") & """"
+                l += ",""" & Replace(.BorrowerName, """", """""") & """"
                 l &= ",""" + IIf(.LoanOpenDate = Nothing, "", .LoanOpenDate.ToShortDateString) + """"
                 ' Amounts are exported rounded and without the currency symbol, so they remain
                 ' numbers in the file.
-                l += "," & CStr(Math.Round(.CreditLimit, Config.CurrencyPrecision))
-                l += "," & CStr(Math.Round(.PrincipalDisbursed, Config.CurrencyPrecision))
-                l += "," & CStr(Math.Round(.AvailableCredit, Config.CurrencyPrecision))
+                l += "," & Math.Round(.CreditLimit, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+                l += "," & Math.Round(.PrincipalDisbursed, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
+                l += "," & Math.Round(.AvailableCredit, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
             End With
             ExportFile.WriteLine(l)
         End If
@@ -259,12 +261,11 @@ Partial Public Module Reporting
                     For j = 0 To svNames.GetUpperBound(0) - 1
                         svNames(j) = Reporting.lds(i).lt(j).BorrowerName
                     Next
-                    ' Array.Sort reorders lt by these keys, so the lender-total key must sort
-                    ' after every borrower name; otherwise the total moves into the list and the
-                    ' last slot, which the print loops treat as the total, holds a loan.
-                    svNames(svNames.GetUpperBound(0)) = "¦" 'something that will push the lender total to the end
+                    ' Array.Sort reorders lt by these keys. The last slot, which the print loops
+                    ' treat as the total, is left out of the sort, so the total stays there.
+                    svNames(svNames.GetUpperBound(0)) = "¦"
 
-                    Array.Sort(svNames, Reporting.lds(i).lt)
+                    Array.Sort(svNames, Reporting.lds(i).lt, 0, svNames.GetUpperBound(0))
                 Next
             End If
 
