@@ -35,11 +35,11 @@ Partial Public Module Reporting
             Dim Line As String
             Line = ""
             Line = Line & Chr(34) & lt.MonthString & Chr(34) & ","
-            Line = Line & Math.Round(lt.TotalPaid, Config.CurrencyPrecision) & ","
-            Line = Line & Math.Round(lt.Principal, Config.CurrencyPrecision) & ","
-            Line = Line & Math.Round(lt.Interest, Config.CurrencyPrecision) & ","
-            Line = Line & Math.Round(lt.LateFees, Config.CurrencyPrecision) & ","
-            Line = Line & Math.Round(lt.Fees, Config.CurrencyPrecision)
+            Line = Line & Math.Round(lt.TotalPaid, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            Line = Line & Math.Round(lt.Principal, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            Line = Line & Math.Round(lt.Interest, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            Line = Line & Math.Round(lt.LateFees, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            Line = Line & Math.Round(lt.Fees, Config.CurrencyPrecision).ToString(System.Globalization.CultureInfo.InvariantCulture)
             ExportFile.WriteLine(Line)
         End If
     End Sub
@@ -185,10 +185,10 @@ Partial Public Module Reporting
 
     Private Sub CashFlowHeader(ByVal g As Graphics, ByVal f As Font, ByVal b As Brush, ByVal ld As String)
         nvCursor = nvCursor + 35
-        g.DrawLine(New Pen(Color.Black, 1), CSng(MarginTop), nvCursor, 800, nvCursor)
+        g.DrawLine(Pens.Black, CSng(MarginTop), nvCursor, 800, nvCursor)
         Dim nvSub As Single
         nvSub = DrawString(ld, g, f, b, 65, nvCursor, 720, ftLeft)
-        g.DrawLine(New Pen(Color.Black, 1), CSng(MarginTop), nvCursor + nvSub, 800, nvCursor + nvSub)
+        g.DrawLine(Pens.Black, CSng(MarginTop), nvCursor + nvSub, 800, nvCursor + nvSub)
 
         Dim HeaderHeight As Single
         ' DrawString returns the height it used. A row's height is that of its tallest cell.
@@ -199,6 +199,7 @@ Partial Public Module Reporting
         HeaderHeight = Math.Max(DrawString("Net" & vbCrLf & "Received", g, f, b, 580, nvCursor + nvSub, 110, ftCenter), HeaderHeight)
         HeaderHeight = Math.Max(DrawString("Net" & vbCrLf & "Change", g, f, b, 690, nvCursor + nvSub, 110, ftCenter), HeaderHeight)
         ' The header borders use a solid black pen.
+        If pTick IsNot Nothing Then pTick.Dispose()
         pTick = New Pen(Color.Black)
         pTick.DashStyle = Drawing2D.DashStyle.Solid
         ' The outer ticks also span the lender-name band. The inner ticks span only the column
@@ -215,6 +216,7 @@ Partial Public Module Reporting
         g.DrawLine(pTick, CSng(MarginTop), nvCursor + nvSub + HeaderHeight, 800, nvCursor + nvSub + HeaderHeight)
         nvCursor = nvCursor + nvSub + HeaderHeight
         ' Rows drawn after this header use this gray dashed pen for their separators.
+        pTick.Dispose()
         pTick = New Pen(Color.Gray)
         pTick.DashStyle = Drawing2D.DashStyle.Dash
     End Sub

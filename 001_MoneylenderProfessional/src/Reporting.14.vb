@@ -51,13 +51,13 @@ Partial Public Module Reporting
 			g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
 		Else
 			exportFile.WriteLine( _
-			 """" & ia.Borrower & """,""" & _
-			 ia.AccountNo & """," & _
-			  ia.TotalInterest & "," & _
-			 ia.EarnedInterest & "," & _
-			 ia.UnearnedInterest & "," & _
-			 ia.InterestMTD & "," & _
-			 ia.InterestYTD)
+			 """" & Replace(ia.Borrower, """", """""") & """,""" & _
+			 Replace(ia.AccountNo, """", """""") & """," & _
+			  ia.TotalInterest.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
+			 ia.EarnedInterest.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
+			 ia.UnearnedInterest.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
+			 ia.InterestMTD.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
+			 ia.InterestYTD.ToString(System.Globalization.CultureInfo.InvariantCulture))
 		End If
 	End Sub
 
@@ -204,6 +204,7 @@ Partial Public Module Reporting
 
 			' The header grid is solid black. The record rows drawn later use whatever pTick
 			' holds, so it must be switched back afterwards.
+			If pTick IsNot Nothing Then pTick.Dispose()
 			pTick = New Pen(Color.Black)
 			pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -222,6 +223,7 @@ Partial Public Module Reporting
 			nvCursor += nvHeight1 + nvHeight2
 
 			' Rows drawn after this header get gray dashed separators.
+			pTick.Dispose()
 			pTick = New Pen(Color.Gray)
 			pTick.DashStyle = Drawing2D.DashStyle.Dash
 
@@ -252,9 +254,9 @@ Partial Public Module Reporting
 			nvCursor += nvHeight
 			g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
 		Else
-			exportFile.WriteLine("""" & pd.Borrower & """,""" & _
-								 pd.AccountNo & """,""" & FormatDateTime(pd.DueDate, DateFormat.ShortDate) & """," & _
-								 pd.Amount)
+			exportFile.WriteLine("""" & Replace(pd.Borrower, """", """""") & """,""" & _
+								 Replace(pd.AccountNo, """", """""") & """,""" & FormatDateTime(pd.DueDate, DateFormat.ShortDate) & """," & _
+								 pd.Amount.ToString(System.Globalization.CultureInfo.InvariantCulture))
 		End If
 	End Sub
 
@@ -341,7 +343,7 @@ Partial Public Module Reporting
 			Dim fSansSerif As Font = New Font(f, FontStyle.Bold)
 			Dim nvHeight As Single = 0
 
-			g.DrawLine(New Pen(Color.Black), MarginTop, nvCursor, 800, nvCursor)
+			g.DrawLine(Pens.Black, MarginTop, nvCursor, 800, nvCursor)
 
 			' This caption takes two lines. The others are prefixed with a line break so every
 			' caption ends on the same bottom line.
@@ -351,6 +353,7 @@ Partial Public Module Reporting
 			nvHeight = Math.Max(DrawString(vbCrLf & "Borrower", g, fSansSerif, b, 410, nvCursor, 160, ftCenter), nvHeight)
 			nvHeight = Math.Max(DrawString(vbCrLf & "Notes", g, fSansSerif, b, 570, nvCursor, 230, ftCenter), nvHeight)
 
+			If pTick IsNot Nothing Then pTick.Dispose()
 			pTick = New Pen(Color.Black)
 			pTick.DashStyle = Drawing2D.DashStyle.Solid
 
@@ -364,6 +367,7 @@ Partial Public Module Reporting
 			nvCursor += nvHeight
 			g.DrawLine(pTick, MarginTop, nvCursor, 800, nvCursor)
 
+			pTick.Dispose()
 			pTick = New Pen(Color.Gray)
 			pTick.DashStyle = Drawing2D.DashStyle.Dash
 		Else
