@@ -246,17 +246,17 @@ Partial Public Class frmMain
                 ProgressUpdate("Repairing Portfolio which may be affected by a bug in MLP 2.0.1beta v2.0.1.3 and earlier.", 0)
                 Dim bpf As MLP2.FilePortfolio = Me.pfl
                 Dim fName As String = bpf.FileName
-                Dim backupFile As String = fName.Replace(".mlp", "_temp_beta_backup.mlp")
+                Dim backupFile As String = Path.ChangeExtension(fName, Nothing) & "_temp_beta_backup.mlp"
                 bpf.Backup(backupFile)
                 bpf.Close()
                 ' The portfolio was closed just above, so its files can be moved. The originals
                 ' are kept as .mlpbackup and .mlxbackup, and the fresh copy made by Backup takes
                 ' the original name.
-                File.Move(fName, fName.Replace(".mlp", "_beta_fix_backup.mlpbackup"))
-                File.Move(fName.Replace(".mlp", ".mlx"), fName.Replace(".mlp", "_beta_fix_backup.mlxbackup"))
+                File.Move(fName, Path.ChangeExtension(fName, Nothing) & "_beta_fix_backup.mlpbackup")
+                File.Move(Path.ChangeExtension(fName, ".mlx"), Path.ChangeExtension(fName, Nothing) & "_beta_fix_backup.mlxbackup")
                 File.Delete(fName)
                 File.Move(backupFile, fName)
-                File.Delete(backupFile.Replace(".mlp", ".mlx"))
+                File.Delete(Path.ChangeExtension(backupFile, ".mlx"))
                 bpf = New MLP2.FilePortfolio
                 bpf.FileName = fName
                 ' Reopening reads the header again, so the version checks below see the rebuilt

@@ -157,13 +157,12 @@ Public Class LoanField
                 Case MLP2BaseDataTypes.DateTimeDataType
                     ' A 12-character string without slashes is read as two digits, two digits, a
                     ' four-digit year, then hour and minute. For example, "123120231530" becomes
-                    ' "12/31/2023 15:30:00". CDate applies the current culture to the result.
+                    ' 31 December 2023 15:30, whatever the current culture.
                     If (TypeOf value Is String) And (InStr(value, "/") <= 0) And (Len(value) = 12) Then
-                        Me.objValue = CDate(Mid(value, 1, 2) & "/" & _
-                            Mid(value, 3, 2) & "/" & Mid(value, 5, 4) & _
-                            " " & Mid(value, 9, 2) & ":" & Mid(value, 11, 2) & ":00")
+                        Me.objValue = New Date(CInt(Mid(value, 5, 4)), CInt(Mid(value, 1, 2)), _
+                            CInt(Mid(value, 3, 2)), CInt(Mid(value, 9, 2)), CInt(Mid(value, 11, 2)), 0)
                     ElseIf TypeOf value Is String And (InStr(value, "/") <= 0) And (Len(value) = 8) Then
-                        Me.objValue = CDate(Mid(value, 1, 2) & "/" & Mid(value, 3, 2) & "/" & Mid(value, 5, 4))
+                        Me.objValue = New Date(CInt(Mid(value, 5, 4)), CInt(Mid(value, 1, 2)), CInt(Mid(value, 3, 2)))
                     Else
                         Me.objValue = CDate(value)
                     End If
