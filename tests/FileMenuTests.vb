@@ -246,4 +246,18 @@ Public Class FileMenuTests
         Assert.That(PaymentCount(pf2), Iz.EqualTo(2))
         pf2.Close()
     End Sub
+
+    ''' <summary>
+    ''' The repair dialog a damaged portfolio opens: SkipImage over a run of filler bytes that ends
+    ''' the file stops at the end instead of reading past it.
+    ''' </summary>
+    <Test>
+    Public Sub RepairSkipImageStopsAtTheEndOfTheFile()
+        Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "Bad.mlp")
+        File.WriteAllBytes(svFile, New Byte() {1, 215, 215})
+        Using fs As New FileStream(svFile, FileMode.Open), br As New BinaryReader(fs), d As New frmCorrectIndex(fs, br, 1, "Loan", 0, Nothing)
+            GetType(frmCorrectIndex).GetMethod("Button6_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(d, {Nothing, EventArgs.Empty})
+            Assert.That(d.nmPos.Value, Iz.EqualTo(3))
+        End Using
+    End Sub
 End Class

@@ -407,4 +407,91 @@ Public Class LoanJobsTests
         Assert.That(aPaid.Length, Iz.EqualTo(1))
         Assert.That(CDate(aPaid(0)("DateApplied")), Iz.EqualTo(#3/15/2025#))
     End Sub
+
+    ''' <summary>
+    ''' Other Charges > Third Party Fee, prorated: 60.00 over seven payments is saved as seven
+    ''' shares that add up to the total entered (six of 8.57 and one of 8.58).
+    ''' </summary>
+    <Test>
+    Public Sub ProratedFeeSharesAddUpToTheTotalEntered()
+        Dim tp As New ThirdParty(0, 0)
+        tp("PayableTo") = "Tp"
+        pf.LoanObject(0, MLP2ObjectTypes.ThirdParty, True) = tp
+        SelectLoan("A1")
+        TestSupport.AnswerDialogs(Of frmAdditionalFeeCreate)(
+            Sub(a)
+                a.ThirdParty = tp
+                a.cmbDate.SelectedIndex = 0
+                a.rbProrated.Checked = True
+                a.nmPaymentCount.Value = 7
+                a.nmAmount.Value = 60
+                a.btnApply.PerformClick()
+            End Sub, Sub() Run("mnuThirdPartyFee_Click"))
+        Dim nvTotal As Double = 0
+        Dim aFees() As LoanObject = pf.SortRecords(MLP2ObjectTypes.AdditionalFee)
+        For Each fee As LoanObject In aFees
+            nvTotal += fee("Amount")
+        Next
+        Assert.That(aFees.Length, Iz.EqualTo(7))
+        Assert.That(nvTotal, Iz.EqualTo(60).Within(0.001))
+    End Sub
+
+    ''' <summary>
+    ''' Late Fee Settings: a fixed fee of 150.00 opens for editing, and a percent fee can be
+    ''' turned into a fixed fee above 100.
+    ''' </summary>
+    <Test>
+    Public Sub LateFeeAboveOneHundredOpensAndCanBeEntered()
+        Dim fee As New LateFee(0, 0)
+        fee("EffectiveDate") = #3/1/2025#
+        fee("Amount") = 150
+        Using d As New frmLateFeeAmount
+            d.LateFee = fee
+            Assert.That(d.nmAmount.Value, Iz.EqualTo(150))
+        End Using
+        fee.IsPercent = True
+        fee("Amount") = 5
+        Using d As New frmLateFeeAmount
+            d.LateFee = fee
+            d.rbFixed.Checked = True
+            d.nmAmount.Value = 250
+            Assert.That(d.LateFee("Amount"), Iz.EqualTo(250))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Loan Template > Construction: its 24 payments mature on the last due date, also when they
+    ''' come every two weeks, twice a month or every quarter.
+    ''' </summary>
+    <Test>
+    Public Sub ConstructionLoanMaturesOnItsLastDueDate()
+        For Each svFrequency As String In {"Biweekly", "Semimonthly", "Quarterly"}
+            Using w As New frmLWiz2Construction With {.Portfolio = pf, .Loan = New Loan(0)}
+                w.txtAccountNumber.Text = "C1"
+                w.nmPrincipal.Value = 1000
+                w.txtBorrower1.Tag = bwr
+                w.txtLender.Tag = lnd
+                w.cmbFrequency.SelectedItem = svFrequency
+                GetType(frmLWiz2Construction).GetMethod("WriteData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(w, Nothing)
+                Assert.That(w.Loan("MaturationDate"), Iz.EqualTo(w.Loan.DueDate(24)), svFrequency)
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The loan wizard's term page: 12 semimonthly payments from 5 Sep 2024 end with February's
+    ''' second payment, on the 20th, and the loan matures then.
+    ''' </summary>
+    <Test>
+    Public Sub LoanWizardMaturesASemimonthlyLoanOnItsLastDueDate()
+        Dim ln As Loan = ModelTests.SmallLoan("S1")
+        ln("FirstPayment") = #9/5/2024#
+        Using p As New frmLoanWiz5Term With {.Loan = ln}
+            p.nmPaymentCount.Value = 12
+            p.cmbFrequency.SelectedItem = "Semimonthly"
+            GetType(frmLoanWiz5Term).GetMethod("WriteData", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(p, Nothing)
+        End Using
+        Assert.That(ln.DueDate(12), Iz.EqualTo(#2/20/2025#))
+        Assert.That(ln("MaturationDate"), Iz.EqualTo(#2/20/2025#))
+    End Sub
 End Class

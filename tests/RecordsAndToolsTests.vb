@@ -498,4 +498,29 @@ Public Class RecordsAndToolsTests
             f.Close()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A lender's share with Auto on is priced from the balance of the last due date on or before
+    ''' its start: half of loan A1 from 15 Dec 2025 costs half the balance after the 1 Dec payment.
+    ''' </summary>
+    <Test>
+    Public Sub LenderSharePriceFollowsTheBalanceAtItsStart()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = ModelTests.NewPortfolioWithLender(lnd)
+        Dim ln As Loan = ModelTests.SmallLoan("A1")
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        Dim la As New LenderAssociation2(0, 0)
+        la("LoanID") = ln.ObjectID
+        la("LenderID") = lnd.ObjectID
+        la("PercentInterest") = 50
+        la("AssociatedDate") = #1/1/2025#
+        la("DissociatedDate") = #1/1/2026#
+        Dim amt()() As Object = LoanCalculator.Amortize(New ComputePackage(pf, ln), False)
+        Assert.That(amt(0)(11), Iz.EqualTo(#12/1/2025#))
+        Using d As New frmLenderAssociation With {.Portfolio = pf, .Loan = ln, .LenderAssociation2 = la}
+            d.dtBegins.Value = #12/15/2025#
+            Assert.That(d.nmPaid.Value, Iz.EqualTo(Math.Round(CDec(0.5 * amt(1)(11)))))
+        End Using
+        pf.Close()
+    End Sub
 End Class
