@@ -225,7 +225,9 @@ Public Module ConvertToMLP2
                                         ivMLP2 = DateInterval.WeekOfYear
                                         intpayintv = 1
                                 End Select
-                                oMLP2Loan("MaturationDate") = DateAdd(ivMLP2, ((intpayintv * oMLP2Loan("PaymentCount")) - 1), oMLP2Loan("FirstPayment"))
+                                oMLP2Loan("MaturationDate") = DateAdd(ivMLP2, intpayintv * (oMLP2Loan("PaymentCount") - 1), oMLP2Loan("FirstPayment"))
+                                ' DateAdd drops half months; DueDate puts even-numbered semimonthly payments 15 days on.
+                                If intpayintv = 0.5 And (oMLP2Loan("PaymentCount") - 1) Mod 2 = 1 Then oMLP2Loan("MaturationDate") = DateAdd(DateInterval.Day, 15, oMLP2Loan("MaturationDate"))
                                 'close date
                                 If oLoan.Closed = True Then
                                     oMLP2Loan("CloseDate") = oMLP2Loan("MaturationDate")
