@@ -85,7 +85,7 @@ Public Class frmExternalTemplates
 
     Public Sub UseDefaults()
         Dim strFileName As String = MLP2.Config.DefaultTemplateFile
-        If System.IO.File.Exists(strFileName.Replace(".mlp", ".mlx")) Then System.IO.File.Delete(strFileName.Replace(".mlp", ".mlx"))
+        If System.IO.File.Exists(System.IO.Path.ChangeExtension(strFileName, ".mlx")) Then System.IO.File.Delete(System.IO.Path.ChangeExtension(strFileName, ".mlx"))
         FileName = strFileName
     End Sub
 
