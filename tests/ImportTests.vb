@@ -184,4 +184,55 @@ Public Class ImportTests
         Assert.That(f.Cursor, Iz.EqualTo(Cursors.Default))
         f.Close()
     End Sub
+
+    ''' <summary>
+    ''' A v1 portfolio, written as the v1 reader reads it, whose borrower Lee carries card data:
+    ''' the expiration and the security code each land in their own field.
+    ''' </summary>
+    <Test>
+    Public Sub V1BorrowerKeepsItsCardExpirationAndSecurityCode()
+        Dim v1 As New MLP1.Lender With {.Company = "Len"}
+        v1.Borrowers.Add(New MLP1.Borrower With {.LastName = "Lee", .CCExpiration = "127", .CCSecurity = "321"})
+        Dim lenders As New MLP1.SyncCollection(Nothing, MLP1.TW_MLPClassTypes.Lender)
+        lenders.Add(v1)
+        Dim btKey(15) As Byte
+        For i As Integer = 0 To 15
+            btKey(i) = Asc(Mid("FILE_KEY_PLACEHOLDER", i Mod Len("FILE_KEY_PLACEHOLDER") + 1, 1))
+        Next
+        Dim svFile As String = Path.Combine(TestSupport.NewFolder(), "Card.mlp")
+        Using bw As New BinaryWriter(New Security.Cryptography.CryptoStream(File.Create(svFile), New Security.Cryptography.RijndaelManaged().CreateEncryptor(btKey, btKey), Security.Cryptography.CryptoStreamMode.Write))
+            bw.Write("Moneylender Professional from DranoVio")
+            bw.Write(1.001D)
+            lenders.Write(bw)
+        End Using
+        Dim pf As FilePortfolio = ModelTests.NewPortfolio()
+        Dim f As frmMain = MainWith(pf)
+        Run(f, "mnuImportMLP1_Click", svFile)
+        Dim bwr As LoanObject = pf.SortRecords(MLP2ObjectTypes.Borrower).Single()
+        Assert.That(bwr("CCExpiration") & "/" & bwr("CCSecurity"), Iz.EqualTo("127/321"))
+        f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' A payment row whose account cell is empty is reported and skipped; the payment for A1 on
+    ''' the next row is still saved.
+    ''' </summary>
+    <Test>
+    Public Sub PaymentRowWithAnEmptyAccountIsSkippedAndTheRestImported()
+        Dim pf As FilePortfolio = PortfolioWithTwoLoans()
+        Config.IMPMT_Headers = True : Config.IMPMT_Mapping = "Account Number" : Config.IMPMT_Map1 = "0"
+        Config.IMPMT_Amount = 1 : Config.IMPMT_Recieved = 2 : Config.IMPMT_Applied = -1 : Config.IMPMT_Notes = -1
+        Dim tbl As New DataTable("Payments")
+        For i As Integer = 1 To 3
+            tbl.Columns.Add("Column" & i, GetType(Object))
+        Next
+        tbl.Rows.Add("Account", "Amount", "Received")
+        tbl.Rows.Add(DBNull.Value, 50.0, #2/1/2025#)
+        tbl.Rows.Add("A1", 106.62, #2/1/2025#)
+        Dim txt As New TextBox
+        Wizards.ImportPayments(pf, tbl, True, txt)
+        Assert.That(txt.Text, Does.Contain("Row 2 Failed - No Loan Match"))
+        Dim ln As Loan = DirectCast(pf.SortRecords(MLP2ObjectTypes.Loan).Single(Function(l) CStr(l("AccountNumber")) = "A1"), Loan)
+        Assert.That(Payments(pf, ln).Select(Function(p) CDbl(p("Amount"))), Iz.EqualTo({106.62}))
+    End Sub
 End Class

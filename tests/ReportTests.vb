@@ -312,7 +312,7 @@ Public Class ReportTests
         Dim svCsv() As String = ExportCsv(pf, Nothing, ReportTypes.IncomeAnalysis, #1/1/2025#, #12/31/2025#)
         Assert.That(svCsv, Has.Member("""02/01/2025 to 02/28/2025"",319.86,283.86,36,0,0"))
         Assert.That(svCsv, Has.Member("""03/01/2025 to 03/31/2025"",106.62,70.57,11.05,0,25"))
-        Assert.That(svCsv.Last, Iz.EqualTo("""01/01/2025 to 12/01/2025"",426.48,354.43,47.05,0,25"))
+        Assert.That(svCsv.Last, Iz.EqualTo("""01/01/2025 to 12/31/2025"",426.48,354.43,47.05,0,25"))
         svCsv = ExportCsv(pf, Nothing, ReportTypes.Receipts, #1/1/2025#, #12/31/2025#)
         Assert.That(svCsv.Where(Function(s) s.StartsWith("""02/01/2025""")).Count, Iz.EqualTo(2))
         Assert.That(svCsv.Last, Iz.EqualTo("""Total Receipts"",426.48,,,"))
@@ -633,5 +633,126 @@ Public Class ReportTests
         f2.Close()
         Assert.That({page.GetPixel(150, 150).ToArgb, page.GetPixel(250, 150).ToArgb, page.GetPixel(350, 150).ToArgb},
                     Iz.EqualTo({Color.Red.ToArgb, Color.Blue.ToArgb, Color.White.ToArgb}))
+    End Sub
+
+    ''' <summary>
+    ''' Multi-lender summary of loans from April 2025, when nothing is paid: both loans still owe
+    ''' what their last payments left (A1 1,034.81; A2 2,210.76, half of it Len's), so the portfolio
+    ''' total balance is 3,245.57 with nothing received.
+    ''' </summary>
+    <Test>
+    Public Sub ComplexSummaryOfLoansKeepsTheBalanceOfLoansNotPaidInThePeriod()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim r As New frmReport With {.ReportType = ReportTypes.ComplexSummaryOfLoans, .Portfolio = pf, .Text = "T"}
+        r.Show()
+        r.FirstDate = #4/1/2025# : r.LastDate = #12/31/2025#
+        GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing)
+        Pages(r.pdReport)
+        r.Close()
+        Dim lds As Object = GetType(Reporting).GetField("lds", BF).GetValue(Nothing)
+        Assert.That(lds(UBound(lds)).lt(0).Balance, Iz.EqualTo(3245.57).Within(0.005))
+        Assert.That(lds(UBound(lds)).lt(0).TotalPaid, Iz.EqualTo(0))
+    End Sub
+
+    ''' <summary>
+    ''' Collections from 1 April 2025 at 9:00, a time of day as a date picker keeps it, to 30 April:
+    ''' A1, next due on 1 April, is listed.
+    ''' </summary>
+    <Test>
+    Public Sub CollectionsListLoansDueOnTheFirstDayWhateverItsTime()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim r As New frmReport With {.ReportType = ReportTypes.CollectionsReport, .Portfolio = pf, .Text = "T"}
+        r.Show()
+        r.FirstDate = #4/1/2025 9:00:00 AM# : r.LastDate = #4/30/2025#
+        GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing)
+        Pages(r.pdReport)
+        r.Close()
+        Dim lns() As LoanObject = GetType(Reporting).GetField("lnsCollections", BF).GetValue(Nothing)
+        Assert.That(lns.Select(Function(l) CStr(l("AccountNumber"))), Iz.EqualTo({"A1"}))
+    End Sub
+
+    ''' <summary>
+    ''' Income analysis from 15 January to 10 February 2025: its second month is cut at 10
+    ''' February, so only the payments of 1 February count (319.86) and A1's payment of 1 March
+    ''' stays out; the total row spans the period asked for.
+    ''' </summary>
+    <Test>
+    Public Sub IncomeAnalysisEndsWithTheLastDayOfThePeriod()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim svCsv() As String = ExportCsv(pf, Nothing, ReportTypes.IncomeAnalysis, #1/15/2025#, #2/10/2025#)
+        Assert.That(svCsv.Last, Iz.EqualTo("""01/15/2025 to 02/10/2025"",319.86,283.86,36,0,0"))
+    End Sub
+
+    ''' <summary>
+    ''' Payment detail exported where the decimal separator is a comma (de-DE, day-first dates):
+    ''' each amount stays one field, written with a point, as in
+    ''' PaymentDetailListsEachPaymentsSplitAndTotals.
+    ''' </summary>
+    <Test>
+    Public Sub PaymentDetailExportKeepsEachAmountOneFieldUnderADecimalComma()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim ciOld As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim bUSDates As Boolean = Config.USDates
+        Dim svCsv() As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Config.USDates = False
+        Try
+            svCsv = ExportCsv(pf, ln1, ReportTypes.ExtendedPaymentDetail, #1/1/2025#, #12/31/2025#)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = ciOld
+            Config.USDates = bUSDates
+        End Try
+        Assert.That(svCsv, Has.Member("""Current Balance"",1034.81"))
+        Assert.That(svCsv.Where(Function(s) s.Contains("""OK""")).Select(Function(s) s.Substring(s.IndexOf("""OK""") + 5)),
+                    Iz.EqualTo({"106.62,0,0,0,94.62,12,1105.38,""""", "106.62,25,0,0,70.57,11.05,1034.81,"""""}))
+        Assert.That(svCsv, Has.Member(",""Totals"",,,213.24,25,0,0,165.19,23.05,,"))
+    End Sub
+
+    ''' <summary>
+    ''' Summary of loans accumulated, sorted by borrower: each lender's rows end with its
+    ''' Lender Total, after its loan (L2: A2; Len: A1).
+    ''' </summary>
+    <Test>
+    Public Sub SummaryOfLoansSortedByBorrowerEndsEachLenderWithItsTotal()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim svCsv As String = Path.Combine(TestSupport.NewFolder(), "r.csv")
+        Dim sw As New StreamWriter(svCsv)
+        Reporting.ResetPage()
+        Reporting.DrawSOLAccumulated(Nothing, "T", pf, #1/1/2025#, #12/31/2025#, False, False, sw)
+        sw.Close()
+        Dim svRows() As String = File.ReadAllLines(svCsv).Where(Function(s) s.StartsWith("""A1""") OrElse s.StartsWith("""A2""") OrElse s.StartsWith("""Lender Total""")).ToArray
+        Assert.That(svRows.Select(Function(s) Split(s, ",")(0)), Iz.EqualTo({"""A2""", """Lender Total""", """A1""", """Lender Total"""}))
+    End Sub
+
+    ''' <summary>
+    ''' The 2017 1098 with 20.00 of points paid on A2, held half by Len: the points are split as
+    ''' the interest is, 10.00 to L2 and 10.00 to Len (A2 rows 12.00 + 10.00 each), not counted
+    ''' twice.
+    ''' </summary>
+    <Test>
+    Public Sub TaxForm1098SplitsThePointsAsTheInterest()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2, 0, -8)
+        ln2("PointsPaid") = 20
+        pf.LoanObject(ln2.ObjectID, MLP2ObjectTypes.Loan, True) = ln2
+        Dim f As frmMain = MainWindowOn(pf, ln1)
+        Dim svRows As New List(Of String)
+        TestSupport.AnswerDialogs(Of frmReport1098)(
+            Sub(t)
+                ' The form pumps messages while it loads; it is answered once its first list is built.
+                If Not CBool(t.GetType.GetField("bLoaded", BF).GetValue(t)) OrElse t.lvLenders.Cursor Is Cursors.WaitCursor Then Exit Sub
+                t.cmbYear.SelectedItem = "2017"
+                For Each it As ListViewItem In t.lvLenders.Items
+                    svRows.Add(it.SubItems(1).Text & " " & it.SubItems(2).Text & " " & it.SubItems(5).Text)
+                Next
+                t.DialogResult = DialogResult.Cancel
+            End Sub, Sub() GetType(frmMain).GetMethod("mnuPrint1098Forms_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        f.Close()
+        Assert.That(svRows, Iz.EquivalentTo({"A1 Len $23.05", "A2 L2 $22.00", "A2 Len $22.00"}))
     End Sub
 End Class

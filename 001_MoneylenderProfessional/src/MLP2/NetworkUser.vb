@@ -146,6 +146,11 @@ Public Class NetworkUser
 		SyncLock pfl
 			Dim nvID As Int64 = nbr.ReadInt64
 			Dim ln As Loan = DirectCast(pfl.LoanObject(nvID, MLP2ObjectTypes.Loan, True), Loan)
+			If IsNothing(ln) Then
+				nbw.Write(False)
+				nbw.Write("This loan could not be found.")
+				Exit Sub
+			End If
 			pfl.CalculateLoan(ln.ObjectID)
 			nbw.Write(True)
 			ln.Write(nbw, False)
@@ -268,7 +273,7 @@ Public Class NetworkUser
 
 		End Try
 		ltcp = Nothing
-		pfl.CloseConnection(Address.ToString)
+		pfl.CloseConnection(Me)
 		Console.WriteLine("Connection Closed: " & Me.Address.ToString())
 	End Sub
 
