@@ -133,48 +133,48 @@ Partial Public Module Reporting
                             lt.LateFees += ao(j)("FeesRepaid")
                         End If
 
-                            '-- stop keeping track of our total balance once the loan is closed
-                            If lo(i)("Closed") <> LoanClosedStatuses.Open Then lt.Balance = 0.0#
+                        '-- stop keeping track of our total balance once the loan is closed
+                        If lo(i)("Closed") <> LoanClosedStatuses.Open Then lt.Balance = 0.0#
 
-                            '-- adjust our total for multiple lenders
-                            adjLt = ConvertLTToShares(aLend, lt, lo(i)("LenderID"), ao(j)(svDateField))
+                        '-- adjust our total for multiple lenders
+                        adjLt = ConvertLTToShares(aLend, lt, lo(i)("LenderID"), ao(j)(svDateField))
 
-                            '-- add our adjusted list of lender-data into the main list of lenderdata
-                            For k = 0 To UBound(adjLt)
-                                ' alid shares its indexes with lds, so the lender's position in
-                                ' alid is its slot in lds.
-                                lid = Array.IndexOf(alid, adjLt(k).ID)
-                                j3 = Array.IndexOf(j4(lid), lo(i).ObjectID)
-                                If j3 < 0 AndAlso adjLt(k).Balance <= 0.0# AndAlso ao(j)(svDateField).Date < dtStart Then Continue For
-                                If j3 < 0 Then
-                                    j3 = UBound(lds(lid).lt) + 1
-                                    ReDim Preserve lds(lid).lt(j3)
-                                    lds(lid).lt(j3) = New LenderTotal
-                                    lds(lid).lt(j3).BorrowerName = lt.BorrowerName
-                                    lds(lid).lt(j3).MonthString = lt.MonthString
-                                    lds(lid).lt(j3).Status = lt.Status
-                                    ReDim Preserve j4(lid)(j3)
-                                    j4(lid)(j3) = lo(i).ObjectID
-                                End If
+                        '-- add our adjusted list of lender-data into the main list of lenderdata
+                        For k = 0 To UBound(adjLt)
+                            ' alid shares its indexes with lds, so the lender's position in
+                            ' alid is its slot in lds.
+                            lid = Array.IndexOf(alid, adjLt(k).ID)
+                            j3 = Array.IndexOf(j4(lid), lo(i).ObjectID)
+                            If j3 < 0 AndAlso adjLt(k).Balance <= 0.0# AndAlso ao(j)(svDateField).Date < dtStart Then Continue For
+                            If j3 < 0 Then
+                                j3 = UBound(lds(lid).lt) + 1
+                                ReDim Preserve lds(lid).lt(j3)
+                                lds(lid).lt(j3) = New LenderTotal
+                                lds(lid).lt(j3).BorrowerName = lt.BorrowerName
+                                lds(lid).lt(j3).MonthString = lt.MonthString
+                                lds(lid).lt(j3).Status = lt.Status
+                                ReDim Preserve j4(lid)(j3)
+                                j4(lid)(j3) = lo(i).ObjectID
+                            End If
 
-                                ' The balance is overwritten rather than summed, so the row keeps
-                                ' the share balance from the last payment processed.
-                                lds(lid).lt(j3).Balance = adjLt(k).Balance
-                                lds(lid).lt(j3).Fees += adjLt(k).Fees
-                                If adjLt(k).DiscountRatio > 0.0 Then
-                                    ' Rounding the discount down and the principal up keeps their
-                                    ' sum at the share's principal. For example, 100.05 at ratio
-                                    ' 0.9 gives 90.05 principal and 10.00 discount.
-                                    lds(lid).lt(j3).DiscountRate += Math.Floor(adjLt(k).Principal * (1.0 - adjLt(k).DiscountRatio) * 100) / 100
-                                    lds(lid).lt(j3).Principal += Math.Ceiling(adjLt(k).Principal * adjLt(k).DiscountRatio * 100) / 100
-                                Else
-                                    lds(lid).lt(j3).DiscountRate += 0.0#
-                                    lds(lid).lt(j3).Principal += adjLt(k).Principal
-                                End If
-                                lds(lid).lt(j3).Interest += adjLt(k).Interest
-                                lds(lid).lt(j3).LateFees += adjLt(k).LateFees
-                                lds(lid).lt(j3).TotalPaid += adjLt(k).Amount
-                            Next k
+                            ' The balance is overwritten rather than summed, so the row keeps
+                            ' the share balance from the last payment processed.
+                            lds(lid).lt(j3).Balance = adjLt(k).Balance
+                            lds(lid).lt(j3).Fees += adjLt(k).Fees
+                            If adjLt(k).DiscountRatio > 0.0 Then
+                                ' Rounding the discount down and the principal up keeps their
+                                ' sum at the share's principal. For example, 100.05 at ratio
+                                ' 0.9 gives 90.05 principal and 10.00 discount.
+                                lds(lid).lt(j3).DiscountRate += Math.Floor(adjLt(k).Principal * (1.0 - adjLt(k).DiscountRatio) * 100) / 100
+                                lds(lid).lt(j3).Principal += Math.Ceiling(adjLt(k).Principal * adjLt(k).DiscountRatio * 100) / 100
+                            Else
+                                lds(lid).lt(j3).DiscountRate += 0.0#
+                                lds(lid).lt(j3).Principal += adjLt(k).Principal
+                            End If
+                            lds(lid).lt(j3).Interest += adjLt(k).Interest
+                            lds(lid).lt(j3).LateFees += adjLt(k).LateFees
+                            lds(lid).lt(j3).TotalPaid += adjLt(k).Amount
+                        Next k
                     End If
                 Next j
             Next i
