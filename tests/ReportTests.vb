@@ -755,4 +755,27 @@ Public Class ReportTests
         f.Close()
         Assert.That(svRows, Iz.EquivalentTo({"A1 Len $23.05", "A2 L2 $22.00", "A2 Len $22.00"}))
     End Sub
+
+    ''' <summary>
+    ''' Cash flow for 2025 with a lender that has no loans sorted first: that lender's rows and the
+    ''' portfolio total's rows still show each month's date span.
+    ''' </summary>
+    <Test>
+    Public Sub CashFlowLabelsTheMonthsOfALenderWithoutLoans()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim lnd As New Lender(0, 0)
+        lnd("Company") = "AA"
+        pf.LoanObject(0, MLP2ObjectTypes.Lender, True) = lnd
+        Dim r As New frmReport With {.ReportType = ReportTypes.CashFlow, .Portfolio = pf, .Text = "T"}
+        r.Show()
+        r.FirstDate = #1/1/2025# : r.LastDate = #12/31/2025#
+        GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing)
+        Pages(r.pdReport)
+        r.Close()
+        Dim lcf As Object = GetType(Reporting).GetField("lcf", BF).GetValue(Nothing)
+        Assert.That(lcf(0).LenderString, Iz.EqualTo("AA"))
+        Assert.That(lcf(0).cft(1).MonthString, Does.StartWith(FormatDateTime(#2/1/2025#, DateFormat.ShortDate) & " to "))
+        Assert.That(lcf(UBound(lcf)).cft(1).MonthString, Iz.EqualTo(lcf(0).cft(1).MonthString))
+    End Sub
 End Class

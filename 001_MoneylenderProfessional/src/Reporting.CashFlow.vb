@@ -73,6 +73,9 @@ Partial Public Module Reporting
             ReDim lcf(UBound(lcf)).cft(0 To lngM + 1)
             For xx = 0 To UBound(lcf(UBound(lcf)).cft)
                 lcf(UBound(lcf)).cft(xx) = New CashFlowTotal
+                ' Each month runs from its start up to but not including the next month's start,
+                ' so the label ends the day before.
+                lcf(UBound(lcf)).cft(xx).MonthString = FormatDateTime(DateAdd(DateInterval.Month, xx, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, xx + 1, dtStart).Date.AddDays(-1), DateFormat.GeneralDate)
             Next
 
             For n = 0 To UBound(Lnd)
@@ -81,6 +84,7 @@ Partial Public Module Reporting
                 ReDim lcf(n).cft(0 To lngM + 1)
                 For xx = 0 To UBound(lcf(n).cft)
                     lcf(n).cft(xx) = New CashFlowTotal
+                    lcf(n).cft(xx).MonthString = lcf(UBound(lcf)).cft(xx).MonthString
                 Next
 
 
@@ -98,9 +102,6 @@ Partial Public Module Reporting
                         Dim d1, d2 As Date
                         d1 = DateAdd(DateInterval.Month, xx, dtStart).Date
                         d2 = DateAdd(DateInterval.Month, xx + 1, dtStart).Date
-                        ' Each month runs from d1 up to but not including d2, so the label ends
-                        ' the day before d2.
-                        lcf(n).cft(xx).MonthString = FormatDateTime(d1, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Day, -1, d2), DateFormat.GeneralDate)
                         ' The principal counts as paid out in the month the loan opened.
                         If l("OpenDate") >= d1 And l("OpenDate") < d2 Then
                             lcf(n).cft(xx).PaidOut += l("Principal")
@@ -141,8 +142,8 @@ Partial Public Module Reporting
             Next
             lcf(UBound(lcf)).cft(lngM + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, lngM, dtStart).Date, DateFormat.ShortDate)
             For xx = 0 To lngM
-                ' Month labels are copied from the first lender. Its labels are set only while its
-                ' loans are being looped.
+                ' Month labels are copied from the first lender, which took them from the portfolio
+                ' total's.
                 lcf(UBound(lcf)).cft(xx).MonthString = lcf(0).cft(xx).MonthString
                 lcf(UBound(lcf)).cft(lngM + 1).Fees += lcf(UBound(lcf)).cft(xx).Fees
                 lcf(UBound(lcf)).cft(lngM + 1).PaidOut += lcf(UBound(lcf)).cft(xx).PaidOut
