@@ -778,4 +778,22 @@ Public Class ReportTests
         Assert.That(lcf(0).cft(1).MonthString, Does.StartWith(FormatDateTime(#2/1/2025#, DateFormat.ShortDate) & " to "))
         Assert.That(lcf(UBound(lcf)).cft(1).MonthString, Iz.EqualTo(lcf(0).cft(1).MonthString))
     End Sub
+
+    ''' <summary>
+    ''' Principal payments and disbursements for February 2025 count the payments of 1 February,
+    ''' the first day (A1 106.62 and A2 213.24).
+    ''' </summary>
+    <Test>
+    Public Sub DisbursalsAndPaymentsCountThePaymentsOfTheFirstDay()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        Dim r As New frmReport With {.ReportType = ReportTypes.SummaryOfLoansDusbursalSOL, .Portfolio = pf, .Text = "T"}
+        r.Show()
+        r.FirstDate = #2/1/2025# : r.LastDate = #2/28/2025#
+        GetType(frmReport).GetMethod("SetupForm", BF).Invoke(r, Nothing)
+        Pages(r.pdReport)
+        r.Close()
+        Dim lds As Object = GetType(Reporting).GetField("lds", BF).GetValue(Nothing)
+        Assert.That(lds(UBound(lds)).lt(0).TotalPaid, Iz.EqualTo(319.86).Within(0.005))
+    End Sub
 End Class

@@ -193,9 +193,8 @@ Partial Public Module Reporting
                                     AccumulatedTotal += subs(k)("Amount")
                                 End If
                             End If
-                            ' The start is exclusive here, while the opening principal above
-                            ' counts on FirstDate itself.
-                            If (subs(k).Item(svBalanceField) > FirstDate) AndAlso (subs(k).Item(svBalanceField) <= LastDate) Then
+                            ' Both ends count, as for the opening principal above.
+                            If (subs(k).Item(svBalanceField).Date >= FirstDate.Date) AndAlso (subs(k).Item(svBalanceField) <= LastDate) Then
                                 Select Case CType(subs(k)("PrincipalOnly"), PaymentTypes)
                                     Case PaymentTypes.Principal_Payment, PaymentTypes.Regular_Payment, PaymentTypes.Interest_Strict
                                         ' Fees collects both FeesRepaid and ThirdParty.
