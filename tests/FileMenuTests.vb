@@ -260,4 +260,22 @@ Public Class FileMenuTests
             Assert.That(d.nmPos.Value, Iz.EqualTo(3))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Portfolio Settings whose stored mortgage insurance account is no longer listed: OK still
+    ''' saves the settings, and the stored account stays.
+    ''' </summary>
+    <Test>
+    Public Sub PortfolioSettingsSaveWhenTheInsuranceAccountIsNotListed()
+        Run("mnuNewPortfolio_Click", Path.Combine(TestSupport.NewFolder(), "Ins.mlp"))
+        f.pfl.phHeader.Form1098MortgageInsuranceID = 99
+        TestSupport.AnswerDialogs(Of frmPortfolioSettings)(
+            Sub(d)
+                d.cmbCurrency.SelectedItem = "£ - Pounds"
+                d.btnOK.PerformClick()
+            End Sub,
+            Sub() GetType(frmMain).GetMethod("mnuPortfolioSettings_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty}))
+        Assert.That(f.pfl.phHeader.CurrencyCode, Iz.EqualTo(&HA3))
+        Assert.That(f.pfl.phHeader.Form1098MortgageInsuranceID, Iz.EqualTo(99))
+    End Sub
 End Class

@@ -170,9 +170,8 @@ Partial Public Class frmPortfolioSettings
         'save 1098 properties
         phead.Form1098AddressSource = CType(cmb1098Address.SelectedIndex, MLP2.Form1098AddressSources)
         phead.Form1098MortgageDate = CType(cmb1098MortgageOrigination.SelectedIndex, MLP2.Form1098OriginationDates)
-        ' Requires a selected item. If the stored ID matched nothing in ResetForm, SelectedItem is
-        ' Nothing here.
-        phead.Form1098MortgageInsuranceID = DirectCast(cmb1098MortgageInsurance.SelectedItem, NameValue).Val
+        ' If the stored ID matched nothing in ResetForm, nothing is selected and the stored ID stays.
+        If Not IsNothing(cmb1098MortgageInsurance.SelectedItem) Then phead.Form1098MortgageInsuranceID = DirectCast(cmb1098MortgageInsurance.SelectedItem, NameValue).Val
 
         'system setup
         phead.PortNumber = nmNetworkPortNumber.Value
