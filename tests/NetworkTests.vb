@@ -276,4 +276,25 @@ Public Class NetworkTests
             pf.Close()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A wrong password, and the host gone before the login is asked again: the client says no
+    ''' portfolio is there and the open fails, with no error.
+    ''' </summary>
+    <Test>
+    Public Sub HostGoneBeforeTheLoginIsAskedAgainFailsTheOpen()
+        Dim ln As Loan = Nothing
+        Dim pf As FilePortfolio = Publish(ln)
+        Dim np As New NetworkPortfolio With {.IPAddress = IPAddress.Loopback, .Port = pf.PortNumber, .LoginID = "bob", .Password = "pw2"}
+        Dim colShown As New List(Of String)
+        TestSupport.AnswerDialogs(Of Form)(
+            Sub(dlg)
+                colShown.Add(dlg.GetType.Name)
+                If TypeOf dlg Is frmLogin Then pf.CloseSocket()
+                dlg.DialogResult = DialogResult.OK
+            End Sub,
+            Sub() Assert.That(np.Open(), Iz.False))
+        Assert.That(colShown, Iz.EqualTo({"frmLogin", "MessageBoxForm"}))
+        Assert.That(np.ConnectionState, Iz.Not.EqualTo(ConnectionState.Open))
+    End Sub
 End Class

@@ -173,7 +173,7 @@ Public Class NetworkPortfolio
                 Me.svPassword = frm.Password
                 Me.svLoginID = frm.Username
                 Me.CloseSocket()
-                Me.ConnectSocket()
+                If Not Me.ConnectSocket() Then GoTo Bail
                 Me.OpenSocket(NetworkRequestType.Login)
                 Me.bw.Write(Me.svLoginID)
                 Me.bw.Write(Me.svPassword)
