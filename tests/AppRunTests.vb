@@ -42,4 +42,24 @@ Public Class AppRunTests
         Assert.That(File.Exists(Path.Combine(svDir, "BelreRo.dll.new")), Iz.False)
         Assert.That(File.ReadAllText(svRecord), Iz.EqualTo(svPortfolio))
     End Sub
+
+    ''' <summary>
+    ''' AppRun.exe in a folder without mlp.exe gives up after its tries and ends, instead of
+    ''' keeping its window and trying forever.
+    ''' </summary>
+    <Test>
+    Public Sub EndsWhenMlpCannotBeStarted()
+        Dim svDir As String = TestSupport.NewFolder()
+        Dim svBin As String = Path.GetDirectoryName(GetType(AppRun.frmMain).Assembly.Location)
+        For Each svFile As String In Directory.GetFiles(svBin, "System.*.dll").Concat({Path.Combine(svBin, "AppRun.exe")})
+            File.Copy(svFile, Path.Combine(svDir, Path.GetFileName(svFile)))
+        Next
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(svDir, "AppRun.exe") & """") With {.UseShellExecute = False}
+        Using p As Process = Process.Start(psi)
+            Dim bEnded As Boolean = p.WaitForExit(30000)
+            If Not bEnded Then p.Kill()
+            Assert.That(bEnded, Iz.True)
+            Assert.That(p.ExitCode, Iz.EqualTo(0))
+        End Using
+    End Sub
 End Class

@@ -26,6 +26,7 @@ Public Class frmMain
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Pass As Boolean = True
+        Dim Tries As Integer = 0
 
         ' Shows the splash before the blocking work starts.
         Show()
@@ -82,9 +83,10 @@ Public Class frmMain
                 System.Diagnostics.Process.Start(System.IO.Path.Combine(path, "mlp.exe"), StartupFile)
 
             Catch ex As Exception
+                ' After five tries, one second apart, the launcher gives up and ends.
+                Tries += 1
+                If Tries = 5 Then Exit Do
                 Thread.Sleep(1000)
-                ' No retry limit, so the loop runs until the main program starts, pausing one
-                ' second between tries.
                 Continue Do
             End Try
 
