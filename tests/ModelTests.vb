@@ -102,4 +102,21 @@ Public Class ModelTests
         Assert.That(recs(12).ResultingBalance, Iz.EqualTo(0).Within(0.005))
         pf.Close()
     End Sub
+
+    <Test>
+    Public Sub FlexibleLoanCountsAPaymentBeforeFirstInterestOnce()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("F1")
+        ln("LenderID") = lnd.ObjectID
+        ln("LoanType") = LoanTypes.FlexiblePayment
+        ln("FirstInterest") = #1/15/2025#
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 100, #1/10/2025#)
+        LoanCalculator.ComputeBalance(ln, pf, True)
+        ' No interest has accrued by 10 Jan, so the 100 repays principal, once.
+        Dim lnSaved As LoanObject = pf.LoanObject(ln.ObjectID, MLP2ObjectTypes.Loan, False)
+        Assert.That(lnSaved("PrincipalRepaid"), Iz.EqualTo(100).Within(0.005))
+        pf.Close()
+    End Sub
 End Class

@@ -620,16 +620,24 @@ Public Module LoanCalculator
         End If
 
         ' An empty fee list has an upper bound of -1, which declares a zero-length flag array. The
-        ' flags mark fees and payments already applied, so each is applied once.
+        ' flags mark fees and payments already applied, so each is applied once. Fees the stub
+        ' above took start out marked; payments it took are marked below and not applied again.
         Dim afees(UBound(pkg.AdditionalFees)) As Boolean
 
         afees.Initialize()
+
+        For x As Integer = 0 To UBound(pkg.AdditionalFees)
+
+            afees(x) = dtInitialStop <> Nothing AndAlso pkg.AdditionalFees(x)("DateCharged").Date <= dtInitialStop.Date
+
+        Next
 
         Dim pmts(UBound(pkg.Payments)) As Boolean
 
         pmts.Initialize()
 
-        pkg.dtFirst = pkg.ln("OpenDate")
+        ' After a stub this window starts at its end, so no disbursal is added twice.
+        pkg.dtFirst = Config.MaxDate(pkg.ln("OpenDate"), dtInitialStop)
 
         pkg.dtLast = pkg.ln("FirstInterest")
 
@@ -640,6 +648,8 @@ Public Module LoanCalculator
             If Not pmts(x) AndAlso pkg.Payments(x)("DateReceived").Date <= pkg.dtLast Then
 
                 pmts(x) = True
+
+                If dtInitialStop <> Nothing Then Continue For
 
                 ApplyFees2(pkg.Payments(x)("DateApplied").Date, pkg, afees)
 
