@@ -119,4 +119,21 @@ Public Class ModelTests
         Assert.That(lnSaved("PrincipalRepaid"), Iz.EqualTo(100).Within(0.005))
         pf.Close()
     End Sub
+
+    <Test>
+    Public Sub MissedPaymentDrawsALateFeeWhenInterestCompoundsQuarterly()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("Q1")
+        ln("LenderID") = lnd.ObjectID
+        ln("CompoundWithPayment") = False
+        ln("CompoundFrequency") = PaymentSchedules.Quarterly
+        ln("LateFee") = 10
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        LoanCalculator.ComputeBalance(ln, pf, True)
+        ' Nothing was paid, so each monthly due date before maturity (1 Feb to 1 Dec) draws 10.
+        Dim lnSaved As LoanObject = pf.LoanObject(ln.ObjectID, MLP2ObjectTypes.Loan, False)
+        Assert.That(lnSaved("LateFeesAssessed"), Iz.EqualTo(110).Within(0.005))
+        pf.Close()
+    End Sub
 End Class

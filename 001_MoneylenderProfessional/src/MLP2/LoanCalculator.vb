@@ -502,7 +502,7 @@ Public Module LoanCalculator
 
             Loop
 
-            pmtInRange = dtCurrentInterest > pkg.dtFirst And dtCurrentInterest <= pkg.dtLast Or pmtInRange
+            pmtInRange = DueDate(intPayCycle, pkg.ln) > pkg.dtFirst And DueDate(intPayCycle, pkg.ln) <= pkg.dtLast Or pmtInRange
 
             GetRegularPayment(dtCurrentInterest, pkg)
 
