@@ -7,6 +7,7 @@ Public Class TemplateImage
 
 
     Public Sub New(Optional ObjectID As Long = 0)
+        nvObjectID = ObjectID
         otType = MLP2ObjectTypes.TemplateImage
     End Sub
 

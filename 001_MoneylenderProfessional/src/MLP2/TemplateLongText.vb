@@ -8,6 +8,7 @@ Public Class TemplateLongText
     Inherits TemplateObject
 
     Public Sub New(Optional ObjectID As Long = 0)
+        nvObjectID = ObjectID
         otType = MLP2ObjectTypes.TemplateLongText
     End Sub
 

@@ -8,6 +8,7 @@ Public Class TemplateShape
     Inherits TemplateObject
 
     Public Sub New(Optional ObjectID As Long = 0)
+        nvObjectID = ObjectID
         otType = MLP2ObjectTypes.TemplateShape
     End Sub
 

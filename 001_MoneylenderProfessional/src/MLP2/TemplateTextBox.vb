@@ -5,6 +5,7 @@ Namespace MLP2
 Public Class TemplateTextBox
     Inherits TemplateObject
     Public Sub New(Optional ObjectID As Long = 0)
+        nvObjectID = ObjectID
         otType = MLP2ObjectTypes.TemplateTextBox
     End Sub
 
