@@ -758,7 +758,7 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Cash flow for 2025 with a lender that has no loans sorted first: that lender's rows and the
-    ''' portfolio total's rows still show each month's date span.
+    ''' portfolio total's rows still show each month's date span, and the total row spans the year.
     ''' </summary>
     <Test>
     Public Sub CashFlowLabelsTheMonthsOfALenderWithoutLoans()
@@ -777,6 +777,7 @@ Public Class ReportTests
         Assert.That(lcf(0).LenderString, Iz.EqualTo("AA"))
         Assert.That(lcf(0).cft(1).MonthString, Does.StartWith(FormatDateTime(#2/1/2025#, DateFormat.ShortDate) & " to "))
         Assert.That(lcf(UBound(lcf)).cft(1).MonthString, Iz.EqualTo(lcf(0).cft(1).MonthString))
+        Assert.That(lcf(0).cft(12).MonthString, Does.EndWith(" to " & FormatDateTime(#12/31/2025#, DateFormat.ShortDate)))
     End Sub
 
     ''' <summary>

@@ -138,9 +138,9 @@ Partial Public Module Reporting
                     lcf(UBound(lcf)).cft(ms).PaidOut += lcf(xx).cft(ms).PaidOut
                     lcf(UBound(lcf)).cft(ms).Received += lcf(xx).cft(ms).Received
                 Next
-                lcf(xx).cft(lngM + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, lngM, dtStart).Date, DateFormat.ShortDate)
+                lcf(xx).cft(lngM + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, lngM + 1, dtStart).Date.AddDays(-1), DateFormat.ShortDate)
             Next
-            lcf(UBound(lcf)).cft(lngM + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, lngM, dtStart).Date, DateFormat.ShortDate)
+            lcf(UBound(lcf)).cft(lngM + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, lngM + 1, dtStart).Date.AddDays(-1), DateFormat.ShortDate)
             For xx = 0 To lngM
                 ' Month labels are copied from the first lender, which took them from the portfolio
                 ' total's.
