@@ -136,4 +136,36 @@ Public Class ModelTests
         Assert.That(lnSaved("LateFeesAssessed"), Iz.EqualTo(110).Within(0.005))
         pf.Close()
     End Sub
+
+    ''' <summary>
+    ''' A 500 principal payment on 15 Feb, with 10 % charged on payments above those due: 106.62 +
+    ''' 500 paid against 213.24 due leaves 393.38 of excess, so 39.34 is charged, also when payoff
+    ''' figures are asked for, whose penalties are only previewed.
+    ''' </summary>
+    <Test>
+    Public Sub PayoffPreviewLeavesALaterPrepaymentPenaltyWhole()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("P1")
+        ln("LenderID") = lnd.ObjectID
+        For Each svKind As String In {"Part", "Full"}
+            ln("Penalty" & svKind & "Enabled") = True
+            ln("Penalty" & svKind & "Method") = PrepaymentPenaltyTypes.Percent_of_Excess_Payments
+            ln("Penalty" & svKind & "Variable") = 10
+            ln("Penalty" & svKind & "Expires") = #1/1/2030#
+        Next
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = NewPayment(ln, 106.62, #2/1/2025#)
+        Dim pmt As Payment = NewPayment(ln, 500, #2/15/2025#)
+        pmt("PrincipalOnly") = PaymentTypes.Principal_Payment
+        pf.LoanObject(0, MLP2ObjectTypes.Payment, True) = pmt
+        Dim pkg As New ComputePackage(pf, ln)
+        pkg.bPayoff = True
+        pkg.PayoffCount = 1
+        pkg.dtPayoff(0) = #12/1/2025#
+        LoanCalculator.ComputeBalance(pkg, False)
+        Dim svCharges = pkg.arRpt.Where(Function(r) r.Description = "Prepayment/Payoff Charge").Select(Function(r) r.ChargeDate.ToString("MM/dd") & " " & r.Amount.ToString("0.00"))
+        Assert.That(svCharges, Iz.EqualTo({"02/15 39.34"}))
+        pf.Close()
+    End Sub
 End Class

@@ -3857,10 +3857,9 @@ Public Module LoanCalculator
 
             End Select
 
-            ' This runs whether or not bApplyToLoan is set. A preview call, such as the payoff
-            ' figure in SetCurrentCycleValues, also lowers nvPaidThisYear, and later payments this
-            ' year then have less excess to be charged on.
-            pkg.nvPaidThisYear -= pp_prepayment_amount
+            ' Only a penalty posted to the loan uses up this year's excess. A preview call, such as
+            ' the payoff figure in SetCurrentCycleValues, leaves nvPaidThisYear as it is.
+            If bApplyToLoan Then pkg.nvPaidThisYear -= pp_prepayment_amount
 
         End If
 
