@@ -168,4 +168,28 @@ Public Class ModelTests
         Assert.That(svCharges, Iz.EqualTo({"02/15 39.34"}))
         pf.Close()
     End Sub
+
+    ''' <summary>
+    ''' The 1,200 loan from 1 Jan, paid from 1 Feb on the 1st and 16th and compounded twice a month
+    ''' on its own schedule: the first row takes January's two half-months, 2 x 6.00, each later
+    ''' row one half-month, 0.5 % of the balance before it (1,158.82, then 1,111.43).
+    ''' </summary>
+    <Test>
+    Public Sub SemimonthlyCompoundingOnItsOwnScheduleTakesOneHalfMonthARow()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("S1")
+        ln("LenderID") = lnd.ObjectID
+        ln("PaymentCount") = 24
+        ln("PaymentFrequency") = PaymentSchedules.Semimonthly
+        ln("CompoundFrequency") = PaymentSchedules.Semimonthly
+        ln("CompoundWithPayment") = False
+        ln("MaturationDate") = #1/16/2026#
+        ln("RegularPayment") = 53.18
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        Dim recs() As LoanCalculator.AmortizationOutputRecord = LoanCalculator.AmortizeToRecords(New ComputePackage(pf, ln))
+        Assert.That(recs.Select(Function(r) r.PaymentDate).Take(4), Iz.EqualTo({#1/1/2025#, #2/1/2025#, #2/16/2025#, #3/1/2025#}))
+        Assert.That(recs.Select(Function(r) r.InterestThisPayment).Skip(1).Take(3), Iz.EqualTo({12, 5.79, 5.56}).Within(0.005))
+        pf.Close()
+    End Sub
 End Class

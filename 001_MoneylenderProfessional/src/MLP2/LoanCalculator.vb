@@ -1664,7 +1664,7 @@ Public Module LoanCalculator
 
                 ' Semimonthly payments come in pairs. Example: FirstPayment Jan 5 gives Jan 5, Jan
                 ' 20, Feb 5, Feb 20.
-                Return DateAdd(DateInterval.Day, (PaymentNumber - 1) Mod 2 * 15,
+                Return DateAdd(DateInterval.Day, ((PaymentNumber - 1) Mod 2) * 15,
                                DateAdd(DateInterval.Month, Math.Floor((PaymentNumber - 1) / 2), ln("FirstPayment"))).Date
 
             Case PaymentSchedules.Weekly
@@ -1727,8 +1727,8 @@ Public Module LoanCalculator
 
             Case PaymentSchedules.Semimonthly
 
-                InterestDate = DateAdd(DateInterval.Day, (InterestNumber - multiplier) Mod 2 * 15,
-                               DateAdd(DateInterval.Month, Math.Floor((InterestNumber - 1) / 2), firstpmt))
+                InterestDate = DateAdd(DateInterval.Day, ((InterestNumber - multiplier) Mod 2) * 15,
+                               DateAdd(DateInterval.Month, Math.Floor((InterestNumber - multiplier) / 2), firstpmt))
 
             Case PaymentSchedules.Weekly
 
@@ -3393,7 +3393,7 @@ Public Module LoanCalculator
 
             Case PaymentSchedules.Semimonthly
 
-                Return DateAdd(DateInterval.Day, (nvCycle - 1) Mod 2 * 15,
+                Return DateAdd(DateInterval.Day, ((nvCycle - 1) Mod 2) * 15,
                                DateAdd(DateInterval.Month, Math.Floor((nvCycle - 1) / 2), dtFirst))
 
             Case PaymentSchedules.Weekly
