@@ -797,4 +797,29 @@ Public Class ReportTests
         Dim lds As Object = GetType(Reporting).GetField("lds", BF).GetValue(Nothing)
         Assert.That(lds(UBound(lds)).lt(0).TotalPaid, Iz.EqualTo(319.86).Within(0.005))
     End Sub
+
+    ''' The same historical statement for A1 as a flexible-payment loan: it too is figured as of 30
+    ''' June 2025, when A1 owed 490.00, not as of today.
+    ''' </summary>
+    <Test>
+    Public Sub HistoricalStatementOfAFlexibleLoanIsFiguredAsOfItsDate()
+        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
+        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        ln1("LoanType") = LoanTypes.FlexiblePayment
+        pf.LoanObject(ln1.ObjectID, MLP2ObjectTypes.Loan, True) = ln1
+        NewTemplate(pf, "Stm", VoucherTypes.Individual_Loans, "<LoanAmountDue>")
+        Dim f As frmMain = MainWindowOn(pf, ln1)
+        Dim svFilled As String = Nothing
+        TestSupport.AnswerDialogs(Of frmHistoricalTemplate)(
+            Sub(h)
+                h.cmbTemplate.SelectedIndex = 0
+                h.dtTarget.Value = #6/30/2025#
+                Assert.That(GetType(frmHistoricalTemplate).GetMethod("InitializePage", BF).Invoke(h, Nothing), Iz.True)
+                Pages(TemplateText.Doc) ' drawing the page fills the tags
+                svFilled = TemplateText.ReplaceTags("<LoanAmountDue>")
+                h.DialogResult = DialogResult.Cancel
+            End Sub, Sub() GetType(frmMain).GetMethod("mnuHistoricalStatement_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        f.Close()
+        Assert.That(svFilled, Iz.EqualTo("$490.00"))
+    End Sub
 End Class

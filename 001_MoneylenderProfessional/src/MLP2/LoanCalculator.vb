@@ -114,7 +114,7 @@ Public Module LoanCalculator
         ElseIf pkg.ln("CompoundWithPayment") Then
 
             ' This path replaces any override or arrears date chosen above with today minus
-            ' StatementDelay.
+            ' StatementDelay. Its walk reads no dtCur; it stops at an override date itself.
             dtCur = DateAdd(DateInterval.Day, -Config.StatementDelay, Today)
 
             ComputeWithVariablePayments(pkg)
@@ -575,8 +575,9 @@ Public Module LoanCalculator
 
         End If
 
-        ' This block always runs, so an override or arrears date from ComputeBalance is replaced
-        ' by NextPayment or by the last due date before the target.
+        ' This block always runs, so an arrears date from ComputeBalance is replaced by
+        ' NextPayment or by the last due date before the target. An override date is set again
+        ' after it, as in ComputeBalance.
         If pkg.ln("NextPayment") >= dtCur Then
 
             dtCur = pkg.ln("NextPayment")
@@ -592,6 +593,12 @@ Public Module LoanCalculator
             Loop
 
             dtCur = DueDate(count - 1, pkg.ln)
+
+        End If
+
+        If pkg.bDateOverride Then
+
+            dtCur = pkg.OverrideDate
 
         End If
 
@@ -825,6 +832,9 @@ Public Module LoanCalculator
         For pmtCount As Long = 0 To UBound(pkg.Payments)
 
             pkg.dtLast = pkg.Payments(pmtCount)("DateApplied")
+
+            ' Figured as of an override date, the loan takes no payment applied after it.
+            If pkg.bDateOverride AndAlso pkg.dtLast > pkg.OverrideDate Then Exit For
 
             ApplyFees(pkg.dtFirst, pkg.dtLast, pkg)
 
