@@ -420,28 +420,33 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Servicing > Historical Statement for A1 on 30 June 2025: the statement is figured as of
-    ''' that date, when A1 owed 490.00 (see the arrears test), not as of today.
+    ''' that date, when A1 owed 490.00 (see the arrears test), not as of today; also when A1 is a
+    ''' flexible-payment loan, or a variable loan, whose balance on 15 February leaves out the
+    ''' payment of 1 March.
     ''' </summary>
-    <Test>
-    Public Sub HistoricalStatementIsFiguredAsOfItsDate()
+    <TestCase(LoanTypes.Fixed_Term, "2025-06-30", "<LoanAmountDue>", "$490.00"), TestCase(LoanTypes.FlexiblePayment, "2025-06-30", "<LoanAmountDue>", "$490.00"),
+     TestCase(LoanTypes.Variable, "2025-02-15", "<LoanBalance>", "$1,105.61")>
+    Public Sub HistoricalStatementIsFiguredAsOfItsDate(ByVal ltType As LoanTypes, ByVal svDate As String, ByVal svTag As String, ByVal svOwed As String)
         Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
         Dim pf As FilePortfolio = Portfolio(ln1, ln2)
-        NewTemplate(pf, "Stm", VoucherTypes.Individual_Loans, "<LoanAmountDue>")
+        ln1("LoanType") = ltType
+        pf.LoanObject(ln1.ObjectID, MLP2ObjectTypes.Loan, True) = ln1
+        NewTemplate(pf, "Stm", VoucherTypes.Individual_Loans, svTag)
         Dim f As frmMain = MainWindowOn(pf, ln1)
         Dim nvPages As Integer
         Dim svFilled As String = Nothing
         TestSupport.AnswerDialogs(Of frmHistoricalTemplate)(
             Sub(h)
                 h.cmbTemplate.SelectedIndex = 0
-                h.dtTarget.Value = #6/30/2025#
+                h.dtTarget.Value = Date.Parse(svDate, Globalization.CultureInfo.InvariantCulture)
                 Assert.That(GetType(frmHistoricalTemplate).GetMethod("InitializePage", BF).Invoke(h, Nothing), Iz.True)
                 nvPages = Pages(TemplateText.Doc).Count
-                svFilled = TemplateText.ReplaceTags("<LoanAmountDue>")
+                svFilled = TemplateText.ReplaceTags(svTag)
                 h.DialogResult = DialogResult.Cancel
             End Sub, Sub() GetType(frmMain).GetMethod("mnuHistoricalStatement_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
         f.Close()
         Assert.That(nvPages, Iz.EqualTo(1))
-        Assert.That(svFilled, Iz.EqualTo("$490.00"))
+        Assert.That(svFilled, Iz.EqualTo(svOwed))
     End Sub
 
     ''' <summary>
@@ -796,30 +801,5 @@ Public Class ReportTests
         r.Close()
         Dim lds As Object = GetType(Reporting).GetField("lds", BF).GetValue(Nothing)
         Assert.That(lds(UBound(lds)).lt(0).TotalPaid, Iz.EqualTo(319.86).Within(0.005))
-    End Sub
-
-    ''' The same historical statement for A1 as a flexible-payment loan: it too is figured as of 30
-    ''' June 2025, when A1 owed 490.00, not as of today.
-    ''' </summary>
-    <Test>
-    Public Sub HistoricalStatementOfAFlexibleLoanIsFiguredAsOfItsDate()
-        Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
-        Dim pf As FilePortfolio = Portfolio(ln1, ln2)
-        ln1("LoanType") = LoanTypes.FlexiblePayment
-        pf.LoanObject(ln1.ObjectID, MLP2ObjectTypes.Loan, True) = ln1
-        NewTemplate(pf, "Stm", VoucherTypes.Individual_Loans, "<LoanAmountDue>")
-        Dim f As frmMain = MainWindowOn(pf, ln1)
-        Dim svFilled As String = Nothing
-        TestSupport.AnswerDialogs(Of frmHistoricalTemplate)(
-            Sub(h)
-                h.cmbTemplate.SelectedIndex = 0
-                h.dtTarget.Value = #6/30/2025#
-                Assert.That(GetType(frmHistoricalTemplate).GetMethod("InitializePage", BF).Invoke(h, Nothing), Iz.True)
-                Pages(TemplateText.Doc) ' drawing the page fills the tags
-                svFilled = TemplateText.ReplaceTags("<LoanAmountDue>")
-                h.DialogResult = DialogResult.Cancel
-            End Sub, Sub() GetType(frmMain).GetMethod("mnuHistoricalStatement_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
-        f.Close()
-        Assert.That(svFilled, Iz.EqualTo("$490.00"))
     End Sub
 End Class
