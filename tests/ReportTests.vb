@@ -320,17 +320,20 @@ Public Class ReportTests
 
     ''' <summary>
     ''' Arrears on 30 June 2025: A2 last paid for February, so it is 121 days behind its 1 March
-    ''' due date and owes five payments of 213.24 (March to the next due date, 1 July).
+    ''' due date and owes five payments of 213.24 (March to the next due date, 1 July). A1 owes
+    ''' 490.00 then, also as a flexible-payment loan.
     ''' </summary>
-    <Test>
-    Public Sub ArrearsShowsHowFarEachLoanIsBehind()
+    <TestCase(LoanTypes.Fixed_Term), TestCase(LoanTypes.FlexiblePayment)>
+    Public Sub ArrearsShowsHowFarEachLoanIsBehind(ByVal ltType As LoanTypes)
         Dim ln1 As Loan = Nothing, ln2 As Loan = Nothing
         Dim pf As FilePortfolio = Portfolio(ln1, ln2)
+        ln1("LoanType") = ltType
+        pf.LoanObject(ln1.ObjectID, MLP2ObjectTypes.Loan, True) = ln1
         Dim svCsv() As String = ExportCsv(pf, Nothing, ReportTypes.Arrears, #6/30/2025#, #6/30/2025#)
         Assert.That(svCsv, Has.Member("""Target Date"",""06/30/2025"""))
         Assert.That(svCsv, Has.Member("""A2"",""Do, Cy"",""121 days"",2210.76,0.00,0.00,112.78,953.42,1066.20"))
         ' A1: 90 days behind its 1 April due date; its unpaid May fee shows as other fees.
-        Assert.That(svCsv.First(Function(s) s.StartsWith("""A1""")), Does.StartWith("""A1"",""Bo, Ann"",""90 days"",1034.81,25.00,"))
+        Assert.That(svCsv.First(Function(s) s.StartsWith("""A1""")), Does.StartWith("""A1"",""Bo, Ann"",""90 days"",1034.81,25.00,").And.EndWith(",490.00"))
     End Sub
 
     ''' <summary>

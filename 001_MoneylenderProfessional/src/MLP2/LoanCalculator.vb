@@ -575,9 +575,8 @@ Public Module LoanCalculator
 
         End If
 
-        ' This block always runs, so an arrears date from ComputeBalance is replaced by
-        ' NextPayment or by the last due date before the target. An override date is set again
-        ' after it, as in ComputeBalance.
+        ' This block always runs and moves the target to NextPayment or to the last due date
+        ' before it. An override or arrears date is set again after it, as in ComputeBalance.
         If pkg.ln("NextPayment") >= dtCur Then
 
             dtCur = pkg.ln("NextPayment")
@@ -599,6 +598,12 @@ Public Module LoanCalculator
         If pkg.bDateOverride Then
 
             dtCur = pkg.OverrideDate
+
+        End If
+
+        If Not IsNothing(pkg.ArrearsDate) Then
+
+            dtCur = pkg.ArrearsDate
 
         End If
 
