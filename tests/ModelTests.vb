@@ -192,4 +192,27 @@ Public Class ModelTests
         Assert.That(recs.Select(Function(r) r.InterestThisPayment).Skip(1).Take(3), Iz.EqualTo({12, 5.79, 5.56}).Within(0.005))
         pf.Close()
     End Sub
+
+    ''' <summary>
+    ''' The loan compounded quarterly, with its regular payment raised to 110 from 1 April: as of 15
+    ''' March the dues of 1 February and 1 March are 106.62 each, so 213.24 plus the 110 of 1 April
+    ''' is due.
+    ''' </summary>
+    <Test>
+    Public Sub QuarterlyCompoundingDuesThePaymentInEffectOnEachDueDate()
+        Dim lnd As Lender = Nothing
+        Dim pf As FilePortfolio = NewPortfolioWithLender(lnd)
+        Dim ln As Loan = SmallLoan("Q1")
+        ln("LenderID") = lnd.ObjectID
+        ln("CompoundWithPayment") = False
+        ln("CompoundFrequency") = PaymentSchedules.Quarterly
+        pf.LoanObject(0, MLP2ObjectTypes.Loan, True) = ln
+        Dim rp As New RegularPayment(0, 0)
+        rp("LoanID") = ln.ObjectID : rp("EffectiveDate") = #4/1/2025# : rp("Amount") = 110
+        pf.LoanObject(0, MLP2ObjectTypes.RegularPayment, True) = rp
+        Dim pkg As New ComputePackage(pf, ln) With {.OverrideDate = #3/15/2025#}
+        LoanCalculator.ComputeBalance(pkg, False)
+        Assert.That(pkg.ln("AmountDue"), Iz.EqualTo(323.24).Within(0.005))
+        pf.Close()
+    End Sub
 End Class

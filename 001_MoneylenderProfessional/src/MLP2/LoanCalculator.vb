@@ -504,7 +504,7 @@ Public Module LoanCalculator
 
             pmtInRange = DueDate(intPayCycle, pkg.ln) > pkg.dtFirst And DueDate(intPayCycle, pkg.ln) <= pkg.dtLast Or pmtInRange
 
-            GetRegularPayment(dtCurrentInterest, pkg)
+            GetRegularPayment(pkg.dtLast, pkg)
 
             ApplyRegularPaymentDue(pkg)
 
