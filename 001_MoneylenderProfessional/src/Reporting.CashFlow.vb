@@ -73,9 +73,6 @@ Partial Public Module Reporting
             ReDim lcf(UBound(lcf)).cft(0 To lngM + 1)
             For xx = 0 To UBound(lcf(UBound(lcf)).cft)
                 lcf(UBound(lcf)).cft(xx) = New CashFlowTotal
-                ' Each month runs from its start up to but not including the next month's start,
-                ' so the label ends the day before.
-                lcf(UBound(lcf)).cft(xx).MonthString = FormatDateTime(DateAdd(DateInterval.Month, xx, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, xx + 1, dtStart).Date.AddDays(-1), DateFormat.GeneralDate)
             Next
 
             For n = 0 To UBound(Lnd)
@@ -84,7 +81,9 @@ Partial Public Module Reporting
                 ReDim lcf(n).cft(0 To lngM + 1)
                 For xx = 0 To UBound(lcf(n).cft)
                     lcf(n).cft(xx) = New CashFlowTotal
-                    lcf(n).cft(xx).MonthString = lcf(UBound(lcf)).cft(xx).MonthString
+                    ' Each month runs from its start up to but not including the next month's
+                    ' start, so the label ends the day before.
+                    lcf(n).cft(xx).MonthString = FormatDateTime(DateAdd(DateInterval.Month, xx, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, xx + 1, dtStart).Date.AddDays(-1), DateFormat.GeneralDate)
                 Next
 
 
@@ -142,8 +141,7 @@ Partial Public Module Reporting
             Next
             lcf(UBound(lcf)).cft(lngM + 1).MonthString = FormatDateTime(DateAdd(DateInterval.Month, 0, dtStart).Date, DateFormat.ShortDate) & " to " & FormatDateTime(DateAdd(DateInterval.Month, lngM + 1, dtStart).Date.AddDays(-1), DateFormat.ShortDate)
             For xx = 0 To lngM
-                ' Month labels are copied from the first lender, which took them from the portfolio
-                ' total's.
+                ' Month labels are copied from the first lender.
                 lcf(UBound(lcf)).cft(xx).MonthString = lcf(0).cft(xx).MonthString
                 lcf(UBound(lcf)).cft(lngM + 1).Fees += lcf(UBound(lcf)).cft(xx).Fees
                 lcf(UBound(lcf)).cft(lngM + 1).PaidOut += lcf(UBound(lcf)).cft(xx).PaidOut
