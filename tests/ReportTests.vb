@@ -466,6 +466,8 @@ Public Class ReportTests
         Dim nvPages As Integer
         TestSupport.AnswerDialogs(Of frmReport1098)(
             Sub(t)
+                ' The form pumps messages while it loads; it is answered once its first list is built.
+                If Not CBool(t.GetType.GetField("bLoaded", BF).GetValue(t)) OrElse t.lvLenders.Cursor Is Cursors.WaitCursor Then Exit Sub
                 t.cmbYear.SelectedItem = "2017"
                 For Each it As ListViewItem In t.lvLenders.Items
                     svRows.Add(it.SubItems(1).Text & " " & it.SubItems(2).Text & " " & it.SubItems(5).Text)
@@ -480,6 +482,7 @@ Public Class ReportTests
         svRows.Clear()
         TestSupport.AnswerDialogs(Of frmReport1099Misc)(
             Sub(t)
+                If Not CBool(t.GetType.GetField("bLoaded", BF).GetValue(t)) OrElse t.Cursor Is Cursors.WaitCursor Then Exit Sub
                 t.cmbYear.SelectedItem = "2017"
                 For Each it As ListViewItem In t.lvLenders.Items
                     svRows.Add(it.Text & " " & it.SubItems(2).Text)
